@@ -1,0 +1,35 @@
+#!/bin/bash
+# The test command: installs what a clean machine lacks, builds the solution and runs every
+# test project under Mono (under Xvfb where no display is set). Last line: "N passed, N failed".
+set -e
+cd "$(dirname "$0")/.."
+need=""
+for p in mono:mono-complete xvfb-run:xvfb xauth:xauth pdftotext:poppler-utils; do
+  command -v "${p%%:*}" >/dev/null || need="$need ${p#*:}"
+done
+[ -e /usr/lib/x86_64-linux-gnu/libsqlite3.so.0 ] || [ -e /usr/lib/aarch64-linux-gnu/libsqlite3.so.0 ] || need="$need libsqlite3-0"
+if [ -n "$need" ]; then
+  apt-get update -qq && apt-get install -y -qq $need >/dev/null
+fi
+export MONO_IOMAP=all
+dotnet build WinComeleo.slnx -nologo -v q -clp:ErrorsOnly
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
+passed=0; failed=0
+for dll in tests/*/bin/Debug/*.Tests.dll; do
+  if [ -n "$DISPLAY" ]; then
+    out=$(mono "$runner" "$dll" --noresult --work=/tmp 2>&1) || true
+  else
+    out=$(xvfb-run -a mono "$runner" "$dll" --noresult --work=/tmp 2>&1) || true
+  fi
+  line=$(echo "$out" | grep -E "^\s*Test Count: " | tail -1)
+  if [ -z "$line" ]; then
+    echo "$out"; echo "$dll: no test summary"; failed=$((failed + 1)); continue
+  fi
+  p=$(echo "$line" | sed -E 's/.*Passed: ([0-9]+).*/\1/'); f=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
+  [ "$f" = 0 ] || echo "$out" | sed -n '/^Errors, Failures and Warnings/,/^Test Run Summary/p'
+  echo "$dll: $p passed, $f failed"
+  passed=$((passed + p)); failed=$((failed + f))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" = 0 ] && [ "$passed" -gt 0 ]
