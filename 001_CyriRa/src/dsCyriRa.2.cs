@@ -291,8 +291,8 @@ namespace CyriRa {
             [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "2.0.0.0")]
             protected override void OnRowChanged(global::System.Data.DataRowChangeEventArgs e) {
                 base.OnRowChanged(e);
-                if ((this.AuftraegeRowChanged != null)) {
-                    this.AuftraegeRowChanged(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
+                if ((this.am != null)) {
+                    this.am(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
                 }
             }
 
@@ -302,8 +302,8 @@ namespace CyriRa {
                 // Handlers of the typed changing event may throw to cancel the change, because it
                 // is raised before the change completes.
                 base.OnRowChanging(e);
-                if ((this.AuftraegeRowChanging != null)) {
-                    this.AuftraegeRowChanging(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
+                if ((this.al != null)) {
+                    this.al(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
                 }
             }
 
@@ -311,8 +311,8 @@ namespace CyriRa {
             [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "2.0.0.0")]
             protected override void OnRowDeleted(global::System.Data.DataRowChangeEventArgs e) {
                 base.OnRowDeleted(e);
-                if ((this.AuftraegeRowDeleted != null)) {
-                    this.AuftraegeRowDeleted(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
+                if ((this.ao != null)) {
+                    this.ao(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
                 }
             }
 
@@ -322,8 +322,8 @@ namespace CyriRa {
                 // The deleting event fires while the row still holds its values, so handlers can
                 // still read them. The deleted event fires after the row has been marked deleted.
                 base.OnRowDeleting(e);
-                if ((this.AuftraegeRowDeleting != null)) {
-                    this.AuftraegeRowDeleting(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
+                if ((this.an != null)) {
+                    this.an(this, new AuftraegeRowChangeEvent(((AuftraegeRow)(e.Row)), e.Action));
                 }
             }
 
@@ -666,21 +666,6 @@ namespace CyriRa {
             
             private global::System.Data.DataColumn columnRabatt5Value;
             
-            /// <summary>
-            /// Subscribers to these four events receive the affected row as an
-            /// AuftragspositionenRow together with the change action.
-            /// </summary>
-            [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "2.0.0.0")]
-            public event AuftragspositionenRowChangeEventHandler AuftragspositionenRowChanging;
-            
-            [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "2.0.0.0")]
-            public event AuftragspositionenRowChangeEventHandler AuftragspositionenRowChanged;
-            
-            [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "2.0.0.0")]
-            public event AuftragspositionenRowChangeEventHandler AuftragspositionenRowDeleting;
-            
-            [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "2.0.0.0")]
-            public event AuftragspositionenRowChangeEventHandler AuftragspositionenRowDeleted;
 
             /// <summary>
             /// BeginInit and EndInit bracket column creation so constraints and column settings

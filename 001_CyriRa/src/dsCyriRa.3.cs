@@ -6,19 +6,11 @@ namespace CyriRa {
     /// <summary>
     ///Represents a strongly typed in-memory cache of data.
     ///</summary>
-    [global::System.Serializable()]
-    [global::System.ComponentModel.DesignerCategoryAttribute("code")]
-    [global::System.ComponentModel.ToolboxItem(true)]
-    [global::System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedDataSetSchema")]
-    [global::System.Xml.Serialization.XmlRootAttribute("dsCyriRa")]
-    [global::System.ComponentModel.Design.HelpKeywordAttribute("vs.data.DataSet")]
     public partial class dsCyriRa : global::System.Data.DataSet
     {
         /// <summary>
         ///Represents the strongly named DataTable class.
         ///</summary>
-        [global::System.Serializable()]
-        [global::System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")]
         public partial class AuftragspositionenDataTable : global::System.Data.TypedTableBase<AuftragspositionenRow>
         {
             
@@ -530,8 +522,8 @@ namespace CyriRa {
             [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")]
             protected override void OnRowChanged(global::System.Data.DataRowChangeEventArgs e) {
                 base.OnRowChanged(e);
-                if ((this.AuftragspositionenRowChanged != null)) {
-                    this.AuftragspositionenRowChanged(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
+                if ((this.aq != null)) {
+                    this.aq(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
                 }
             }
             
@@ -543,8 +535,8 @@ namespace CyriRa {
             [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")]
             protected override void OnRowChanging(global::System.Data.DataRowChangeEventArgs e) {
                 base.OnRowChanging(e);
-                if ((this.AuftragspositionenRowChanging != null)) {
-                    this.AuftragspositionenRowChanging(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
+                if ((this.ap != null)) {
+                    this.ap(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
                 }
             }
             
@@ -557,8 +549,8 @@ namespace CyriRa {
             [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")]
             protected override void OnRowDeleted(global::System.Data.DataRowChangeEventArgs e) {
                 base.OnRowDeleted(e);
-                if ((this.AuftragspositionenRowDeleted != null)) {
-                    this.AuftragspositionenRowDeleted(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
+                if ((this.at != null)) {
+                    this.at(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
                 }
             }
             
@@ -570,8 +562,8 @@ namespace CyriRa {
             [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")]
             protected override void OnRowDeleting(global::System.Data.DataRowChangeEventArgs e) {
                 base.OnRowDeleting(e);
-                if ((this.AuftragspositionenRowDeleting != null)) {
-                    this.AuftragspositionenRowDeleting(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
+                if ((this.ar != null)) {
+                    this.ar(this, new AuftragspositionenRowChangeEvent(((AuftragspositionenRow)(e.Row)), e.Action));
                 }
             }
             

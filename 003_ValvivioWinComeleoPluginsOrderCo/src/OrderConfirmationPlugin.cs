@@ -109,8 +109,12 @@ namespace Valvivio.WinComeleo.Plugins.OrderConfirmation
 
 				DocumentBuilder.ToPdf(orderPrintingContext);
 
-				// The PDF opens in whatever program is registered for ".pdf".
-				Process.Start(orderPrintingContext.Path);
+				// The PDF opens in whatever program is registered for ".pdf"; Mono cannot hand a
+				// document to that program itself, so outside Windows xdg-open does.
+				if (Environment.OSVersion.Platform == PlatformID.Unix)
+					Process.Start("xdg-open", "\"" + orderPrintingContext.Path + "\"");
+				else
+					Process.Start(orderPrintingContext.Path);
 
 				result.Success = true;
 

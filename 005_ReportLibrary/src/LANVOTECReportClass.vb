@@ -52,6 +52,9 @@ Public Class LANVOTECReportClass
     Dim m_AuftragID As Integer = -1
     Dim AuftagsEinhet As String = "pcs"
 
+    ''' <summary>This layout reads no database, so the login data is not kept.</summary>
+    Public Sub setLoginData(ByVal user As String, ByVal password As String, ByVal server As String, ByVal port As String)
+    End Sub
     ''' <summary>
     ''' Copies the one order and its positions out of a wider DataSet into the typed set, then
     ''' renders it. Returns False on any failure.
@@ -821,7 +824,7 @@ Public Class LANVOTECReportClass
         End Try
         Return Result
     End Function
-    Private Sub parseString(ByVal gr As Graphics, _
+    Friend Sub parseString(ByVal gr As Graphics, _
        ByVal px As Double, ByVal py As Double, ByVal s As String)
         ' The text is centred on the 800x368 bitmap along a line tilted by 0.157 rad, with 32
         ' units per character. For 20 characters: width 32*cos(0.157)*20 ≈ 632, so px starts near
@@ -843,7 +846,7 @@ Public Class LANVOTECReportClass
     ''' m1, p2, m2 and p3 are the corners and midpoints of a 5x10-step box, so a glyph is about 20
     ''' by 40 units, leaving 12 units of the 32 step as gap. Characters without a case draw nothing.
     ''' </summary>
-    Private Sub Letter(ByVal g As Graphics, ByVal ox As Double, _
+    Friend Sub Letter(ByVal g As Graphics, ByVal ox As Double, _
        ByVal oy As Double, ByVal c As String)
 
         Dim tp As Pen = szinPecset

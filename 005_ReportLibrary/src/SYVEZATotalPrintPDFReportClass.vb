@@ -77,6 +77,10 @@ Public Class SYVEZATotalPrintPDFReportClass
     Dim TheImageName As String = ""
 
 
+    ''' <summary>This report reads no database, so the login data is not kept.</summary>
+    Public Sub setLoginData(ByVal user As String, ByVal password As String, ByVal server As String, ByVal port As String)
+    End Sub
+
     ''' <summary>
     ''' Lays out the tree in three levels: top nodes, their categories, and the group nodes below
     ''' each category. Every node Tag must be non-Nothing, because it is printed with ToString. When

@@ -1,3 +1,4 @@
+using System;
 using System.Security;
 using System.Runtime.InteropServices;
 
@@ -9,10 +10,16 @@ namespace PridaTix
     {
         /// <summary>
         /// Gives a process without a window its own console; returns false if one is already
-        /// attached.
+        /// attached. Outside Windows (Mono) there is no kernel32: the process keeps the terminal it
+        /// was started from, as if one were attached.
         /// </summary>
-        [DllImport("kernel32.dll")]
-        public static extern bool AllocConsole();
+        public static bool AllocConsole()
+        {
+            return Environment.OSVersion.Platform == PlatformID.Win32NT && NativeAllocConsole();
+        }
+
+        [DllImport("kernel32.dll", EntryPoint = "AllocConsole")]
+        private static extern bool NativeAllocConsole();
 
         /// <summary>
         /// Detaches the calling process from its console; returns false on failure.

@@ -150,8 +150,8 @@ namespace WinComeleo
 
                 try
                 {
-                    List<string> _arrFilepath = Global.getFilesfromDirectoryAndSubfolders(strApplicationPathP);
-                    foreach (string strFilepath in _arrFilepath)
+                    List<string> _arrOldFilepath = Global.getFilesfromDirectoryAndSubfolders(strApplicationPathP);
+                    foreach (string strFilepath in _arrOldFilepath)
                     {
                         FileInfo fileInfo = new FileInfo(strFilepath);
                         if (fileInfo.Name.StartsWith("_"))

@@ -64,7 +64,7 @@ namespace WinComeleo
 				}
 				// This only runs in the text box mode and only for a defined form mode. It
 				// overwrites myItem.Kundenartikel with values from the database.
-				if (txtKundenartikel.Visible && mFormMode != FormModes.Undefined)
+				if (txtKundenartikel.Visible && mFormMode != Orders.FormModes.Undefined)
 				{
 					int verbandsId = Database.getVerbandsIDforArticleNumber(KundenID);
 					DataSet kaTablesDataSet = null;

@@ -170,7 +170,7 @@ namespace WinComeleo {
 		private void PositionForm_FormClosing(object sender, FormClosingEventArgs e) {
 
 
-			if ((bool)WinComeleo.Utils.Orders.GetSettingString("EnableEKPriceChanging", Properties.Settings.Default.EnableEKPriceChanging) && txtEKPrice.Text.Length == 0) {
+			if ((bool)Orders.GetSettingString("EnableEKPriceChanging", Properties.Settings.Default.EnableEKPriceChanging) && txtEKPrice.Text.Length == 0) {
 				DialogResult = DialogResult.Cancel;
 				txtEKPrice.Focus();
 
@@ -312,7 +312,7 @@ namespace WinComeleo {
 
 					// With price changing disabled, size prices are written only while the
 					// purchase price is 0. Otherwise the existing size prices stay untouched.
-					if (!(bool)Utils.Orders.GetSettingString("EnableEKPriceChanging", Properties.Settings.Default.EnableEKPriceChanging)) {
+					if (!(bool)Orders.GetSettingString("EnableEKPriceChanging", Properties.Settings.Default.EnableEKPriceChanging)) {
 						if (myItem.EKPreis == 0) {
 							myItem.PR01 = Convert.ToDecimal(PR01.Text);
 							myItem.PR02 = Convert.ToDecimal(PR02.Text);
@@ -386,8 +386,8 @@ namespace WinComeleo {
 				// The customer article number is written only when Positionskennzeichen are off.
 				// Any non-empty value of UseKundenartikelComboBox counts as enabled, and an empty
 				// combo box falls back to the text box.
-				if (!(bool)Utils.Orders.GetSettingString("UsePositionskennzeichen", Properties.Settings.Default.UsePositionskennzeichen)) {
-					if (Utils.Orders.GetSettingString("UseKundenartikelComboBox", Properties.Settings.Default.UseKundenartikelComboBox).ToString().Length > 0) {
+				if (!(bool)Orders.GetSettingString("UsePositionskennzeichen", Properties.Settings.Default.UsePositionskennzeichen)) {
+					if (Orders.GetSettingString("UseKundenartikelComboBox", Properties.Settings.Default.UseKundenartikelComboBox).ToString().Length > 0) {
 						if (KundenartikelComboBox.Text.Length > 0) myItem.Kundenartikel = KundenartikelComboBox.Text;
 						else {
 							myItem.Kundenartikel = txtKundenartikel.Text;
@@ -404,7 +404,7 @@ namespace WinComeleo {
 				if (mAuftragsart.UseLfzKW != 2) {
 					// Only when the setting is exactly "1" are the delivery dates written.
 					// Otherwise LfzAb and LfzBis keep their previous values.
-					if (Utils.Orders.GetSettingString("ENABLE_SOFORTPOSDATE_MODIFICATION", 0).ToString().Equals("1")) {
+					if (Orders.GetSettingString("ENABLE_SOFORTPOSDATE_MODIFICATION", 0).ToString().Equals("1")) {
 
 						// The start date is not allowed before TerminAb, and the end is kept at
 						// least at the start. For example, TerminAb 10.03 with picker 01.03–05.03
@@ -432,7 +432,7 @@ namespace WinComeleo {
 
 						// With this setting the combo box is bound to data rows; otherwise its
 						// items are LieferKW objects.
-						if ((bool)Utils.Orders.GetSettingString("EnableLieferKWUsing", Properties.Settings.Default.EnableLieferKWUsing)) {
+						if ((bool)Orders.GetSettingString("EnableLieferKWUsing", Properties.Settings.Default.EnableLieferKWUsing)) {
 							myItem.LfzKW = cbLfzKW.SelectedValue.ToString();
 							myItem.LfzText = (cbLfzKW.SelectedItem as System.Data.DataRowView).Row["LieferKWText"].ToString();
 						} else { 
@@ -498,12 +498,12 @@ namespace WinComeleo {
 				// The total is computed from all five discount values just assigned, so this step
 				// must follow them.
 				if (myItem.GesamtPositionsrabattInProzent > 100) {
-					MessageBox.Show(Utils.Orders.LangArr[910]);
+					MessageBox.Show(Orders.LangArr[910]);
 					return false;
 				}
 
 				// Wenn Erfassung dann übernehmen
-				if (mFormMode == FormMode.opmNew) myItem.Save(Utils.Orders.AuftragsDataset.Tables["Auftragspositionen"]);
+				if (mFormMode == Orders.FormModes.opmNew) myItem.Save(Orders.AuftragsDataset.Tables["Auftragspositionen"]);
 			}
 			else
 			{
@@ -675,7 +675,7 @@ namespace WinComeleo {
 						myItem.ME18 = 0;
 					}
 
-					if (!(bool)Utils.Orders.GetSettingString("EnableEKPriceChanging", Properties.Settings.Default.EnableEKPriceChanging))
+					if (!(bool)Orders.GetSettingString("EnableEKPriceChanging", Properties.Settings.Default.EnableEKPriceChanging))
 					{
 						if (myItem.EKPreis == 0)
 						{
@@ -749,9 +749,9 @@ namespace WinComeleo {
 					}
 				}
 
-				if (!(bool)Utils.Orders.GetSettingString("UsePositionskennzeichen", Properties.Settings.Default.UsePositionskennzeichen))
+				if (!(bool)Orders.GetSettingString("UsePositionskennzeichen", Properties.Settings.Default.UsePositionskennzeichen))
 				{
-					if (Utils.Orders.GetSettingString("UseKundenartikelComboBox", Properties.Settings.Default.UseKundenartikelComboBox).ToString().Length > 0)
+					if (Orders.GetSettingString("UseKundenartikelComboBox", Properties.Settings.Default.UseKundenartikelComboBox).ToString().Length > 0)
 					{
 						if (KundenartikelComboBox.Text.Length > 0) myItem.Kundenartikel = KundenartikelComboBox.Text;
 						else
@@ -771,7 +771,7 @@ namespace WinComeleo {
 				// Sollbeginn (Welle 27) nur dann schreiben wenn nicht auf der Bestellung (Auftragsart) der Einsatz von Lieferkalenderwochen gesetzt wurde
 				if (mAuftragsart.UseLfzKW != 2)
 				{
-					if (Utils.Orders.GetSettingString("ENABLE_SOFORTPOSDATE_MODIFICATION", 0).ToString().Equals("1"))
+					if (Orders.GetSettingString("ENABLE_SOFORTPOSDATE_MODIFICATION", 0).ToString().Equals("1"))
 					{
 
 						if (myItem.TerminAb > dateTimePickerAb.Value)
@@ -802,7 +802,7 @@ namespace WinComeleo {
 						myItem.LfzKW = "";
 						myItem.LfzText = "";
 
-						if ((bool)Utils.Orders.GetSettingString("EnableLieferKWUsing", Properties.Settings.Default.EnableLieferKWUsing))
+						if ((bool)Orders.GetSettingString("EnableLieferKWUsing", Properties.Settings.Default.EnableLieferKWUsing))
 						{
 							myItem.LfzKW = cbLfzKW.SelectedValue.ToString();
 							myItem.LfzText = (cbLfzKW.SelectedItem as System.Data.DataRowView).Row["LieferKWText"].ToString();
@@ -855,12 +855,12 @@ namespace WinComeleo {
 				// The same 100 percent limit keeps the dialog open for multiple selected lines.
 				if (myItem.GesamtPositionsrabattInProzent > 100)
 				{
-					MessageBox.Show(Utils.Orders.LangArr[910]);
+					MessageBox.Show(Orders.LangArr[910]);
 					return false;
 				}
 
 				// Wenn Erfassung dann übernehmen
-				if (mFormMode == FormMode.opmNew) myItem.Save(Utils.Orders.AuftragsDataset.Tables["Auftragspositionen"]);
+				if (mFormMode == Orders.FormModes.opmNew) myItem.Save(Orders.AuftragsDataset.Tables["Auftragspositionen"]);
 
 			}
 

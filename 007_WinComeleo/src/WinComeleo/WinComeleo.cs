@@ -20,6 +20,14 @@ namespace WinComeleo
 	public delegate void FormActivateDelegate(object sender, EventArgs e);
 
 	/// <summary>
+	/// The screens that the main menu opens through their ActivateForm handlers.
+	/// </summary>
+	public enum MenuActions
+	{
+		Auftrags
+	}
+
+	/// <summary>
 	/// Zero means no discount logic applies; one and two choose whether the discount is taken from
 	/// the order header or from each position.
 	/// </summary>

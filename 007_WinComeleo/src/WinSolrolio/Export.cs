@@ -1,4 +1,4 @@
-namespace WinSolrolio
+namespace WinComeleo
 {
     using System;
     using System.Data;

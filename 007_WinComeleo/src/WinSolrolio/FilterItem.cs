@@ -1,4 +1,4 @@
-namespace WinSolrolio
+namespace WinComeleo
 {
     /// <summary>
     /// Holds one article together with up to three filter values. All four are plain strings with

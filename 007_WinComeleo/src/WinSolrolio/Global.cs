@@ -9,13 +9,14 @@ using System.Net;
 using System.Reflection;
 using System.Deployment.Application;
 using log4net;
-using WinSolrolio.Serverconnect.WebAPI;
+using WinComeleo.Serverconnect.WebAPI;
 using System.Threading;
 using Ionic.Zip;
 using solrolioWebAPIv2;
 using System.Diagnostics;
+using PridaTix;
 
-namespace WinSolrolio
+namespace WinComeleo
 {
     /// <summary>
     /// Globale Variablen.
@@ -28,6 +29,16 @@ namespace WinSolrolio
         public const int ServiceTimeout = 1800000;
 
         #region imageDataFile
+
+        /// <summary>
+        /// Values of the setting BildFarbenformat: 3 = one image data file with offsets, 4 = one
+        /// file per picture.
+        /// </summary>
+        public enum Imagetyp
+        {
+            THUMB = 3,
+            PURE = 4
+        }
 
         public static bool hasPreviewImage
         {
@@ -246,7 +257,7 @@ namespace WinSolrolio
 
         public static void Init()
         {
-            DataLocation = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO");
+            DataLocation = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO");
             ProgramLocation = Application.StartupPath;
         }
 
@@ -322,7 +333,7 @@ namespace WinSolrolio
             string tempKunde;
             bool tempMultipleClients;
 
-            tempKunde = RegRead("Kunde", "SOLROLIO");
+            tempKunde = RegRead("Kunde", "COMELEO");
             tempMultipleClients = Convert.ToBoolean(RegRead("MultipleClients", "false"));
             if (!tempMultipleClients)
             {
@@ -923,7 +934,7 @@ namespace WinSolrolio
                     System.Net.HttpWebResponse resp = null;
 
                     if (Convert.ToBoolean(Orders.GetSettingString("UseLanguageReportfile",
-                            WinSolrolio.Properties.Settings.Default.UseLanguageReportfile)))
+                            WinComeleo.Properties.Settings.Default.UseLanguageReportfile)))
                     {
                         RegistryKey rk = Registry.CurrentUser.OpenSubKey(Orders.ProgramVersionString, true);
 

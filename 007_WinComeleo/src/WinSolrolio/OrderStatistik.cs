@@ -8,7 +8,7 @@ using System.Data;
 using System.Windows.Forms;
 using Ionic.Zip;
 
-namespace WinSolrolio
+namespace WinComeleo
 {
 	class OrderStatistik
 	{
@@ -72,7 +72,7 @@ namespace WinSolrolio
                 }
 
                 // PDF speichern
-                string pdfFile = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), "solrolioStatistik.pdf");
+                string pdfFile = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), "solrolioStatistik.pdf");
                 try
                 {
                     // If the old statistic file cannot be deleted, for example while it is open, a
@@ -84,7 +84,7 @@ namespace WinSolrolio
                     Log.Debug("Fehler beim File.Delete: " + pdfFile);
                     try
                     {
-                        pdfFile = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), "solrolioStatistik" + DateTime.Now.Ticks.ToString() + ".pdf");
+                        pdfFile = Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), "solrolioStatistik" + DateTime.Now.Ticks.ToString() + ".pdf");
                     }
                     catch (Exception ex)
                     {

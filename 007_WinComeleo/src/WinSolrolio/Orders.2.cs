@@ -12,9 +12,9 @@ using System.Net;
 using System.Net.Mail;
 using CustomUIControls;
 using log4net;
-using WinSolrolio.Utils;
+using WinComeleo.Utils;
 
-namespace WinSolrolio
+namespace WinComeleo
 {
     public static partial class Orders
     {

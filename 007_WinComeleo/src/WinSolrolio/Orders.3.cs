@@ -1,15 +1,15 @@
 using System;
 using System.Data;
 using System.Security.Principal;
-using WinSolrolio.Components;
-using WinSolrolio.Utils;
+using WinComeleo.Components;
+using WinComeleo.Utils;
 using System.Windows.Forms;
 using System.Globalization;
 using System.IO;
 using System.Xml;
 using log4net;
 
-namespace WinSolrolio
+namespace WinComeleo
 {
     public static partial class Orders
     {

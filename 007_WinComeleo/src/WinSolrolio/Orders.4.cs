@@ -7,16 +7,16 @@ using System.Data.OleDb;
 using Ionic.Zip;
 using log4net;
 using Microsoft.Win32;
-using WinSolrolio.winSolrolioVersions;
+using WinComeleo.winComeleoVersions;
 
 using System.Collections.Concurrent;
 using System.Collections;
 
 using System.Data.SqlClient;
-using WinSolrolio.Components;
+using WinComeleo.Components;
 using System.IO;
 
-namespace WinSolrolio
+namespace WinComeleo
 {
     public static partial class Orders
     {
@@ -56,9 +56,9 @@ namespace WinSolrolio
                                           ref CheckBox chkFilter2,
                                           ref CheckBox chkFilter3)
         {
-            chkFilter1.Checked = Orders.Global.RegRead("ShowAuftragGroup1").Equals("1") ? true : false;
-            chkFilter2.Checked = Orders.Global.RegRead("ShowAuftragGroup2").Equals("1") ? true : false;
-            chkFilter3.Checked = Orders.Global.RegRead("ShowAuftragGroup3").Equals("1") ? true : false;
+            chkFilter1.Checked = Global.RegRead("ShowAuftragGroup1").Equals("1") ? true : false;
+            chkFilter2.Checked = Global.RegRead("ShowAuftragGroup2").Equals("1") ? true : false;
+            chkFilter3.Checked = Global.RegRead("ShowAuftragGroup3").Equals("1") ? true : false;
         }
 
         /// <summary>
@@ -68,9 +68,9 @@ namespace WinSolrolio
                                           CheckBox chkFilter2,
                                           CheckBox chkFilter3)
         {
-            Orders.Global.RegWrite("ShowAuftragGroup1", chkFilter1.Checked ? "1" : "0");
-            Orders.Global.RegWrite("ShowAuftragGroup2", chkFilter2.Checked ? "1" : "0");
-            Orders.Global.RegWrite("ShowAuftragGroup3", chkFilter3.Checked ? "1" : "0");
+            Global.RegWrite("ShowAuftragGroup1", chkFilter1.Checked ? "1" : "0");
+            Global.RegWrite("ShowAuftragGroup2", chkFilter2.Checked ? "1" : "0");
+            Global.RegWrite("ShowAuftragGroup3", chkFilter3.Checked ? "1" : "0");
         }
 
         /// <summary>
@@ -405,7 +405,7 @@ namespace WinSolrolio
             // names from the settings must be property names of that type, or GetProperty returns
             // null and the call throws.
             System.Reflection.Assembly o = System.Reflection.Assembly.GetCallingAssembly();
-            Type t = o.GetLoadedModules()[0].GetType(String.Format("{0}.{1}", "WinSolrolio.Components", "ArtikelsListItem"));
+            Type t = o.GetLoadedModules()[0].GetType(String.Format("{0}.{1}", "WinComeleo.Components", "ArtikelsListItem"));
 
             for (iLabel = 0; iLabel < artikelsList.Count(); iLabel++)
             {
@@ -654,11 +654,11 @@ namespace WinSolrolio
                 }
 
                 string baseAddress = "http://versions.example:8081/CSWINCOMVERSIONS/winSolrolioVersions.svc";
-                IwinSolrolioVersionsClient proxy = new IwinSolrolioVersionsClient();
+                IwinComeleoVersionsClient proxy = new IwinComeleoVersionsClient();
                 // The endpoint address set here replaces the one from the client configuration.
                 // Binding and contract still come from that configuration.
                 proxy.Endpoint.Address = new System.ServiceModel.EndpointAddress(baseAddress);
-                sendOk = proxy.sendWinSolrolioLog(_emailAddress, _kunde, _benutzer, _winComVersion, _attachement);
+                sendOk = proxy.sendWinComeleoLog(_emailAddress, _kunde, _benutzer, _winComVersion, _attachement);
             }
             catch (Exception ex)
             {
@@ -1026,7 +1026,9 @@ namespace WinSolrolio
         public enum FormModes
         {
             ExistingOrders,
-            NewOrders
+            NewOrders,
+            Undefined,
+            opmNew
         }
 
 

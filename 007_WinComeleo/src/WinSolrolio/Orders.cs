@@ -9,11 +9,11 @@ using System.Globalization;
 using Microsoft.Win32;
 using System.Collections.Generic;
 using log4net;
-using WinSolrolio.Utils;
+using WinComeleo.Utils;
 
 #endregion
 
-namespace WinSolrolio
+namespace WinComeleo
 {
     public static partial class Orders
     {
@@ -370,7 +370,7 @@ namespace WinSolrolio
         {
             get
             {
-                return "SOFTWARE\\SOLROLIO systems\\" + "winSOLROLIO" + "\\" + "1.0";
+                return "SOFTWARE\\COMELEO systems\\" + "winCOMELEO" + "\\" + "1.0";
             }
         }
 
@@ -1053,10 +1053,10 @@ namespace WinSolrolio
             // previously loaded data is dropped on every Init.
             VerfuegbarkeitsDataset = new DataSet();
 
-            retVal = GetFilePath(di.FullName, "SolrolioZusatzInfos.xsd");
+            retVal = GetFilePath(di.FullName, "ComeleoZusatzInfos.xsd");
             if (!String.IsNullOrEmpty(retVal))
             {
-                SchemaAuftragserwieterungenFileName = Path.Combine(retVal, "SolrolioZusatzInfos.xsd");
+                SchemaAuftragserwieterungenFileName = Path.Combine(retVal, "ComeleoZusatzInfos.xsd");
             }
             else
             {
@@ -1123,7 +1123,7 @@ namespace WinSolrolio
 
             // The file of extra delivery dates lives under AppData rather than m_Location, so it
             // does not move when Location changes.
-            string zusatzLieferTermineFile = Path.Combine((Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData),@"winSOLROLIO\winSOLROLIO")), Kunde + "zusatzLieferTermine.xml");
+            string zusatzLieferTermineFile = Path.Combine((Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData),@"winCOMELEO\winCOMELEO")), Kunde + "zusatzLieferTermine.xml");
 
             try
             {

@@ -1,4 +1,4 @@
-namespace WinSolrolio
+namespace WinComeleo
 {
     /// <summary>
     /// Plain holder for a representative's name, id and e-mail; the parameterless constructor

@@ -1,7 +1,7 @@
 using System;
 using System.Windows.Forms;
 
-namespace WinSolrolio
+namespace WinComeleo
 {
     /// <summary>
     /// Textbox, welches Validierungen zulässt

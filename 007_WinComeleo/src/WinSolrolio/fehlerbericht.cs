@@ -1,6 +1,6 @@
 using System;
 
-namespace WinSolrolio
+namespace WinComeleo
 {
     /// <summary>
     /// Assembles an error report e-mail but never calls Send, so nothing is transmitted.

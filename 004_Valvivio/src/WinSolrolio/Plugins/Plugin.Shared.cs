@@ -1,4 +1,4 @@
-namespace Valvivio.WinSolrolio.Plugins
+namespace Valvivio.WinComeleo.Plugins
 {
     public abstract class Plugin : IPlugin
     {

@@ -1,4 +1,4 @@
-namespace WinSolrolio.Components
+namespace WinComeleo.Components
 {
     using System;
     using System.Collections;

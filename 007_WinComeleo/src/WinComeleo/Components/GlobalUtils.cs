@@ -74,6 +74,19 @@ namespace WinComeleo.Components
         public const int WM_SELECTALL = WM_USER + 13;
         public const int WM_SETFILEMENUSTATE = WM_USER + 14;
 
+        // Row and edit commands that the main window sends to its active child.
+        public const int WM_USER_ROW_INSERT = WM_ADDNEW;
+        public const int WM_USER_ROW_INSERT_POS = WM_ADDNEWPOS;
+        public const int WM_USER_ROW_DELETE = WM_DELETE;
+        public const int WM_USER_ROW_MODIFY = WM_MODIFY;
+        public const int WM_USER_ROW_UPLOAD = WM_UPLOAD;
+        public const int WM_USER_ROW_SELECTALL = WM_SELECTALL;
+        public const int WM_USER_EDIT_CUT = WM_CUT;
+        public const int WM_USER_EDIT_COPY = WM_COPY;
+        public const int WM_USER_EDIT_PASTE = WM_PASTE;
+        public const int WM_USER_EDIT_DELETE = WM_DEL;
+        public const int WM_USER_EDIT_SELECT_ALL = WM_SELECTALL;
+
         public const int WM_NCLBUTTONDOWN = 161;
         public const int HT_CAPTION = 2;
 
@@ -88,11 +101,41 @@ namespace WinComeleo.Components
 
         #region API-Deklarationen
 
-        [DllImport("User32.DLL", SetLastError = true)]
-        public static extern bool PostMessage(IntPtr hWnd, uint Msg, int wParam, int lParam);
+        [DllImport("User32.DLL", SetLastError = true, EntryPoint = "PostMessage")]
+        private static extern bool NativePostMessage(IntPtr hWnd, uint Msg, int wParam, int lParam);
 
-        [DllImport("user32.dll")]
-        public static extern int SendMessage(IntPtr hWnd, int Msg, int wParam, int lParam);
+        [DllImport("user32.dll", EntryPoint = "SendMessage")]
+        private static extern int NativeSendMessage(IntPtr hWnd, int Msg, int wParam, int lParam);
+
+        /// <summary>
+        /// Outside Windows there is no user32: the message goes to the window's WndProc on the
+        /// window's own thread, later for PostMessage and at once for SendMessage.
+        /// </summary>
+        public static bool PostMessage(IntPtr hWnd, uint Msg, int wParam, int lParam)
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Win32NT)
+                return NativePostMessage(hWnd, Msg, wParam, lParam);
+            Control target = Control.FromHandle(hWnd);
+            if (target == null)
+                return false;
+            target.BeginInvoke((MethodInvoker)(() => DeliverMessage(target, (int)Msg, wParam, lParam)));
+            return true;
+        }
+
+        public static int SendMessage(IntPtr hWnd, int Msg, int wParam, int lParam)
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Win32NT)
+                return NativeSendMessage(hWnd, Msg, wParam, lParam);
+            Control target = Control.FromHandle(hWnd);
+            return target == null ? 0 : DeliverMessage(target, Msg, wParam, lParam);
+        }
+
+        private static int DeliverMessage(Control target, int msg, int wParam, int lParam)
+        {
+            object[] args = { Message.Create(target.Handle, msg, (IntPtr)wParam, (IntPtr)lParam) };
+            typeof(Control).GetMethod("WndProc", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(target, args);
+            return ((Message)args[0]).Result.ToInt32();
+        }
 
         [DllImport("user32.dll")]
         public static extern bool ReleaseCapture();

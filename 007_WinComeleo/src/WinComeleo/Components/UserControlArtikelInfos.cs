@@ -168,6 +168,16 @@ namespace WinComeleo.Components {
    }
 
    /// <summary>
+   /// Orders layout positions by line, then by position within the line.
+   /// </summary>
+   internal class LayoutComparer : IComparer<LayoutPosition> {
+      public int Compare(LayoutPosition x, LayoutPosition y) {
+         int result = x.LineNo.CompareTo(y.LineNo);
+         return result != 0 ? result : x.Position.CompareTo(y.Position);
+      }
+   }
+
+   /// <summary>
    /// Screen rectangle of one size box, used to match a mouse position to the item index it belongs
    /// to.
    /// </summary>

@@ -3,10 +3,10 @@ using System.Collections;
 using System.Drawing;
 using System.Windows.Forms;
 using log4net;
-using WinSolrolio;
-using WinSolrolio.Utils;
-using WinSolrolio.Properties;
-namespace WinSolrolio.Components
+using WinComeleo;
+using WinComeleo.Utils;
+using WinComeleo.Properties;
+namespace WinComeleo.Components
 {
     /// <summary>
     /// Draws strokes into a memory bitmap and keeps each finished stroke as a Point array in Lines.
