@@ -4,9 +4,10 @@
 set -e
 cd "$(dirname "$0")/.."
 need=""
-for p in mono:mono-complete xvfb-run:xvfb xauth:xauth pdftotext:poppler-utils; do
+for p in mono:mono-complete xvfb-run:xvfb xauth:xauth pdftotext:poppler-utils fc-list:fontconfig; do
   command -v "${p%%:*}" >/dev/null || need="$need ${p#*:}"
 done
+[ -e /usr/share/fonts/truetype/dejavu/DejaVuSans.ttf ] || need="$need fonts-dejavu-core"
 [ -e /usr/lib/x86_64-linux-gnu/libsqlite3.so.0 ] || [ -e /usr/lib/aarch64-linux-gnu/libsqlite3.so.0 ] || need="$need libsqlite3-0"
 if [ -n "$need" ]; then
   apt-get update -qq && apt-get install -y -qq $need >/dev/null

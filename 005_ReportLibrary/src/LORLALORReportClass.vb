@@ -2,7 +2,6 @@ Imports UniReport
 Imports UniReport.PDF
 Imports UniReport.PDF.Enumerators
 Imports System.Math
-Imports System.String
 Imports Microsoft.VisualBasic.Collection
 
 Public Class LORLALORReportClass

@@ -17,59 +17,60 @@ Public Class Utils
         result.Columns.Add("TotalPieces", GetType(Integer))
         result.Columns.Add("TotalValue", GetType(Double))
         result.Columns.Add("LevelID", GetType(Integer))
+        result.Columns.Add("NodeKey", GetType(String))
         pieces = 0
         value = 0
         Dim filters() As String = {filter1, filter2, filter3}
-        Dim rows() As DataRow = ds.Tables("Auftragspositionen").Select("AuftragsID = '" & orderId & "'")
-        For Each pos As DataRow In rows
-            pieces += CInt(Val(pos("TotalCount")))
-            value += CDbl(Val(pos("TotalEKWert")))
+        For Each pos As DataRow In ds.Tables("Auftragspositionen").Select("AuftragsID = '" & orderId & "'")
+            Dim posPieces As Integer = CInt(Number(pos("TotalCount")))
+            Dim posValue As Double = Number(pos("TotalEKWert"))
+            pieces += posPieces
+            value += posValue
             Dim key As String = ""
             For level As Integer = 1 To 3
+                Dim parentKey As String = key
                 key &= vbTab & pos(filters(level - 1)).ToString
-                Dim found() As DataRow = result.Select("LevelID = " & level & " AND Key = '" & key.Replace("'", "''") & "'")
+                Dim found() As DataRow = result.Select("NodeKey = '" & key.Replace("'", "''") & "'")
                 Dim node As DataRow
                 If found.Length > 0 Then
                     node = found(0)
                 Else
                     ' A new node goes after the last row of its parent's branch.
-                    If Not result.Columns.Contains("Key") Then result.Columns.Add("Key", GetType(String))
                     node = result.NewRow()
-                    node("NodeText") = pos(filters(level - 1)).ToString
-                    node("TotalPieces") = 0
-                    node("TotalValue") = 0.0
-                    node("LevelID") = level
-                    node("Key") = key
+                    node.ItemArray = New Object() {pos(filters(level - 1)).ToString, 0, 0.0, level, key}
                     Dim at As Integer = result.Rows.Count
-                    Dim parentKey As String = key.Substring(0, key.LastIndexOf(vbTab))
-                    For i As Integer = result.Rows.Count - 1 To 0 Step -1
-                        If parentKey.Length > 0 AndAlso result.Rows(i)("Key").ToString.StartsWith(parentKey & vbTab) OrElse result.Rows(i)("Key").ToString = parentKey Then
-                            at = i + 1
-                            Exit For
-                        End If
-                    Next
+                    If level > 1 Then
+                        Do While at > 0 AndAlso Not (result.Rows(at - 1)("NodeKey").ToString & vbTab).StartsWith(parentKey & vbTab)
+                            at -= 1
+                        Loop
+                    End If
                     result.Rows.InsertAt(node, at)
                 End If
-                node("TotalPieces") = CInt(node("TotalPieces")) + CInt(Val(pos("TotalCount")))
-                node("TotalValue") = CDbl(node("TotalValue")) + CDbl(Val(pos("TotalEKWert")))
+                node("TotalPieces") = CInt(node("TotalPieces")) + posPieces
+                node("TotalValue") = CDbl(node("TotalValue")) + posValue
             Next
         Next
-        If result.Columns.Contains("Key") Then result.Columns.Remove("Key")
+        result.Columns.Remove("NodeKey")
         Return result
     End Function
 
+    Private Shared Function Number(ByVal v As Object) As Double
+        If v Is Nothing OrElse IsDBNull(v) OrElse v.ToString.Trim.Length = 0 Then Return 0
+        Return Convert.ToDouble(v)
+    End Function
+
     ''' <summary>Sizes and quantities of the positions under a level-3 node.</summary>
-    Public Shared Function CalculateTotalPerSize(ByVal node As TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String, ByVal filter2 As String, ByVal filter3 As String) As DataTable
+    Public Shared Function CalculateTotalPerSize(ByVal node As System.Windows.Forms.TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String, ByVal filter2 As String, ByVal filter3 As String) As DataTable
         Return SizeTable(Lines(positions, orderId, {filter1, filter2, filter3}, {node.Parent.Parent.Tag, node.Parent.Tag, node.Tag}), Nothing)
     End Function
 
     ''' <summary>Sizes and quantities of the positions under a level-2 node.</summary>
-    Public Shared Function CalculateTotalPerArticleGroup(ByVal node As TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String, ByVal filter2 As String) As DataTable
+    Public Shared Function CalculateTotalPerArticleGroup(ByVal node As System.Windows.Forms.TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String, ByVal filter2 As String) As DataTable
         Return SizeTable(Lines(positions, orderId, {filter1, filter2}, {node.Parent.Tag, node.Tag}), Nothing)
     End Function
 
     ''' <summary>Sizes and quantities of the positions under a level-1 node, in the columns of GetProductGroupSizeRange.</summary>
-    Public Shared Function CalculateTotalPerProductGroup(ByVal node As TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String) As DataTable
+    Public Shared Function CalculateTotalPerProductGroup(ByVal node As System.Windows.Forms.TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String) As DataTable
         Return SizeTable(Lines(positions, orderId, {filter1}, {node.Tag}), Nothing)
     End Function
 
@@ -82,12 +83,12 @@ Public Class Utils
     End Function
 
     ''' <summary>The colours (level-3 tags) under the level-1 node of the group, as keys.</summary>
-    Public Shared Function GetProductGroupColors(ByVal tree As TreeView, ByVal group As String) As Hashtable
+    Public Shared Function GetProductGroupColors(ByVal tree As System.Windows.Forms.TreeView, ByVal group As String) As Hashtable
         Dim colors As New Hashtable
-        For Each top As TreeNode In tree.Nodes
+        For Each top As System.Windows.Forms.TreeNode In tree.Nodes
             If top.Tag.ToString = group Then
-                For Each child As TreeNode In top.Nodes
-                    For Each grandChild As TreeNode In child.Nodes
+                For Each child As System.Windows.Forms.TreeNode In top.Nodes
+                    For Each grandChild As System.Windows.Forms.TreeNode In child.Nodes
                         colors(grandChild.Tag.ToString) = grandChild.Tag.ToString
                     Next
                 Next
@@ -97,7 +98,7 @@ Public Class Utils
     End Function
 
     ''' <summary>The sizes of the positions under a level-1 node, in the order they first appear.</summary>
-    Public Shared Function GetProductGroupSizeRange(ByVal node As TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String) As ArrayList
+    Public Shared Function GetProductGroupSizeRange(ByVal node As System.Windows.Forms.TreeNode, ByVal positions As Object, ByVal orderId As Integer, ByVal filter1 As String) As ArrayList
         Return Sizes(Lines(positions, orderId, {filter1}, {node.Tag}))
     End Function
 
@@ -148,7 +149,7 @@ Public Class Utils
         For Each pos As Object In lines
             For n As Integer = 1 To 19
                 Dim col As Integer = sizeRange.IndexOf(Field(pos, "GR" & n.ToString("00")).ToString.Trim)
-                If col >= 0 Then totals(col) = CInt(totals(col)) + CInt(Val(Field(pos, "ME" & n.ToString("00"))))
+                If col >= 0 Then totals(col) = CInt(totals(col)) + CInt(Number(Field(pos, "ME" & n.ToString("00"))))
             Next
         Next
         result.Rows.Add(labels)

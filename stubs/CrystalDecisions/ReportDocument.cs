@@ -97,29 +97,22 @@ namespace CrystalDecisions.CrystalReports.Engine
             var font = new XFont("DejaVu Sans", 8);
             var bold = new XFont("DejaVu Sans", 10, XFontStyle.Bold);
             XGraphics g = null;
-            double y = 0, width = 0;
+            double y = 0;
+            void NewPage() { g?.Dispose(); g = XGraphics.FromPdfPage(doc.AddPage()); y = 50; }
+            NewPage();
+            double width = g.PageSize.Width - 80;
             foreach (var (text, heading) in lines)
             {
                 var f = heading ? bold : font;
-                foreach (var part in Wrap(text, f, g ?? NewPage(doc, ref g, ref y, ref width), width))
+                foreach (var part in Wrap(text, f, g, width).ToList())
                 {
-                    if (y > g.PageSize.Height - 40) NewPage(doc, ref g, ref y, ref width);
+                    if (y > g.PageSize.Height - 40) NewPage();
                     g.DrawString(part, f, XBrushes.Black, 40, y);
                     y += f.Height + 2;
                 }
             }
-            if (g == null) NewPage(doc, ref g, ref y, ref width);
+            g.Dispose();
             doc.Save(fileName);
-        }
-
-        private static XGraphics NewPage(PdfDocument doc, ref XGraphics g, ref double y, ref double width)
-        {
-            g?.Dispose();
-            var page = doc.AddPage();
-            g = XGraphics.FromPdfPage(page);
-            y = 50;
-            width = page.Width.Point - 80;
-            return g;
         }
 
         private static IEnumerable<string> Wrap(string text, XFont font, XGraphics g, double width)
@@ -134,4 +127,10 @@ namespace CrystalDecisions.CrystalReports.Engine
             yield return line;
         }
     }
+}
+
+namespace CrystalDecisions.ReportSource
+{
+    // WinComeleo.cs names this namespace in a using line but uses none of its types; this keeps the line valid.
+    internal static class NamespaceMarker { }
 }

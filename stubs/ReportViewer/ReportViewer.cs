@@ -70,9 +70,8 @@ namespace Microsoft.Reporting.WinForms
         public LocalReport LocalReport { get; } = new LocalReport();
         public ZoomMode ZoomMode { get; set; }
         public int ZoomPercent { get; set; } = 100;
-        public DisplayMode DisplayMode { get; private set; }
-
-        public void SetDisplayMode(DisplayMode mode) { DisplayMode = mode; }
+        // The grids have one layout, so every display mode shows the same.
+        public void SetDisplayMode(DisplayMode mode) { }
 
         // One tab per data set of the report, with its data source in a grid. Subreports are not rendered.
         public void RefreshReport()

@@ -103,7 +103,7 @@ namespace UniReport.PDF
 
     public class pdfPage
     {
-        public enum A4Fontface { normal, bold, italic }
+        public enum A4Fontface { normal, italic, bold } // bold is 2: OBDATIA and QUAVIVIO pass 2 for their bold title
 
         private readonly XGraphics g;
         private readonly double height;

@@ -3,3 +3,4 @@ namespace WinComeleo.Interface { }
 namespace WinComeleo.Common { }
 namespace WinComeleo.Plugins.Shared { }
 namespace WinComeleo.Serverconnect.WebAPI { }
+namespace wincomeleoDataSetTableAdapters { }

@@ -182,6 +182,3 @@ namespace WinComeleo.wincomeleoDataSetTableAdapters {
         }
     }
 }
-
-// Orders.5.cs imports the adapters' namespace without its WinComeleo prefix and uses none of them.
-namespace wincomeleoDataSetTableAdapters { }
