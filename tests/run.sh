@@ -18,11 +18,14 @@ packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 runner="$packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
 passed=0; failed=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
+  # Each test assembly gets a fresh home (Mono's registry, %APPDATA%) and at most 15 minutes.
+  home=$(mktemp -d)
   if [ -n "$DISPLAY" ]; then
-    out=$(mono "$runner" "$dll" --noresult --work=/tmp 2>&1) || true
+    out=$(HOME=$home timeout 900 mono "$runner" "$dll" --noresult --inprocess --work=/tmp 2>&1) || true
   else
-    out=$(xvfb-run -a mono "$runner" "$dll" --noresult --work=/tmp 2>&1) || true
+    out=$(HOME=$home timeout 900 xvfb-run -a mono "$runner" "$dll" --noresult --inprocess --work=/tmp 2>&1) || true
   fi
+  rm -rf "$home"
   line=$(echo "$out" | grep -E "^\s*Test Count: " | tail -1)
   if [ -z "$line" ]; then
     echo "$out"; echo "$dll: no test summary"; failed=$((failed + 1)); continue

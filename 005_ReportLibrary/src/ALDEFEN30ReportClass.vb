@@ -893,7 +893,7 @@ Public Class ALDEFEN30ReportClass
                 Loop
                 Dim bm As Bitmap = MyImage
                 ' Lowers the resolution by the same factor of 4 used to draw the strokes.
-                bm.SetResolution(MyImage.HorizontalResolution / 4, MyImage.VerticalResolution / 4)
+                If bm.HorizontalResolution > 0 Then bm.SetResolution(MyImage.HorizontalResolution / 4, MyImage.VerticalResolution / 4)
 
                 uniRepDOCPage.addImage(bm, 400, footerY, 46, 100)
 

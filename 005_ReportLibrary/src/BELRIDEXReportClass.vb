@@ -426,7 +426,7 @@ Public Class BELRIDEXReportClass
                         End If
                         iSigCount = iSigCount + 4
                     End While
-                    img.SetResolution(img.HorizontalResolution / 4.0F, img.VerticalResolution / 4.0F)
+                    If img.HorizontalResolution > 0 Then img.SetResolution(img.HorizontalResolution / 4.0F, img.VerticalResolution / 4.0F)
 
                     myPage.addImage(img, 400, iLastPos - 70, 46, 100)
                 End If

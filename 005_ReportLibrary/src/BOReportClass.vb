@@ -448,7 +448,7 @@ Public Class BOReportClass
 
                 ' The resolution is divided by the same factor of 4 used when drawing the
                 ' points.
-                bmp.SetResolution(bmp.HorizontalResolution / 4, bmp.VerticalResolution / 4)
+                If bmp.HorizontalResolution > 0 Then bmp.SetResolution(bmp.HorizontalResolution / 4, bmp.VerticalResolution / 4)
                 uniRepDOCPage.addImage(bmp, 400, y - 70, 46, 100)
             End If
         End If

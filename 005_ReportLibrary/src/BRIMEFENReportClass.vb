@@ -364,7 +364,7 @@ Public Class BRIMEFENReportClass
                 End While
 
                 ' So kleiner
-                bmpWork.SetResolution(bmpWork.HorizontalResolution / 4, bmpWork.VerticalResolution / 4)
+                If bmpWork.HorizontalResolution > 0 Then bmpWork.SetResolution(bmpWork.HorizontalResolution / 4, bmpWork.VerticalResolution / 4)
                 ' Jetzt in den Report rein
                 MyPage.addImage(bmpWork, 400, vPos - 70, 46, 100)
             End If

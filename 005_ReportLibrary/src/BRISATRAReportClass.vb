@@ -609,7 +609,7 @@ Public Class BRISATRAReportClass
 
                     ' :))) gphDraw.Dispose() parancs jo, mert a bitmapon látszik a rajz
 
-                    imaSign.SetResolution(imaSign.HorizontalResolution / 4, imaSign.VerticalResolution / 4)
+                    If imaSign.HorizontalResolution > 0 Then imaSign.SetResolution(imaSign.HorizontalResolution / 4, imaSign.VerticalResolution / 4)
 
                     ' The bitmap resolution was lowered by the same factor of 4 that the
                     ' coordinates were scaled by.

@@ -533,7 +533,7 @@ Public Class CALVANIXReportClass
                     SigCount = CType(SigCount + 4, Short)
                 End While
                 ' Divides the DPI by the same factor of 4 used to scale the strokes.
-                bitmap.SetResolution(bitmap.HorizontalResolution / 4, bitmap.VerticalResolution / 4)
+                If bitmap.HorizontalResolution > 0 Then bitmap.SetResolution(bitmap.HorizontalResolution / 4, bitmap.VerticalResolution / 4)
                 uniRepDOCPage.addImage(bitmap, 400, yPos - 80, 46, 100)
                 uniRepPDFPage.addImage(bitmap, 400, yPos - 80, 46, 100)
             End If

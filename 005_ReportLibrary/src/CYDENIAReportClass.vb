@@ -953,7 +953,7 @@ Public Class CYDENIAReportClass
                 End While
                 ' The pixel data stays 800x368. Only the DPI metadata is divided by 4, to match
                 ' the ×4 scaling applied to the stroke coordinates above.
-                bmpSig.SetResolution(bmpSig.HorizontalResolution / 4, bmpSig.VerticalResolution / 4)
+                If bmpSig.HorizontalResolution > 0 Then bmpSig.SetResolution(bmpSig.HorizontalResolution / 4, bmpSig.VerticalResolution / 4)
 
                 ' The signature image sits at x 400 with its bottom edge on the same y as the
                 ' signature line drawn below.

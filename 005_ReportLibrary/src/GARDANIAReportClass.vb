@@ -546,7 +546,7 @@ Public Class GARDANIAReportClass
                     mypointer += 4
                 Loop
                 ' This lowers the bitmap's stored DPI to a quarter before it is placed in the PDF.
-                bitpan.SetResolution(bitpan.HorizontalResolution / 4, bitpan.VerticalResolution / 4)
+                If bitpan.HorizontalResolution > 0 Then bitpan.SetResolution(bitpan.HorizontalResolution / 4, bitpan.VerticalResolution / 4)
                 MyPDFPage.addImage(bitpan, 400, z - 135, 46, 100)
             End If
         End If

@@ -1492,7 +1492,7 @@ Public Class HUBERHOLDING40MetroReportClass
                 End While
 
                 ' The resolution is reduced by the same factor 4 used to scale the coordinates.
-                myImage.SetResolution(myImage.HorizontalResolution / 4, myImage.VerticalResolution / 4)
+                If myImage.HorizontalResolution > 0 Then myImage.SetResolution(myImage.HorizontalResolution / 4, myImage.VerticalResolution / 4)
 
                 uniRepDOCPage.addImage(myImage, 400, FussColHoehe, 46, 100)
 

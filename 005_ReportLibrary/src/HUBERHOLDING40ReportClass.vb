@@ -1680,7 +1680,7 @@ Public Class HUBERHOLDING40ReportClass
 
                 ' Each coordinate was drawn at four times its size, so the bitmap resolution is
                 ' divided by four to match that scale.
-                footerBitmap.SetResolution(CSng(footerBitmap.HorizontalResolution / 4), CSng(footerBitmap.VerticalResolution / 4))
+                If footerBitmap.HorizontalResolution > 0 Then footerBitmap.SetResolution(CSng(footerBitmap.HorizontalResolution / 4), CSng(footerBitmap.VerticalResolution / 4))
 
                 uniRepDOCPage.addImage(footerBitmap, 400, Zeilenabstand, 46, 100)
 

@@ -2312,7 +2312,7 @@ YP2,
                 End While
 
                 ' The resolution is divided by the same factor 4 that the strokes were scaled by.
-                img.SetResolution(img.HorizontalResolution / 4, img.VerticalResolution / 4)
+                If img.HorizontalResolution > 0 Then img.SetResolution(img.HorizontalResolution / 4, img.VerticalResolution / 4)
 
                 ' The image is added only when Signatur has content. img and gphDraw are disposed
                 ' below in both cases.

@@ -506,7 +506,7 @@ Public Class JALROZOReportClass
                     Loop
 
                     ' Dividing the DPI by 4 matches the 4x coordinate scaling used for drawing.
-                    gphBitmap.SetResolution(gphBitmap.HorizontalResolution / 4, gphBitmap.VerticalResolution / 4)
+                    If gphBitmap.HorizontalResolution > 0 Then gphBitmap.SetResolution(gphBitmap.HorizontalResolution / 4, gphBitmap.VerticalResolution / 4)
                     pdfPage.addImage(gphBitmap, 400, LinesOnPage - 70, 46, 100)
 
                 End If

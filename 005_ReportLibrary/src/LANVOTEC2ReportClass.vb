@@ -230,7 +230,7 @@ Public Class LANVOTEC2ReportClass
         TheUPosY -= 12
         Dim BenutzerMobil As String = ""
         myPage.addText("Mobil:", 380, TheUPosY, predefinedFont.neueHelvetica, 10)
-        BenutzerMobil = MyDS.Tables("Auftraege").Rows(0).Item("Mobil").ToString.Trim()
+        If MyDS.Tables("Auftraege").Columns.Contains("Mobil") Then BenutzerMobil = MyDS.Tables("Auftraege").Rows(0).Item("Mobil").ToString.Trim()
         ' The printed mobile number comes from the representative row fetched earlier, not
         ' from the order's Mobil column.
         myPage.addParagraph(CStr(currentVertreter("Mobil")), 370, TheUPosY, predefinedFont.neueHelvetica, 10, 200, 1, predefinedAlignment.Right)
@@ -871,7 +871,7 @@ Public Class LANVOTEC2ReportClass
                     I = I + 4
                 Loop
 
-                SigBitmap.SetResolution(SigBitmap.HorizontalResolution / 4, SigBitmap.VerticalResolution / 4)
+                If SigBitmap.HorizontalResolution > 0 Then SigBitmap.SetResolution(SigBitmap.HorizontalResolution / 4, SigBitmap.VerticalResolution / 4)
                 myPage.addImage(SigBitmap, 400, iY - 64, 46, 100)
             End If
         End If

@@ -754,7 +754,7 @@ Public Class LANVOTECReportClass
                         End If
                         ElsoSzam += 4
                     End While
-                    SigBitmap.SetResolution((SigBitmap.HorizontalResolution / 4), (SigBitmap.VerticalResolution / 4))
+                    If SigBitmap.HorizontalResolution > 0 Then SigBitmap.SetResolution((SigBitmap.HorizontalResolution / 4), (SigBitmap.VerticalResolution / 4))
                     ' 800x368 is about 100x46, so the signature keeps its aspect ratio. The stamp
                     ' and signature are placed only when Signatur is not empty.
                     myPage.addImage(SigBitmap, 400, LineHeight - 64, 46, 100)

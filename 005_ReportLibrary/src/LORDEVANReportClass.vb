@@ -1194,7 +1194,7 @@ Public Class LORDEVANReportClass
                     SigCurPos = SigCurPos + 4
                 End While
 
-                myImage.SetResolution(myImage.HorizontalResolution / 4, myImage.VerticalResolution / 4)
+                If myImage.HorizontalResolution > 0 Then myImage.SetResolution(myImage.HorizontalResolution / 4, myImage.VerticalResolution / 4)
                 ' A box of 100 x 46 is one eighth of the 800 x 368 bitmap and keeps its aspect
                 ' ratio. At that scale the 4-pixel pen strokes end up about half a point wide.
                 sgLordevan.Rect.Width = 100

@@ -557,7 +557,7 @@ Public Class LORLALORReportClass
                     End If
                     xWeg += 4
                 End While
-                MyBitmap.SetResolution(MyBitmap.HorizontalResolution / 4, MyBitmap.VerticalResolution / 4)
+                If MyBitmap.HorizontalResolution > 0 Then MyBitmap.SetResolution(MyBitmap.HorizontalResolution / 4, MyBitmap.VerticalResolution / 4)
             End If
         End If
         MyBitmap.Dispose()

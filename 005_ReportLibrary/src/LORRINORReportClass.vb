@@ -1057,7 +1057,7 @@ Public Class LORRINORReportClass
 
                     ' The resolution drops by the same factor of four used for the coordinates
                     ' before the bitmap goes into the page at 46 x 100.
-                    bmpPR2.SetResolution(bmpPR2.HorizontalResolution / 4, bmpPR2.VerticalResolution / 4)
+                    If bmpPR2.HorizontalResolution > 0 Then bmpPR2.SetResolution(bmpPR2.HorizontalResolution / 4, bmpPR2.VerticalResolution / 4)
                     uniRepDOCPage.addImage(bmpPR2, 400, idxD - 64, 46, 100)
 
                 End If

@@ -483,7 +483,7 @@ Public Class OBDATIAReportClass
                     SigPos = SigPos + 4
                 End While
                 ' Lowers the bitmap DPI to a quarter, matching the 4x scaling of the points.
-                br.SetResolution(br.HorizontalResolution / 4, br.VerticalResolution / 4)
+                If br.HorizontalResolution > 0 Then br.SetResolution(br.HorizontalResolution / 4, br.VerticalResolution / 4)
                 PdfPage.addImage(br, 400, Y - 70, 46, 100)
             End If
         End If

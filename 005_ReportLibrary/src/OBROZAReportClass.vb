@@ -922,7 +922,7 @@ Public Class OBROZAReportClass
 
                 ' Both resolutions are divided by four, the same factor the stroke coordinates
                 ' were multiplied by.
-                myImage.SetResolution(myImage.HorizontalResolution / 4, myImage.VerticalResolution / 4)
+                If myImage.HorizontalResolution > 0 Then myImage.SetResolution(myImage.HorizontalResolution / 4, myImage.VerticalResolution / 4)
                 FirstPage.addImage(myImage, 400, RowCounter - 70, 46, 100)
             End If
         End If

@@ -581,7 +581,7 @@ Public Class PELBETIXReportClass
                 End While
 
 
-                bm.SetResolution((bm.HorizontalResolution / 4), (bm.VerticalResolution / 4))
+                If bm.HorizontalResolution > 0 Then bm.SetResolution((bm.HorizontalResolution / 4), (bm.VerticalResolution / 4))
 
                 MyPage.addImage(bm, 400, y - 70, 46, 100)
             End If
@@ -653,7 +653,7 @@ Public Class PELBETIXReportClass
                 End While
 
 
-                bm.SetResolution((bm.HorizontalResolution / 4), (bm.VerticalResolution / 4))
+                If bm.HorizontalResolution > 0 Then bm.SetResolution((bm.HorizontalResolution / 4), (bm.VerticalResolution / 4))
 
                 MyPage.addImage(bm, 400, y - 70, 46, 100)
             End If

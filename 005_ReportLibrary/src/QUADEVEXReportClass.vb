@@ -597,7 +597,7 @@ Public Class QUADEVEXReportClass
                     i += 4
                 End While
 
-                bmDraw.SetResolution(bmDraw.HorizontalResolution / 4, bmDraw.VerticalResolution / 4)
+                If bmDraw.HorizontalResolution > 0 Then bmDraw.SetResolution(bmDraw.HorizontalResolution / 4, bmDraw.VerticalResolution / 4)
                 MyPage.addImage(bmDraw, 400, iY - 70, 46, 100)
             End If
 

@@ -556,7 +556,7 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
                 End While
                 ' The resolution is divided by the same factor of 4 that the coordinates were
                 ' multiplied by.
-                sign.SetResolution((sign.HorizontalResolution / 4), (sign.VerticalResolution / 4))
+                If sign.HorizontalResolution > 0 Then sign.SetResolution((sign.HorizontalResolution / 4), (sign.VerticalResolution / 4))
 
                 pdfPage.addImage(sign, 400, j - 70, 46, 100)
             End If
@@ -621,7 +621,7 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
 
                     pos += 4
                 End While
-                sign.SetResolution((sign.HorizontalResolution / 4), (sign.VerticalResolution / 4))
+                If sign.HorizontalResolution > 0 Then sign.SetResolution((sign.HorizontalResolution / 4), (sign.VerticalResolution / 4))
 
                 pdfPage.addImage(sign, 400, j - 70, 46, 100)
             End If

@@ -817,7 +817,7 @@ Public Class RENVETIAReportClass
 
                 ' Quarters the stored DPI to match the 4x scale of the stroke coordinates, before
                 ' the bitmap goes onto the page.
-                sigBitmap.SetResolution(sigBitmap.HorizontalResolution / 4, sigBitmap.VerticalResolution / 4)
+                If sigBitmap.HorizontalResolution > 0 Then sigBitmap.SetResolution(sigBitmap.HorizontalResolution / 4, sigBitmap.VerticalResolution / 4)
                 newPage.addImage(sigBitmap, 400, actual_row - 70, 36, 80)
 
             End If

@@ -409,7 +409,7 @@ Public Class SOLROLIOReportClass
 
                     ' This is reached only when strokes were drawn. The resolution is divided by
                     ' the same factor of 4 used to scale the coordinates.
-                    newBitMap.SetResolution(newBitMap.HorizontalResolution / 4, newBitMap.VerticalResolution / 4)
+                    If newBitMap.HorizontalResolution > 0 Then newBitMap.SetResolution(newBitMap.HorizontalResolution / 4, newBitMap.VerticalResolution / 4)
 
                     myPage.addImage(newBitMap, 400, y - 80, 46, 100)
                 End If

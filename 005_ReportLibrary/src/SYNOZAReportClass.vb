@@ -786,7 +786,7 @@ Public Class SYNOZAReportClass
 
                 ' The resolution is divided by the same factor of 4 that was used to scale the
                 ' strokes when drawing them.
-                ActBmp.SetResolution(ActBmp.HorizontalResolution / 4, ActBmp.VerticalResolution / 4)
+                If ActBmp.HorizontalResolution > 0 Then ActBmp.SetResolution(ActBmp.HorizontalResolution / 4, ActBmp.VerticalResolution / 4)
                 pdfpage.addImage(ActBmp, 400, vpos - 64, 46, 100)
             End If
         End If

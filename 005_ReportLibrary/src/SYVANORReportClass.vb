@@ -455,7 +455,7 @@ Public Class SYVANORReportClass
                     dataIndex = dataIndex + 4
                 Loop
                 ' Resolution is divided by the same factor 4 used for the coordinates.
-                bm.SetResolution(bm.HorizontalResolution / 4, bm.VerticalResolution / 4)
+                If bm.HorizontalResolution > 0 Then bm.SetResolution(bm.HorizontalResolution / 4, bm.VerticalResolution / 4)
                 uniRepDOCPage.addImage(bm, 400, (AktualPosY - 70), 46, 100)
             End If
         End If

@@ -368,7 +368,7 @@ Public Class SYVEZAReportClass
                 End While
                 ' Dividing the resolution by 4 undoes the x4 stroke scaling when the bitmap is
                 ' placed as an image.
-                TempSigImage.SetResolution(TempSigImage.HorizontalResolution / 4, TempSigImage.VerticalResolution / 4)
+                If TempSigImage.HorizontalResolution > 0 Then TempSigImage.SetResolution(TempSigImage.HorizontalResolution / 4, TempSigImage.VerticalResolution / 4)
                 uniRepDOCPage.addImage(TempSigImage, 400, j - 80, 46, 100)
             End If
             TempSigImage.Dispose()

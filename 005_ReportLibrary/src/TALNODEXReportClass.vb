@@ -533,7 +533,7 @@ Public Class TALNODEXReportClass
                 End While
                 ' Dividing the resolution by 4 undoes the times-4 drawing scale, so the image
                 ' keeps the signature's stored size when placed.
-                bmpSig.SetResolution(bmpSig.HorizontalResolution / 4, bmpSig.VerticalResolution / 4)
+                If bmpSig.HorizontalResolution > 0 Then bmpSig.SetResolution(bmpSig.HorizontalResolution / 4, bmpSig.VerticalResolution / 4)
                 uniRepDOCPage.addImage(bmpSig, 400, CurrentY - 80, 46, 100)
             End If
             bmpSig.Dispose()

@@ -49,7 +49,8 @@ Public Class TELVAZOReportClass
         Dim uniRepALIGHNMENTLEFT As UniReport.PDF.Enumerators.predefinedAlignment = UniReport.PDF.Enumerators.predefinedAlignment.alignLeft
         Dim uniRepALIGHNMENTRIGHT As UniReport.PDF.Enumerators.predefinedAlignment = UniReport.PDF.Enumerators.predefinedAlignment.alignRight
 
-        Dim KopfZeilen() As String
+        ' The five header lines are the customer texts 1 to 5; the footer prints 6 to 10.
+        Dim KopfZeilen() As String = {"", GetCurrentText(1), GetCurrentText(2), GetCurrentText(3), GetCurrentText(4), GetCurrentText(5)}
         Dim AktuelleSeite As Integer
         Dim iYPos As Integer
         Dim iXPosTitel As Integer
@@ -801,7 +802,7 @@ Public Class TELVAZOReportClass
                 End While
                 ' Divides the stored DPI by the same factor of 4 that was used to scale the stroke
                 ' coordinates.
-                bmp.SetResolution(bmp.HorizontalResolution / 4, bmp.VerticalResolution / 4)
+                If bmp.HorizontalResolution > 0 Then bmp.SetResolution(bmp.HorizontalResolution / 4, bmp.VerticalResolution / 4)
                 uniRepDOCPage.addImage(bmp, 400, iYPos - 70, 46, 100)
             End If
         End If

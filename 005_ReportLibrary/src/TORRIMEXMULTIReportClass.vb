@@ -1230,7 +1230,7 @@ Public Class TORRIMEXMULTIReportClass
 						ix += 4
 					End While
 					' Stretch image
-					myBMP.SetResolution(myBMP.HorizontalResolution / 4, myBMP.VerticalResolution / 4)
+					If myBMP.HorizontalResolution > 0 Then myBMP.SetResolution(myBMP.HorizontalResolution / 4, myBMP.VerticalResolution / 4)
 
 					' The signature image sits at x 400, its base 65 points below the remark line,
 					' above the caption rule at Y - 80.

@@ -104,8 +104,8 @@ Public Class Utils
 
     ''' <summary>The positions of the order whose filter columns hold the given values.</summary>
     Private Shared Function Lines(ByVal positions As Object, ByVal orderId As Integer, ByVal filters() As String, ByVal values() As Object) As ArrayList
-        Dim all As IEnumerable = positions
-        If TypeOf positions Is DataSet Then all = CType(positions, DataSet).Tables("Auftragspositionen").Select("AuftragsID = '" & orderId & "'")
+        Dim all As IEnumerable
+        If TypeOf positions Is DataSet Then all = CType(positions, DataSet).Tables("Auftragspositionen").Select("AuftragsID = '" & orderId & "'") Else all = positions
         Dim result As New ArrayList
         For Each pos As Object In all
             Dim match As Boolean = True

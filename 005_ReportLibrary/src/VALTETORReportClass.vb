@@ -336,7 +336,7 @@ Public Class VALTETORReportClass
                     iData4 = iData4 + 4
                 Loop
 
-                bm.SetResolution(bm.HorizontalResolution / 4, bm.VerticalResolution / 4)
+                If bm.HorizontalResolution > 0 Then bm.SetResolution(bm.HorizontalResolution / 4, bm.VerticalResolution / 4)
                 ' The image is placed with the values 92 \ 2 = 46 and 200 \ 2 = 100, and the
                 ' baseline drawn below sits 10 points under this position.
                 newPage.addImage(bm, 400, curPagePosY - 70, 92 \ 2, 200 \ 2)

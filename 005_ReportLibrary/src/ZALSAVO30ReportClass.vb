@@ -529,7 +529,7 @@ Public Class ZALSAVO30ReportClass
                     End If
                     i = i + 4
                 End While
-                imgSignature.SetResolution(imgSignature.HorizontalResolution / 4, imgSignature.VerticalResolution / 4)
+                If imgSignature.HorizontalResolution > 0 Then imgSignature.SetResolution(imgSignature.HorizontalResolution / 4, imgSignature.VerticalResolution / 4)
 
             End If
         End If

@@ -392,7 +392,7 @@ Public Class ZENVORIOReportClass
 
                 ' The drawing was made four times larger, so the resolution is lowered by the same
                 ' factor.
-                bmp.SetResolution(bmp.HorizontalResolution / 4, bmp.VerticalResolution / 4)
+                If bmp.HorizontalResolution > 0 Then bmp.SetResolution(bmp.HorizontalResolution / 4, bmp.VerticalResolution / 4)
 				uniRepDOCPage.addImage(bmp, 400, PageY - 70, 138 / 3, 300 / 3)
             End If
         End If

@@ -26,7 +26,8 @@ namespace DataStandIn
         public static void Build(string file)
         {
             Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(file)));
-            if (File.Exists(file)) File.Delete(file);
+            foreach (string old in new[] { file, file + "-wal", file + "-shm" })
+                if (File.Exists(old)) File.Delete(old);
             string sql;
             using (StreamReader r = new StreamReader(typeof(ServerDatabase).Assembly.GetManifestResourceStream("ServerDatabase.sql")))
                 sql = r.ReadToEnd();

@@ -19,8 +19,8 @@ CREATE VIEW Win_Vertreter AS SELECT bv.BenutzerID, bv.Gewaehlt, v.* FROM Vertret
 CREATE TABLE Settings (SettingName nvarchar(100), SettingValue nvarchar(255), SettingHeader nvarchar(100));
 INSERT INTO Settings VALUES ('ZippedDownload', '0', 'Download'), ('ShowVKPreis', '1', 'Anzeige'), ('ShowEKPreis', '1', 'Anzeige'),
   ('KopfTerminAbFilter', '0', 'Filter'), ('EnableLieferKWUsing', '0', 'Liefertermine'), ('UseArtikel_Groessentexte', '1', 'Positionen'),
-  ('SignatureNeeded', '0', 'Senden'), ('FilterColumn1Name', 'Suchfilter1', 'Filter'), ('FilterColumn2Name', 'Suchfilter2', 'Filter'),
-  ('FilterColumn3Name', 'Suchfilter3', 'Filter');
+  ('SignatureNeeded', '0', 'Senden'), ('FilterColumn1Name', 'ProduktbereichText', 'Filter'), ('FilterColumn2Name', 'Artikelgruppe', 'Filter'),
+  ('FilterColumn3Name', 'Farbe', 'Filter');
 CREATE VIEW Win_Settings AS SELECT bv.BenutzerID, bv.VertreterID, s.* FROM Settings s, Win_BenutzerVertreter bv;
 CREATE TABLE TextTable (ID int, LANG nvarchar(5), TEXT nvarchar(255));
 INSERT INTO TextTable VALUES
@@ -75,7 +75,9 @@ INSERT INTO AuftragsArten VALUES
   (1, 'Sofortauftrag', 329, 'Win_Artikel', 'Win_ArtikelPreislisten', 'Win_ArtikelPreislistenVK', 'Lager', 'Win_ArtikelPreislisten', 'Win_ArtikelPreislistenVK', 0, 0, 0, 1, 1, 0, 'A', 1),
   (2, 'Terminauftrag', 330, 'Win_Artikel', 'Win_ArtikelPreislisten', 'Win_ArtikelPreislistenVK', 'Win_Artikel', 'Win_ArtikelPreislisten', 'Win_ArtikelPreislistenVK', 0, 0, 0, 0, 1, 0, 'A', 2);
 CREATE VIEW Win_AuftragsArten AS SELECT bv.BenutzerID, bv.VertreterID, a.* FROM AuftragsArten a, Win_BenutzerVertreter bv;
-CREATE TABLE Auftraege (AuftragsID int, BenutzerID int, VertreterID int, KundenID int, AuftragsartID int, Auftragsdatum datetime, Kundenauftrag nvarchar(50), Bemerkung nvarchar(255));
+-- Received orders: the 69 columns of an order (the program reads the discount version off their number) and its positions
+CREATE TABLE Auftraege (AuftragsID int, MandantID int, MandantText nvarchar(255), BenutzerID int, BenutzerVollName nvarchar(255), VertreterID nvarchar(255), VertreterVollName nvarchar(255), Auftragsdatum datetime, AuftragsartID int, AuftragsartText nvarchar(255), AuftragLagerID int, AuftragLagerText nvarchar(255), Saison nvarchar(255), Kundenauftrag nvarchar(255), Valuta int, TerminAb datetime, TerminBis datetime, NichtLiefernVor datetime, Signatur nvarchar(255), Provision decimal(18,4), VersandartID int, VersandartText nvarchar(255), Bemerkung nvarchar(255), AuftragsText01 nvarchar(255), AuftragsText02 nvarchar(255), AuftragsText03 nvarchar(255), AuftragsText04 nvarchar(255), AuftragsText05 nvarchar(255), StatusID int, StatusText nvarchar(255), ProduktbereichID int, ProduktbereichText nvarchar(255), KundenID int, KundePreisliste nvarchar(255), KundeWaehrung nvarchar(255), KundeRabatt decimal(18,4), KundeName1 nvarchar(255), KundeName2 nvarchar(255), KundeName3 nvarchar(255), KundeStrasse nvarchar(255), KundePLZ nvarchar(255), KundeOrt nvarchar(255), KundeLaendercode nvarchar(255), KundeLand nvarchar(255), KundeTelefon nvarchar(255), KundeMobil nvarchar(255), KundeTelefax nvarchar(255), KundeEmail nvarchar(255), KundeUstID nvarchar(255), KundeZahlungsbedingung1 nvarchar(255), KundeZahlungsbedingung2 nvarchar(255), KundeZahlungsbedingung3 nvarchar(255), KundeBemerkung nvarchar(255), RechnungName1 nvarchar(255), RechnungName2 nvarchar(255), RechnungStrasse nvarchar(255), RechnungPLZ nvarchar(255), RechnungOrt nvarchar(255), RechnungLand nvarchar(255), RechnungBemerkung nvarchar(255), LieferName1 nvarchar(255), LieferName2 nvarchar(255), LieferStrasse nvarchar(255), LieferPLZ nvarchar(255), LieferOrt nvarchar(255), LieferLand nvarchar(255), LieferBemerkung nvarchar(255), Rabatt decimal(18,4), Signaturdaten image);
+CREATE TABLE Auftragspositionen (BenutzerID int, AuftragspositionID int, AuftragsID int, Artikel nvarchar(30), Artikelgruppe nvarchar(30), ProduktbereichID int, Bezeichnung1 nvarchar(255), Farbnummer int, Farbe nvarchar(50), EKPreis decimal(18,4), VKPreis decimal(18,4), LfzAb datetime, LfzBis datetime, LfzKW nvarchar(10), Kundenartikel nvarchar(50), Positionsbemerkung nvarchar(255), AnzahlSortimente int, ME01 int, ME02 int, ME03 int, ME04 int, ME05 int, ME06 int, ME07 int, ME08 int, ME09 int, ME10 int, ME11 int, ME12 int, ME13 int, ME14 int, ME15 int, ME16 int, ME17 int, ME18 int, ME19 int, PR01 decimal(18,4), PR02 decimal(18,4), PR03 decimal(18,4), PR04 decimal(18,4), PR05 decimal(18,4), PR06 decimal(18,4), PR07 decimal(18,4), PR08 decimal(18,4), PR09 decimal(18,4), PR10 decimal(18,4), PR11 decimal(18,4), PR12 decimal(18,4), PR13 decimal(18,4), PR14 decimal(18,4), PR15 decimal(18,4), PR16 decimal(18,4), PR17 decimal(18,4), PR18 decimal(18,4), PR19 decimal(18,4), Rabatt1Type nvarchar(5), Rabatt1Value decimal(18,4), Rabatt2Type nvarchar(5), Rabatt2Value decimal(18,4), Rabatt3Type nvarchar(5), Rabatt3Value decimal(18,4), Rabatt4Type nvarchar(5), Rabatt4Value decimal(18,4), Rabatt5Type nvarchar(5), Rabatt5Value decimal(18,4));
 
 -- Articles: two articles, three colours, sizes, stock (LA), delivery dates and weeks
 CREATE TABLE Artikel (Artikel nvarchar(30), Artikelgruppe nvarchar(30), Farbnummer int, Farbe nvarchar(50),
@@ -97,8 +99,8 @@ INSERT INTO Artikel (Artikel, Artikelgruppe, Farbnummer, Farbe, Bezeichnung1, Ar
   ('A100', 'A100', 20, 'schwarz', 'Shirt Basic', 'Baumwolle', 1, 'Oberteile', 'Damen', 'Shirts', 'Sommer', '4000000000024', 'S30', '2030-01-07 00:00:00', '2030-03-29 00:00:00', '203002', 'KW 02/2030', 1, 'S', 'M', 'L', 'XL', 'XXL', 0, 3, 6, 2, 0, 'Stk', 1, 5, 8.50, 19.95, 'A100_20'),
   ('B200', 'B200', 30, 'navy', 'Chino Hose', 'Stretch', 2, 'Hosen', 'Herren', 'Hosen', 'Winter', '', 'W30', '2030-04-01 00:00:00', '2030-06-28 00:00:00', '203014', 'KW 14/2030', 2, '46', '48', '50', '52', '', 2, 4, 4, 2, 0, 'Stk', 2, 0, 21.00, 49.90, 'B200_30');
 CREATE VIEW Win_Artikel AS SELECT bv.BenutzerID, bv.VertreterID, a.* FROM Artikel a, Win_BenutzerVertreter bv;
-CREATE TABLE Artikel_Groessentexte (Artikel nvarchar(30), GR01 nvarchar(50), GR02 nvarchar(50), GR03 nvarchar(50), GR04 nvarchar(50), GR05 nvarchar(50));
-INSERT INTO Artikel_Groessentexte VALUES ('A100', 'Small', 'Medium', 'Large', 'X-Large', 'XX-Large');
+CREATE TABLE Artikel_Groessentexte (Artikel nvarchar(30), GR01 nvarchar(50), GR02 nvarchar(50), GR03 nvarchar(50), GR04 nvarchar(50), GR05 nvarchar(50), GR06 nvarchar(50), GR07 nvarchar(50), GR08 nvarchar(50), GR09 nvarchar(50), GR10 nvarchar(50), GR11 nvarchar(50), GR12 nvarchar(50), GR13 nvarchar(50), GR14 nvarchar(50), GR15 nvarchar(50), GR16 nvarchar(50), GR17 nvarchar(50), GR18 nvarchar(50), GR19 nvarchar(50));
+INSERT INTO Artikel_Groessentexte (Artikel, GR01, GR02, GR03, GR04, GR05) VALUES ('A100', 'Small', 'Medium', 'Large', 'X-Large', 'XX-Large');
 CREATE TABLE Verkaufseinheiten (Artikel nvarchar(30), VE01 int DEFAULT 1, VE02 int DEFAULT 1, VE03 int DEFAULT 1, VE04 int DEFAULT 1, VE05 int DEFAULT 1, VE06 int DEFAULT 1,
   VE07 int DEFAULT 1, VE08 int DEFAULT 1, VE09 int DEFAULT 1, VE10 int DEFAULT 1, VE11 int DEFAULT 1, VE12 int DEFAULT 1, VE13 int DEFAULT 1, VE14 int DEFAULT 1,
   VE15 int DEFAULT 1, VE16 int DEFAULT 1, VE17 int DEFAULT 1, VE18 int DEFAULT 1, VE19 int DEFAULT 1);
@@ -158,14 +160,35 @@ INSERT INTO Preislisten VALUES ('A', 'Preisliste A (Deutschland)', 'EUR'), ('B',
 CREATE VIEW Win_Preislisten AS SELECT bv.BenutzerID, bv.VertreterID, p.* FROM Preislisten p, Win_BenutzerVertreter bv;
 
 -- Customers of each representative, in Germany and Austria, and what goes with them
-CREATE TABLE Kunden (KundenID int, VertreterID int, Name1 nvarchar(100), Name2 nvarchar(100), Strasse nvarchar(100), PLZ nvarchar(10), Ort nvarchar(50),
-  Land nvarchar(50), Laendercode nvarchar(5), Telefon nvarchar(30), Email nvarchar(100), UstID nvarchar(20), Preisliste nvarchar(10), Waehrung nvarchar(3),
-  Rabatt decimal(5,2), KundenText01 nvarchar(100), KundenText02 nvarchar(100), KundenText03 nvarchar(100));
+CREATE TABLE Kunden (KundenID int, VertreterID int, Suchname nvarchar(50), Name1 nvarchar(100), Name2 nvarchar(100), Strasse nvarchar(100), PLZ nvarchar(10),
+  Ort nvarchar(50), Land nvarchar(50), Laendercode nvarchar(5), Telefon nvarchar(30), Email nvarchar(100), UstID nvarchar(20), Preisliste nvarchar(10),
+  Waehrung nvarchar(3), Rabatt decimal(5,2), Zahlungsbedingung1 nvarchar(100), VersandartID int, LieferName1 nvarchar(100), LieferStrasse nvarchar(100),
+  LieferPLZ nvarchar(10), LieferOrt nvarchar(50), LieferLand nvarchar(50), KundenText01 nvarchar(100), KundenText02 nvarchar(100), KundenText03 nvarchar(100));
 INSERT INTO Kunden VALUES
-  (1001, 1, 'Modehaus Nord GmbH', '', 'Jungfernstieg 5', '20354', 'Hamburg', 'Deutschland', 'DE', '+49 40 111111', 'einkauf@modehaus-nord.example', 'DE123456789', 'A', 'EUR', 0, '', '', ''),
-  (1002, 1, 'Boutique Alpenblick', 'Inh. Eva Egger', 'Mariahilfer Straße 10', '1060', 'Wien', 'Österreich', 'AT', '+43 1 222222', 'eva@alpenblick.example', 'ATU12345678', 'B', 'EUR', 3, '', '', 'keine Griffeinheiten'),
-  (2001, 2, 'Kaufhaus Süd KG', '', 'Kaufingerstraße 20', '80331', 'München', 'Deutschland', 'DE', '+49 89 333333', 'info@kaufhaus-sued.example', 'DE987654321', 'A', 'EUR', 0, '', '', ''),
-  (2002, 2, 'Mode Graz', '', 'Herrengasse 3', '8010', 'Graz', 'Österreich', 'AT', '+43 316 444444', 'office@mode-graz.example', 'ATU87654321', 'B', 'EUR', 0, '', '', '');
+  (1001, 1, 'MODEHAUS NORD', 'Modehaus Nord GmbH', '', 'Jungfernstieg 5', '20354', 'Hamburg', 'Deutschland', 'DE', '+49 40 111111', 'einkauf@modehaus-nord.example', 'DE123456789', 'A', 'EUR', 0,
+   '30 Tage netto', 1, 'Modehaus Nord Lager', 'Billstraße 80', '20539', 'Hamburg', 'Deutschland', '', '', ''),
+  (1002, 1, 'ALPENBLICK', 'Boutique Alpenblick', 'Inh. Eva Egger', 'Mariahilfer Straße 10', '1060', 'Wien', 'Österreich', 'AT', '+43 1 222222', 'eva@alpenblick.example', 'ATU12345678', 'B', 'EUR', 3,
+   '14 Tage 2 % Skonto', 2, '', '', '', '', '', '', '', 'keine Griffeinheiten'),
+  (2001, 2, 'KAUFHAUS SUED', 'Kaufhaus Süd KG', '', 'Kaufingerstraße 20', '80331', 'München', 'Deutschland', 'DE', '+49 89 333333', 'info@kaufhaus-sued.example', 'DE987654321', 'A', 'EUR', 0,
+   '30 Tage netto', 1, '', '', '', '', '', '', '', ''),
+  (2002, 2, 'MODE GRAZ', 'Mode Graz', '', 'Herrengasse 3', '8010', 'Graz', 'Österreich', 'AT', '+43 316 444444', 'office@mode-graz.example', 'ATU87654321', 'B', 'EUR', 0,
+   '30 Tage netto', 2, '', '', '', '', '', '', '', '');
+ALTER TABLE Kunden ADD COLUMN Name3 nvarchar(100) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN Mobil nvarchar(30) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN Telefax nvarchar(30) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN Zahlungsbedingung2 nvarchar(100) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN Zahlungsbedingung3 nvarchar(100) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN Bemerkung nvarchar(255) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN LieferName2 nvarchar(100) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN LieferBemerkung nvarchar(255) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN RechnungName1 nvarchar(100) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN RechnungName2 nvarchar(100) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN RechnungStrasse nvarchar(100) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN RechnungPLZ nvarchar(10) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN RechnungOrt nvarchar(50) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN RechnungLand nvarchar(50) DEFAULT '';
+ALTER TABLE Kunden ADD COLUMN RechnungBemerkung nvarchar(255) DEFAULT '';
+UPDATE Kunden SET RechnungName1 = Name1, RechnungName2 = Name2, RechnungStrasse = Strasse, RechnungPLZ = PLZ, RechnungOrt = Ort, RechnungLand = Land;
 CREATE VIEW Win_Kunden AS SELECT bv.BenutzerID, k.* FROM Kunden k JOIN Win_BenutzerVertreter bv ON bv.VertreterID = k.VertreterID;
 CREATE TABLE Laender (LandCode nvarchar(5), LandText nvarchar(50));
 INSERT INTO Laender VALUES ('DE', 'Deutschland'), ('AT', 'Österreich');

@@ -169,7 +169,7 @@ namespace WinComeleoServer
             if (k >= 0)
                 path = path.Substring(k + 8);
             string full = Path.GetFullPath(Path.Combine(folder, path.TrimStart('/')));
-            if (!full.StartsWith(Path.GetFullPath(folder) + "/"))
+            if (!full.StartsWith(Path.GetFullPath(folder) + Path.DirectorySeparatorChar))
                 throw new UnauthorizedAccessException(path);
             return full;
         }

@@ -139,8 +139,9 @@ namespace WinComeleo
                                 }
                             }
                             // Dividing the DPI by 4 keeps the saved image at about its unscaled
-                            // physical size when it is placed in a document.
-                            bm.SetResolution(bm.HorizontalResolution / 4, bm.VerticalResolution / 4);
+                            // physical size when it is placed in a document. Where the bitmap
+                            // reports no DPI (libgdiplus), 96 is the base.
+                            bm.SetResolution((bm.HorizontalResolution > 0 ? bm.HorizontalResolution : 96) / 4, (bm.VerticalResolution > 0 ? bm.VerticalResolution : 96) / 4);
                         }
                     }
 
@@ -149,7 +150,8 @@ namespace WinComeleo
                         // The file name contains the order ID and today's date as ddMMyyyy, so
                         // re-saving on the same day overwrites the earlier file.
                         Res = Global.DataLocation + "\\" + Kunde + "\\" +  MyDS.Tables["Auftraege"].Rows[0]["AuftragsID"].ToString() + "_" + DateTime.Now.ToString("ddMMyyyy") + "_Signature.jpg";
-                        bm.Save(Res, System.Drawing.Imaging.ImageFormat.Jpeg);
+                        using (FileStream file = File.Create(Res))
+                            bm.Save(file, System.Drawing.Imaging.ImageFormat.Jpeg);
                     }
                 }
                 catch (Exception ex)

@@ -80,9 +80,10 @@ namespace WinComeleo
             Database.GetKundeLanguage();
 
             Orders.LangArr = new string[10000];
-            foreach (DataRow text in Database.DataSource.TextTable.Select("LANG = '" + Orders.LangArrLang.Replace("'", "''") + "'"))
+            foreach (DataRow text in Database.DataSource.TextTable.Rows)
             {
-                Orders.LangArr[Convert.ToInt32(text["ID"])] = text["TEXT"].ToString();
+                if (text["LANG"].ToString().Equals(Orders.LangArrLang))
+                    Orders.LangArr[Convert.ToInt32(text["ID"])] = text["TEXT"].ToString();
             }
             Orders.InitAuftragsArten();
 

@@ -70,6 +70,11 @@ namespace WinComeleo.Components
         {
             get { return m_GroessenClick; }
         }
+        public bool AllowMultiSelect
+        {
+            get { return m_AllowMultiSelect; }
+            set { m_AllowMultiSelect = value; }
+        }
 
         private Hashtable Bild1Hash = new System.Collections.Hashtable();
         private Hashtable Bild2Hash = new System.Collections.Hashtable();

@@ -357,17 +357,17 @@ namespace WinComeleo.Properties {
         
         [global::System.Configuration.ApplicationScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
-        [global::System.Configuration.DefaultSettingValueAttribute("False")]
-        public bool UseVKWaehrung {
+        [global::System.Configuration.DefaultSettingValueAttribute("")]
+        public string UseVKWaehrung {
             get {
-                return ((bool)(this["UseVKWaehrung"]));
+                return ((string)(this["UseVKWaehrung"]));
             }
         }
         
         [global::System.Configuration.ApplicationScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         [global::System.Configuration.SpecialSettingAttribute(global::System.Configuration.SpecialSetting.WebServiceUrl)]
-        [global::System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/CSWSVERSIONS/Versions.asmx")]
+        [global::System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8085/CSWSVERSIONS/Versions.asmx")]
         public string WinComeleo_VersionWS_VersionService {
             get {
                 return ((string)(this["WinComeleo_VersionWS_VersionService"]));

@@ -1,0 +1,216 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Drawing;
+using System.IO;
+using System.Reflection;
+using DataStandIn;
+using NUnit.Framework;
+using WinComeleo;
+using WinComeleo.Utils;
+
+namespace WinComeleo.Tests
+{
+    /// <summary>New order (PartnerForm), header (Kunde), sending (UploadForm) and the signature format.</summary>
+    [TestFixture]
+    public class OrderScreensTests
+    {
+        private string dir;
+        private DataTable customers;
+
+        [SetUp]
+        public void SetUp()
+        {
+            dir = Path.Combine(Path.GetTempPath(), "wc-orders-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(Path.Combine(dir, "TEST"));
+            Orders.Kunde = "TEST";
+            Orders.BenutzerID = 7;
+            Orders.VertreterID = 1;
+            Orders.LangArr = new string[10000];
+            Orders.LangArrLang = "GE";
+            Global.DataLocation = dir;
+            Orders.Init(dir);
+            Orders.AuftragsDataset = new DataSet();
+            Orders.AuftragsDataset.ReadXmlSchema(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSDataSetV21.xsd"));
+            Orders.AuftragserweiterungenDataset = new DataSet();
+            Orders.AuftragserweiterungenDataset.Tables.Add("Auftragserweiterungen").Columns.Add("AuftragsID", typeof(int));
+            Orders.AuftragsArten = new Dictionary<int, AuftragsArt> { { 1, new AuftragsArt { AuftragsArtID = 1 } }, { 2, new AuftragsArt { AuftragsArtID = 2 } } };
+            Database.DataSource.Settings.Clear();
+
+            customers = new DataTable("Kunden");
+            customers.Columns.Add("KundenID", typeof(int));
+            customers.Columns.Add("Rabatt", typeof(decimal));
+            foreach (string c in new[] { "Suchname", "Name1", "Ort", "Waehrung", "LieferName1", "LieferStrasse", "LieferOrt", "Strasse", "RechnungName1", "RechnungStrasse", "RechnungOrt", "KundenText01" })
+                customers.Columns.Add(c);
+            customers.Rows.Add(1001, 0m, "MODEHAUS NORD", "Modehaus Nord GmbH", "Hamburg", "EUR", "Modehaus Nord Lager", "Billstraße 80", "Hamburg");
+            customers.Rows.Add(1001, 0m, "MODEHAUS NORD", "Modehaus Nord GmbH", "Hamburg", "EUR", "Filiale Altona", "Ottenser Hauptstraße 1", "Hamburg");
+            customers.Rows.Add(2002, 3m, "MODE GRAZ", "Mode Graz", "Graz", "EUR");
+            Orders.CurrentCustomers = customers;
+        }
+
+        [TearDown]
+        public void TearDown()
+        {
+            Environment.SetEnvironmentVariable("SERVER_DATABASE_FOLDER", null);
+            Directory.Delete(dir, true);
+        }
+
+        private DataRow Order(int id)
+        {
+            return Orders.AuftragsDataset.Tables["Auftraege"].Select("AuftragsID = " + id)[0];
+        }
+
+        private void AddPosition(int auftragsID, int me01)
+        {
+            DataRow p = Orders.AuftragsDataset.Tables["Auftragspositionen"].NewRow();
+            p["AuftragsID"] = auftragsID;
+            p["Artikel"] = "1000-BLAU";
+            for (int i = 1; i <= 19; i++)
+                p["ME" + i.ToString("00")] = i == 1 ? me01 : 0;
+            p["LfzAb"] = p["LfzBis"] = DateTime.Today;
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows.Add(p);
+        }
+
+        [Test]
+        public void NewOrder_TakesCustomerIntoHeader_ListedForUser_AndSaved()
+        {
+            int id = PartnerForm.CreateOrder(customers.Rows[1]);
+
+            DataRow order = Order(id);
+            Assert.AreEqual(1001, order["KundenID"]);
+            Assert.AreEqual("Modehaus Nord GmbH", order["KundeName1"]);
+            Assert.AreEqual("Filiale Altona", order["LieferName1"]);
+            Assert.AreEqual(1, new DataView(Orders.AuftragsDataset.Tables["Auftraege"], "BenutzerID = 7 AND VertreterID = 1", "", DataViewRowState.CurrentRows).Count);
+            Assert.IsTrue(File.Exists(Path.Combine(dir, "TESTDataset.xml")));
+        }
+
+        [Test]
+        public void CustomerSearch_MatchesNumberNameOrTown_AndTakesQuotes()
+        {
+            DataView view = new DataView(customers);
+            view.RowFilter = PartnerForm.SearchFilter(customers, "graz");
+            Assert.AreEqual(1, view.Count);
+            view.RowFilter = PartnerForm.SearchFilter(customers, "100");
+            Assert.AreEqual(2, view.Count);
+            view.RowFilter = PartnerForm.SearchFilter(customers, "O'Neil*");
+            Assert.AreEqual(0, view.Count);
+        }
+
+        [Test]
+        public void Header_SavesFieldsAndChosenDeliveryAddress()
+        {
+            int id = PartnerForm.CreateOrder(customers.Rows[0]);
+            using (Kunde header = new Kunde(id, true))
+            {
+                header.txtKundenauftrag.Text = "PO-77";
+                header.txtRabatt.Text = "5";
+                header.cboLieferadresse.SelectedIndex = 1;
+                Assert.IsNull(header.Save());
+            }
+            Assert.AreEqual("PO-77", Order(id)["Kundenauftrag"]);
+            Assert.AreEqual(5m, Order(id)["Rabatt"]);
+            Assert.AreEqual("Ottenser Hauptstraße 1", Order(id)["LieferStrasse"]);
+        }
+
+        [Test]
+        public void Header_RefusesDiscountOver100AndDatesReversed_AndKeepsTypeOnceOrderHasPositions()
+        {
+            int id = PartnerForm.CreateOrder(customers.Rows[0]);
+            AddPosition(id, 2);
+            using (Kunde header = new Kunde(id, true))
+            {
+                Assert.IsFalse(header.cboAuftragsart.Enabled);
+                header.txtKundenauftrag.Text = "changed";
+                header.txtRabatt.Text = "100,5";
+                Assert.IsNotNull(header.Save());
+                header.txtRabatt.Text = "10";
+                header.dtpTerminBis.Value = header.dtpTerminAb.Value.AddDays(-1);
+                Assert.IsNotNull(header.Save());
+            }
+            Assert.AreEqual("", Order(id)["Kundenauftrag"]);
+        }
+
+        private string ServerDatabaseFile()
+        {
+            string folder = Path.Combine(dir, "server");
+            Environment.SetEnvironmentVariable("SERVER_DATABASE_FOLDER", folder);
+            string file = Path.Combine(folder, "CSTEST.sqlite");
+            ServerDatabase.Build(file);
+            using (ServerConnection connection = new ServerConnection("Initial Catalog=CSTEST"))
+            {
+                connection.Open();
+                new StandInCommand<StandInReader>("CREATE TABLE IF NOT EXISTS Auftragspositionen (BenutzerID int, AuftragsID int, Artikel nvarchar(30), ME01 int)", connection).ExecuteNonQuery();
+            }
+            return file;
+        }
+
+        private DataTable Query(string file, string sql)
+        {
+            DataTable result = new DataTable();
+            using (ServerConnection connection = new ServerConnection("Initial Catalog=CSTEST"))
+            {
+                new StandInAdapter<StandInCommand<StandInReader>>(sql, connection).Fill(result);
+            }
+            return result;
+        }
+
+        [Test]
+        public void Send_WritesOrderAndPositionsToServer_AndMarksOrderSent()
+        {
+            string file = ServerDatabaseFile();
+            int id = PartnerForm.CreateOrder(customers.Rows[0]);
+            AddPosition(id, 3);
+
+            Assert.IsNull(UploadForm.Send(id, "einkauf@nord.example", "040 1", null));
+
+            Assert.AreEqual(1, Query(file, "SELECT * FROM Auftraege WHERE BenutzerID = 7 AND AuftragsID = " + id).Rows.Count);
+            DataTable positions = Query(file, "SELECT * FROM Auftragspositionen WHERE BenutzerID = 7 AND AuftragsID = " + id);
+            Assert.AreEqual(1, positions.Rows.Count);
+            Assert.AreEqual(3, Convert.ToInt32(positions.Rows[0]["ME01"]));
+            Assert.AreEqual(UploadForm.StatusSent, Order(id)["StatusID"]);
+            Assert.AreEqual("einkauf@nord.example", Order(id)["KundeEmail"]);
+            Assert.AreEqual("", Order(id)["Signatur"]);
+        }
+
+        [Test]
+        public void Send_RefusesEmptyOrUnsignedWhereSignatureNeeded_SignsAndKeepsFirstSignature()
+        {
+            string file = ServerDatabaseFile();
+            Database.DataSource.Settings.Rows.Add("SignatureNeeded", "1");
+            int id = PartnerForm.CreateOrder(customers.Rows[0]);
+            Assert.IsNotNull(UploadForm.Send(id, null, null, "0A851405"), "no positions");
+            AddPosition(id, 1);
+
+            Assert.IsNotNull(UploadForm.Send(id, null, null, null));
+            Assert.AreEqual(0, Query(file, "SELECT * FROM Auftraege WHERE AuftragsID = " + id).Rows.Count);
+            Assert.AreNotEqual(UploadForm.StatusSent, Order(id)["StatusID"]);
+
+            Assert.IsNull(UploadForm.Send(id, null, null, "0A851405"));
+            Assert.IsNull(UploadForm.Send(id, null, null, "FFFFFFFF"));
+            Assert.AreEqual("0A851405", Order(id)["Signatur"]);
+        }
+
+        [Test]
+        public void Signature_EncodedStrokes_AreDrawnByOrdersReader()
+        {
+            // Drawn on the 400 x 184 pad: the format halves the points and clamps them to 200 x 92.
+            ArrayList lines = new ArrayList { new[] { new Point(20, 10), new Point(80, 10) }, new[] { new Point(20, 120), new Point(600, 120) } };
+            string signatur = SignatureData.GetSolrolioSalesString(lines);
+            Assert.AreEqual("0A852805" + "0ABC" + "C73C", signatur);
+            CollectionAssert.AreEqual(new byte[] { 0x0A, 0x85, 0x28, 0x05, 0x0A, 0xBC, 0xC7, 0x3C }, SignatureData.GetEncodedBytes(signatur));
+
+            DataSet ds = Orders.AuftragsDataset.Clone();
+            ds.Tables["Auftraege"].Rows.Add(ds.Tables["Auftraege"].NewRow());
+            ds.Tables["Auftraege"].Rows[0]["Signatur"] = signatur;
+            string jpeg = (string)typeof(Orders).GetMethod("getSignature", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, new object[] { ds });
+
+            using (Bitmap image = new Bitmap(jpeg.Replace('\\', Path.DirectorySeparatorChar)))
+            {
+                Assert.Less(image.GetPixel(25 * 4, 5 * 4).GetBrightness(), 0.5f, "stroke drawn");
+                Assert.Greater(image.GetPixel(25 * 4, 130).GetBrightness(), 0.8f, "pen-up move not drawn");
+                Assert.Less(image.GetPixel(190 * 4, 60 * 4).GetBrightness(), 0.5f, "stroke to the clamped end point");
+            }
+        }
+    }
+}
