@@ -69,9 +69,10 @@ Public MustInherit Class ReportBaseClass
 
     ''' <summary>
     ''' Customer text number n: the row of dtKundenTexts with Row = n, in the language of LangArr(0)
-    ''' where there is one; "" when there is none.
+    ''' where there is one; "" when there is none (PrintPDF gives most layouts no text table).
     ''' </summary>
     Protected Function GetCurrentText(ByVal n As Integer) As String
+        If dtKundenTexts Is Nothing Then Return String.Empty
         Dim rows() As DataRow = dtKundenTexts.Select("Row = '" & n.ToString & "'")
         For Each row As DataRow In rows
             If row("LANG").ToString.Trim.ToUpper = TextLanguage() Then Return row("Texte").ToString
@@ -118,6 +119,7 @@ Public MustInherit Class ReportBaseClass
 
     ''' <summary>The representative's row in Vertreter, or Nothing.</summary>
     Protected Function GetCurrentVertreter(ByVal id As Integer) As DataRow
+        If Vertreter Is Nothing Then Return Nothing
         Dim rows() As DataRow = Vertreter.Select("VertreterID = '" & id.ToString & "'")
         If rows.Length = 0 Then Return Nothing
         Return rows(0)

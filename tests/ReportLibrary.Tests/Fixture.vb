@@ -58,6 +58,7 @@ Module Fixture
 
     ''' <summary>The local customer databases and the server database the reports read, as the data stand-in's SQLite files.</summary>
     Public Sub Databases()
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Folder, "config"))
         Environment.SetEnvironmentVariable("SERVER_DATABASE_FOLDER", Path.Combine(Folder, "server"))
         Dim local As String = Path.Combine(Folder, "config", "winSOLROLIO", "winSOLROLIO")
@@ -65,12 +66,15 @@ Module Fixture
                {"FilterColumn1Name", "ProduktbereichText", ""}, {"FilterColumn2Name", "Artikelgruppe", ""}, {"FilterColumn3Name", "Farbe", ""})
         Sqlite(Path.Combine(local, "LORRINOR.mdb"), "Vertreter", "VertreterID int, Name1, Strasse, PLZ, Ort, Telefon, Telefax, Email",
                {3, "Hans Vertreter", "Weg 2", "10117", "Berlin", "030-1", "030-2", "hv@example.org"})
+        Sqlite(Path.Combine(local, "ALDEFEN30.mdb"), "LaenderMWST", "LandCode, MWST int", {"DE", 19})
+        For Each customer As String In {"ALDEFEN30", "HUBERHOLDING", "HUBERHOLDING40", "HUBERHOLDING40Metro"}
+            Sqlite(Path.Combine(local, customer & ".mdb"), "Kunden", "KundenID int, Name1", {1234, "Muster Schuh GmbH"})
+        Next
         Sqlite(Path.Combine(Folder, "server", "CSKIEFER30.sqlite"), "Artikel_0", "ProduktbereichID int, ProduktbereichText, Artikelgruppe", {2, "Schuhe", "Schuhe>Sneaker"})
     End Sub
 
     Private Sub Sqlite(file As String, name As String, columns As String, ParamArray rows()() As Object)
         Directory.CreateDirectory(Path.GetDirectoryName(file))
-        If IO.File.Exists(file) Then IO.File.Delete(file)
         Using c As New SqliteConnection("Data Source=" & file)
             c.Open()
             Call New SqliteCommand("CREATE TABLE " & name & " (" & columns & ")", c).ExecuteNonQuery()

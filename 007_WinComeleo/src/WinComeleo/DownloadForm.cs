@@ -1729,7 +1729,7 @@ namespace WinComeleo
                         switch (rs2.GetDataTypeName(i))
                         {
                             case "bit":
-                                sql += "'" + ((rs2[i].ToString().ToLower() == "true") ? '0' : '1') + "', ";
+                                sql += "'" + ((rs2[i].ToString().ToLower() == "true") ? '1' : '0') + "', ";
                                 break;
                             case "int":
                                 if (rs2[i].ToString().Length == 0)

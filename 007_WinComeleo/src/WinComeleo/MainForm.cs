@@ -28,7 +28,7 @@ namespace WinComeleo
 
             MenuStrip menu = new MenuStrip();
             ToolStripMenuItem file = new ToolStripMenuItem("Datei");
-            m_MenuItems[MenuItems.Print] = new ToolStripMenuItem("Drucken", null, PrintSelectedOrder, Keys.Control | Keys.P);
+            m_MenuItems[MenuItems.Print] = new ToolStripMenuItem("Drucken", null, PrintSelectedOrder, Keys.Control | Keys.P) { Enabled = false };
             file.DropDownItems.Add(m_MenuItems[MenuItems.Print]);
             file.DropDownItems.Add(new ToolStripMenuItem("Daten herunterladen", null, (s, e) => StartDownload()));
             file.DropDownItems.Add(new ToolStripMenuItem("Nach Updates suchen", null, CheckForUpdate));

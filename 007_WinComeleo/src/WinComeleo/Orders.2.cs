@@ -530,8 +530,12 @@ namespace WinComeleo
             {
                 Datei.Write(w);
             }
-            // Opens the saved page in Internet Explorer specifically, not the default browser.
-            Process.Start("iexplore.exe", filename);
+            // Opens the saved page in Internet Explorer specifically, not the default browser. Outside
+            // Windows (Mono) xdg-open hands it to the default browser, with the path in slashes.
+            if (Environment.OSVersion.Platform == PlatformID.Unix)
+                Process.Start("xdg-open", "\"" + filename.Replace('\\', '/') + "\"");
+            else
+                Process.Start("iexplore.exe", filename);
         }
 
         /// <summary>

@@ -587,8 +587,11 @@ namespace WinComeleo
             }            
             // Reached only when a report succeeded, or when no branch matched and the name is
             // empty. Process.Start opens the file with the program Windows associates with PDF
-            // files. If no such program is registered, it throws.
-            if (!string.IsNullOrEmpty(sFilename))
+            // files. If no such program is registered, it throws. Mono cannot hand a document to
+            // that program itself, so outside Windows xdg-open does, with the path in slashes.
+            if (!string.IsNullOrEmpty(sFilename) && Environment.OSVersion.Platform == PlatformID.Unix)
+                Process.Start("xdg-open", "\"" + sFilename.Replace('\\', '/') + "\"");
+            else if (!string.IsNullOrEmpty(sFilename))
                 Process.Start(new ProcessStartInfo(sFilename));
         }
     }

@@ -119,8 +119,12 @@ namespace WinComeleo
             generatedPDFFile = rptPrint.GeneratedPDFFile;
 
             // Opens the PDF with whatever program the shell associates with the file type, so this
-            // fails if no PDF viewer is registered.
-            System.Diagnostics.Process.Start(new ProcessStartInfo(generatedPDFFile));
+            // fails if no PDF viewer is registered. Outside Windows (Mono) xdg-open opens it, with the
+            // path in slashes.
+            if (Environment.OSVersion.Platform == PlatformID.Unix)
+                System.Diagnostics.Process.Start("xdg-open", "\"" + generatedPDFFile.Replace('\\', '/') + "\"");
+            else
+                System.Diagnostics.Process.Start(new ProcessStartInfo(generatedPDFFile));
         }
 
         public static bool PrintOrderPositionDetails(int OrderID, DataSet dsOrderSelectedPositions)

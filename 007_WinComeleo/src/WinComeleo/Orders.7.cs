@@ -682,7 +682,12 @@ namespace WinComeleo
         {
             try
             {
-                System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo(PdfFile));
+                // Mono cannot hand a document to the shell's program, so outside Windows xdg-open
+                // opens it, with the path in slashes.
+                if (Environment.OSVersion.Platform == PlatformID.Unix)
+                    System.Diagnostics.Process.Start("xdg-open", "\"" + PdfFile.Replace('\\', '/') + "\"");
+                else
+                    System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo(PdfFile));
             }
             catch
             {

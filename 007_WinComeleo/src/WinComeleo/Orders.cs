@@ -568,8 +568,13 @@ namespace WinComeleo {
             streamWriter.Write(html);
          }
 
-         // Internet Explorer is started directly rather than through the default browser.
-         System.Diagnostics.Process.Start("iexplore.exe", filename);
+         // Internet Explorer is started directly rather than through the default browser. Outside
+         // Windows (Mono) there is none, so xdg-open hands the page to the default browser; the
+         // backslashes the path was built with become slashes for it.
+         if (Environment.OSVersion.Platform == PlatformID.Unix)
+            System.Diagnostics.Process.Start("xdg-open", "\"" + filename.Replace('\\', '/') + "\"");
+         else
+            System.Diagnostics.Process.Start("iexplore.exe", filename);
       }
    }
 }

@@ -229,7 +229,7 @@ namespace WinComeleo
             string[] dirs;
             string res;
             res = fullpath;
-            dirs = res.Split('\\');
+            dirs = res.Split('\\', '/');
             return dirs[dirs.Length - 1];
         }
 

@@ -1,0 +1,27 @@
+#!/bin/bash
+# Starts WinComeleo as a user does: the stand-in server (stubs/Server) on 127.0.0.1:8085 with the
+# sample server database, then the program under Mono, under Xvfb where no display is set.
+# The registry is pointed at the stand-in server where it names no server yet.
+set -e
+cd "$(dirname "$0")"
+bin=$PWD/007_WinComeleo/src/WinComeleo/bin/Debug
+[ -e "$bin/WinComeleo_V4.exe" ] || dotnet build WinComeleo.slnx -nologo -v q -clp:ErrorsOnly
+export MONO_IOMAP=all
+export SERVER_DATABASE_FOLDER="${SERVER_DATABASE_FOLDER:-$HOME/.config/winCOMELEO/ServerDatabase}"
+mkdir -p "$SERVER_DATABASE_FOLDER"
+[ -e "$SERVER_DATABASE_FOLDER/CSCOMELEO.sqlite" ] || mono stubs/Data/bin/Debug/DataStandIn.exe "$SERVER_DATABASE_FOLDER/CSCOMELEO.sqlite"
+csharp -e '
+var root = @"SOFTWARE\COMELEO systems\winCOMELEO\1.0";
+foreach (var name in new[] { root, root + @"\COMELEO" }) {
+  var k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(name);
+  if (k.GetValue("ServiceServerAddress") == null) {
+    k.SetValue("ServerAddress", "127.0.0.1:8085"); k.SetValue("ServiceServerAddress", "127.0.0.1:8085"); k.SetValue("ServerPort", "1433");
+  }
+  if (k.GetValue("Benutzer") == null) { k.SetValue("Kunde", "COMELEO"); k.SetValue("Benutzer", "anna"); k.SetValue("Passwort", "anna-pw"); }
+}'
+mkdir -p "$SERVER_DATABASE_FOLDER/../updates"
+mono stubs/Server/bin/Debug/Server.exe 8085 "$SERVER_DATABASE_FOLDER" stubs/Server/files "$SERVER_DATABASE_FOLDER/../updates" &
+server=$!
+trap 'kill $server' EXIT
+cd "$bin"
+if [ -n "$DISPLAY" ]; then mono WinComeleo_V4.exe "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" mono WinComeleo_V4.exe "$@"; fi

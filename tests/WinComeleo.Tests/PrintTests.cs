@@ -1,0 +1,251 @@
+using System;
+using System.Data;
+using System.Diagnostics;
+using System.Drawing;
+using System.IO;
+using System.Reflection;
+using System.Text.RegularExpressions;
+using System.Threading;
+using DataStandIn;
+using NUnit.Framework;
+
+namespace WinComeleo.Tests
+{
+    /// <summary>
+    /// The print paths of an order made with PartnerForm over the sample database: the HTML
+    /// confirmation, the PDFs of a report class, Crystal Reports and the plug-in, the totals and the
+    /// statistics. The PDF folder is set in the registry, so no folder dialog opens; a stand-in
+    /// xdg-open on PATH notes the file the program shows instead of opening a viewer.
+    /// </summary>
+    [TestFixture, Timeout(60000)]
+    public class PrintTests
+    {
+        private string dir, pdfDir, shown, mdb, path;
+        private int id;
+
+        private static string Repo(string file)
+        {
+            return Path.GetFullPath(Path.Combine(TestContext.CurrentContext.TestDirectory, "../../../..", file));
+        }
+
+        private void Prepare(string kunde, string signature = "")
+        {
+            dir = Path.Combine(Path.GetTempPath(), "wc-print-" + Guid.NewGuid().ToString("N"));
+            pdfDir = Path.Combine(dir, "pdf");
+            Directory.CreateDirectory(pdfDir);
+            Directory.CreateDirectory(Path.Combine(dir, kunde));
+            shown = Path.Combine(dir, "shown.txt");
+            File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh\necho \"$1\" >> '" + shown + "'\n");
+            Process.Start("chmod", "+x " + Path.Combine(dir, "xdg-open")).WaitForExit();
+            path = Environment.GetEnvironmentVariable("PATH");
+            Environment.SetEnvironmentVariable("PATH", dir + ":" + path);
+
+            Orders.Kunde = kunde;
+            Orders.BenutzerID = 1;
+            Orders.VertreterID = 1;
+            Orders.BenutzerVollName = Orders.VertreterVollName = "Anna Adler";
+            Orders.VertreterEmail = "anna@example.com";
+            Orders.LangArr = new string[10000];
+            Orders.LangArr[168] = "PLZ/Ort";
+            Orders.LangArrLang = "GE";
+            Global.DataLocation = dir;
+            Global.RegWrite("PDFPrintingFolder", pdfDir);
+            Global.RegWrite("Language", "GE");
+            Orders.Init(dir);
+            Orders.AuftragsDataset = new DataSet();
+            Orders.AuftragsDataset.ReadXmlSchema(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSDataSetV21.xsd"));
+            Orders.AuftragserweiterungenDataset = new DataSet();
+            DataTable extensions = Orders.AuftragserweiterungenDataset.Tables.Add("Auftragserweiterungen");
+            extensions.Columns.Add("AuftragsID", typeof(int));
+            extensions.Columns.Add("ErweiterungsName");
+            extensions.Columns.Add("ErweiterungsWert");
+
+            mdb = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", kunde + ".mdb");
+            ServerDatabase.Build(mdb);
+            Database.Connect(kunde);
+            Database.DataSource.Settings.Clear();
+            Orders.Settings.SetSetting(Orders.ProgamSettings.BildFarbenformat.ToString(), 0);
+            Orders.Settings.SetSetting(Orders.ProgamSettings.EinProdBerProAuftrag.ToString(), false);
+            Database.LoadKundenTexte();
+            Orders.InitAuftragsArten();
+
+            // A forward order (type 2) for Modehaus Nord with one position: Shirt Basic, 2 x S and 3 x M at 19.95.
+            Orders.CurrentCustomers = Database.Execute("SELECT * FROM Kunden");
+            id = PartnerForm.CreateOrder(Orders.CurrentCustomers.Select("KundenID = 1001")[0]);
+            DataRow order = Orders.AuftragsDataset.Tables["Auftraege"].Select("AuftragsID = " + id)[0];
+            order["AuftragsartID"] = 2;
+            order["Signatur"] = signature;
+            DataRow article = Database.Execute("SELECT * FROM Artikel WHERE Artikel = 'A100' AND Farbnummer = 10").Rows[0];
+            DataTable positions = Orders.AuftragsDataset.Tables["Auftragspositionen"];
+            DataRow p = positions.NewRow();
+            // As the positions screen adds an article (OrdersForm.AddArticle) and PositionForm saves it.
+            foreach (DataColumn c in positions.Columns)
+            {
+                if (c.ReadOnly)
+                    continue;
+                if (article.Table.Columns.Contains(c.ColumnName) && !article.IsNull(c.ColumnName))
+                    p[c] = article[c.ColumnName];
+                else if (c.DataType == typeof(int) || c.DataType == typeof(decimal))
+                    p[c] = 0;
+            }
+            foreach (string c in new[] { "Artikelbemerkung", "Kundenartikel", "Positionsbemerkung" })
+                p[c] = "";
+            p["AuftragspositionID"] = 1;
+            p["AuftragsID"] = id;
+            p["AnzahlSortimente"] = 1;
+            p["EKPreis"] = 0m;
+            p["ME01"] = 2;
+            p["ME02"] = 3;
+            p["PR01"] = p["PR02"] = 19.95m;
+            positions.Rows.Add(p);
+        }
+
+        [TearDown]
+        public void TearDown()
+        {
+            Environment.SetEnvironmentVariable("PATH", path);
+            Database.Disconnect(false);
+            foreach (string file in new[] { mdb, mdb + "-wal", mdb + "-shm" })
+                File.Delete(file);
+            Directory.Delete(dir, true);
+        }
+
+        /// <summary>Runs the handler of a button of the order list with the order selected.</summary>
+        private static void ClickOnOrderList(string handler)
+        {
+            using (AuftragsForm list = new AuftragsForm(null))
+            {
+                list.Show();
+                typeof(AuftragsForm).GetMethod(handler, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(list, new object[] { null, EventArgs.Empty });
+                list.Close();
+            }
+        }
+
+        /// <summary>The file handed to xdg-open, which must exist.</summary>
+        private string Shown()
+        {
+            for (int i = 0; i < 100 && !File.Exists(shown); i++)
+                Thread.Sleep(100);
+            Assert.IsTrue(File.Exists(shown), "nothing shown");
+            string file = File.ReadAllLines(shown)[0];
+            FileAssert.Exists(file);
+            return file;
+        }
+
+        private static string PdfText(string pdf)
+        {
+            using (Process p = Process.Start(new ProcessStartInfo("pdftotext", "\"" + pdf + "\" -") { UseShellExecute = false, RedirectStandardOutput = true }))
+            {
+                string text = p.StandardOutput.ReadToEnd();
+                p.WaitForExit();
+                return Regex.Replace(text, @"\s+", " ");
+            }
+        }
+
+        [Test]
+        public void HtmlPrint_FillsCustomerTemplate_AndShowsPage()
+        {
+            Prepare("COMELEO");
+            foreach (string file in new[] { "COMELEO.html", "COMELEO.jpg" })
+                File.Copy(Repo("stubs/Server/files/COMELEO/" + file), Path.Combine(dir, "COMELEO", file));
+            // The texts are read beside the program, which is the test runner here.
+            string texts = Path.Combine(System.Windows.Forms.Application.StartupPath, "CSLanguageV21.xml");
+            if (!File.Exists(texts))
+                File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSLanguageV21.xml"), texts);
+            Orders.SelectedPrintID = id;
+            Orders.Print();
+
+            string page = File.ReadAllText(Shown());
+            StringAssert.EndsWith("COMELEO_1.html", Shown());
+            StringAssert.Contains("Modehaus Nord GmbH<br>", page);
+            StringAssert.Contains("1.</td><td>Shirt Basic, Baumwolle", page);
+            StringAssert.Contains("5 Stk x 1 = 5 Stk", page);
+            StringAssert.Contains((5 * 19.95m).ToString("#,##0.00") + " €", page);
+            StringAssert.Contains((5 * 19.95 * 1.19).ToString("#,##0.00") + " €", page);
+            StringAssert.DoesNotMatch("@[A-Z0-9]+@|>_[A-Z]", page);
+        }
+
+        [Test]
+        public void MenuPrint_PdfCustomer_WritesReportClassPdf()
+        {
+            Prepare("LANVOTEC");
+            Orders.PDFAvailable = new[] { "LANVOTEC" };
+            // This customer's article groups carry the article before a ">".
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Artikelgruppe"] = "A100>Shirts";
+            Assert.IsTrue(Orders.CheckPDFPrintingAvailable());
+            Orders.PrintPDF(id);
+
+            string text = PdfText(Shown());
+            StringAssert.Contains("Modehaus Nord GmbH", text);
+            StringAssert.Contains("Shirt Basic", text);
+        }
+
+        [Test]
+        public void TotalsButton_WritesTotalsPdf()
+        {
+            Prepare("COMELEO");
+            ClickOnOrderList("btnPrint_Click");
+
+            string text = PdfText(Shown());
+            StringAssert.Contains("A100", text);
+            StringAssert.Contains("5", text);
+        }
+
+        [Test]
+        public void OfflineButton_CrystalCustomer_HandsOrderAndSignatureToReport()
+        {
+            Prepare("COMELEO", "0A8A140A1E14");
+            File.Copy(Repo("stubs/Server/files/COMELEO/OfflineReport/Report-COMELEO.rpt"), Path.Combine(dir, "COMELEO", "Report-COMELEO.rpt"));
+            ClickOnOrderList("btnOfflinePrint_Click");
+
+            string text = PdfText(Shown());
+            StringAssert.Contains("Report-COMELEO.rpt", text);
+            StringAssert.Contains("KundeName1=Modehaus Nord GmbH", text);
+            StringAssert.Contains("Bezeichnung1=Shirt Basic", text);
+            StringAssert.Contains("_Signature.jpg", text);
+        }
+
+        [Test]
+        public void SaveLocalPdf_CrystalCustomer_DrawsSignature()
+        {
+            Prepare("COMELEO", "0A8A140A1E14");
+            File.Copy(Repo("stubs/Server/files/COMELEO/OfflineReport/Report-COMELEO.rpt"), Path.Combine(dir, "COMELEO", "Report-COMELEO.rpt"));
+            Orders.SaveLocalPDF(id);
+
+            string[] pdfs = Directory.GetFiles(pdfDir, "*_" + id + "_*.pdf");
+            Assert.AreEqual(1, pdfs.Length);
+            StringAssert.Contains("Shirt Basic", PdfText(pdfs[0]));
+            // The stroke from (10,10) to (20,10), four times larger: dark blue at (60,40), white above it.
+            using (Bitmap signature = new Bitmap(Directory.GetFiles(Path.Combine(dir, "COMELEO"), id + "_*_Signature.jpg")[0]))
+            {
+                Assert.AreEqual(new Size(800, 368), signature.Size);
+                Color stroke = signature.GetPixel(60, 40), paper = signature.GetPixel(60, 20);
+                Assert.IsTrue(stroke.B > 80 && stroke.R < 80, stroke.ToString());
+                Assert.IsTrue(paper.R > 200 && paper.G > 200, paper.ToString());
+            }
+        }
+
+        [Test]
+        public void OfflineButton_PluginCustomer_WritesPluginPdf()
+        {
+            Prepare("JOKER");
+            File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "printconfig", "JOKERprintconfig.xml"), Path.Combine(Path.GetDirectoryName(mdb), "JOKERprintconfig.xml"), true);
+            Environment.CurrentDirectory = TestContext.CurrentContext.TestDirectory;
+            ClickOnOrderList("btnOfflinePrint_Click");
+
+            string text = PdfText(Shown());
+            StringAssert.Contains("Modehaus Nord GmbH", text);
+            StringAssert.Contains("Shirt Basic", text);
+        }
+
+        [Test]
+        public void DetailsButton_WritesStatisticsPdf()
+        {
+            Prepare("COMELEO30");
+            ClickOnOrderList("btnOrderDetails_Click");
+
+            string text = PdfText(Shown());
+            StringAssert.Contains("99", text);
+        }
+    }
+}
