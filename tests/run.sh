@@ -15,9 +15,12 @@ fi
 export MONO_IOMAP=all
 dotnet build WinComeleo.slnx -nologo -v q -clp:ErrorsOnly
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
-runner="$packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
+tools="$packages/nunit.consolerunner/3.16.3/tools"
 passed=0; failed=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
+  # The runner sits beside the tests, so the program finds its files in Application.StartupPath.
+  cp -rn "$tools"/. "$(dirname "$dll")/"
+  runner="$(dirname "$dll")/nunit3-console.exe"
   # Each test assembly gets a fresh home (Mono's registry, %APPDATA%) and at most 15 minutes.
   home=$(mktemp -d)
   if [ -n "$DISPLAY" ]; then

@@ -45,8 +45,6 @@ namespace WinComeleo.Tests
             Orders.VertreterID = 1;
             Orders.BenutzerVollName = Orders.VertreterVollName = "Anna Adler";
             Orders.VertreterEmail = "anna@example.com";
-            Orders.LangArr = new string[10000];
-            Orders.LangArr[168] = "PLZ/Ort";
             Orders.LangArrLang = "GE";
             Global.DataLocation = dir;
             Global.RegWrite("PDFPrintingFolder", pdfDir);
@@ -63,7 +61,11 @@ namespace WinComeleo.Tests
             mdb = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", kunde + ".mdb");
             ServerDatabase.Build(mdb);
             Database.Connect(kunde);
+            Database.LoadSettingsAndTexts();
             Database.DataSource.Settings.Clear();
+            Orders.LangArr = new string[10000];
+            foreach (DataRow text in Database.DataSource.TextTable.Select("LANG = 'GE'"))
+                Orders.LangArr[Convert.ToInt32(text["ID"])] = text["TEXT"].ToString();
             Orders.Settings.SetSetting(Orders.ProgamSettings.BildFarbenformat.ToString(), 0);
             Orders.Settings.SetSetting(Orders.ProgamSettings.EinProdBerProAuftrag.ToString(), false);
             Database.LoadKundenTexte();
@@ -88,6 +90,8 @@ namespace WinComeleo.Tests
                 else if (c.DataType == typeof(int) || c.DataType == typeof(decimal))
                     p[c] = 0;
             }
+            for (int i = 1; i <= 5; i++)
+                p["AuftragspositionText0" + i] = article["ArtikelText0" + i];
             foreach (string c in new[] { "Artikelbemerkung", "Kundenartikel", "Positionsbemerkung" })
                 p[c] = "";
             p["AuftragspositionID"] = 1;
@@ -107,15 +111,18 @@ namespace WinComeleo.Tests
             Database.Disconnect(false);
             foreach (string file in new[] { mdb, mdb + "-wal", mdb + "-shm" })
                 File.Delete(file);
-            Directory.Delete(dir, true);
+            if (Environment.GetEnvironmentVariable("KEEPDIR") == null) Directory.Delete(dir, true);
         }
 
         /// <summary>Runs the handler of a button of the order list with the order selected.</summary>
-        private static void ClickOnOrderList(string handler)
+        private static void ClickOnOrderList(string handler, bool totalsByGroup = false)
         {
             using (AuftragsForm list = new AuftragsForm(null))
             {
                 list.Show();
+                // The totals tree by product range, article and colour, as the user ticks its levels.
+                for (int level = 1; totalsByGroup && level <= 3; level++)
+                    ((System.Windows.Forms.CheckBox)list.Controls.Find("chkFilter" + level, true)[0]).Checked = true;
                 typeof(AuftragsForm).GetMethod(handler, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(list, new object[] { null, EventArgs.Empty });
                 list.Close();
             }
@@ -134,7 +141,7 @@ namespace WinComeleo.Tests
 
         private static string PdfText(string pdf)
         {
-            using (Process p = Process.Start(new ProcessStartInfo("pdftotext", "\"" + pdf + "\" -") { UseShellExecute = false, RedirectStandardOutput = true }))
+            using (Process p = Process.Start(new ProcessStartInfo("pdftotext", "-layout \"" + pdf + "\" -") { UseShellExecute = false, RedirectStandardOutput = true }))
             {
                 string text = p.StandardOutput.ReadToEnd();
                 p.WaitForExit();
@@ -184,11 +191,12 @@ namespace WinComeleo.Tests
         public void TotalsButton_WritesTotalsPdf()
         {
             Prepare("COMELEO");
-            ClickOnOrderList("btnPrint_Click");
+            ClickOnOrderList("btnPrint_Click", true);
 
+            // The product range, then the colour with its quantities per size.
             string text = PdfText(Shown());
-            StringAssert.Contains("A100", text);
-            StringAssert.Contains("5", text);
+            StringAssert.Contains("Modehaus Nord GmbH Oberteile", text);
+            StringAssert.Contains("weiss 2 3", text);
         }
 
         [Test]
@@ -238,14 +246,16 @@ namespace WinComeleo.Tests
             StringAssert.Contains("Shirt Basic", text);
         }
 
-        [Test]
+        [Test, SetCulture("de-DE")]
         public void DetailsButton_WritesStatisticsPdf()
         {
             Prepare("COMELEO30");
             ClickOnOrderList("btnOrderDetails_Click");
 
+            // Grouped by delivery date, then the position texts: 5 pieces worth 99,75 € cost.
             string text = PdfText(Shown());
-            StringAssert.Contains("99", text);
+            StringAssert.Contains("1. ( 07.01.2030 )", text);
+            StringAssert.Contains(" 5 99,75 ", text);
         }
     }
 }

@@ -202,7 +202,7 @@ namespace WinComeleo.Tests
             Order(1, "A", 5m);
             Position(1, "Oberteile", "A100", "weiss", 0m, 1, 10m, 1, 2, 10, 2, 4, 12);   // 6 pieces, 68 less 10 %
             Position(1, "Oberteile", "A100", "weiss", 0m, 1, 0m, 2, 1, 12);              // 1 piece, 12
-            Position(1, "Oberteile", "A100", "schwarz", 0m, 1, 0m, 3, 3, 10);            // 3 pieces, 30
+            Position(1, "Oberteile", "A100", "d'or", 0m, 1, 0m, 3, 3, 10);               // 3 pieces, 30; a quote in a group
             Position(1, "Hosen", "B200", "navy", 0m, 1, 0m, 1, 2, 50);                    // 2 pieces, 100
             Order(2, "A", 0m);
             Position(2, "Oberteile", "A100", "weiss", 0m, 1, 0m, 1, 100, 10);
@@ -223,6 +223,7 @@ namespace WinComeleo.Tests
                 TreeNode tops = tree.Nodes[1];
                 Assert.AreEqual("Oberteile [Pcs 10, EUR " + 103.2.ToString("#,##0.00") + "]", tops.Text);
                 Assert.AreEqual("A100 [Pcs 10, EUR " + 103.2.ToString("#,##0.00") + "]", tops.Nodes[0].Text);
+                Assert.AreEqual("d'or [Pcs 3, EUR " + 30.0.ToString("#,##0.00") + "]", tops.Nodes[0].Nodes[0].Text);
                 TreeNode white = tops.Nodes[0].Nodes[1];
                 Assert.AreEqual("weiss [Pcs 7, EUR " + 73.2.ToString("#,##0.00") + "]", white.Text);
 

@@ -877,7 +877,7 @@ namespace WinComeleo
                 // ParentID is the ID of the level-1 row just imported. That makes it the parent of
                 // every level-2 row built in this pass.
                 object ParentID1 = mergedTotalsDataTable.Rows[mergedTotalsDataTable.Rows.Count - 1]["ID"];
-                String currowString1 = "AuftragsID = " + wcDataGridView1.SelectedRows[0].Cells[0].Value.ToString() + " and " + col1 + " = '" + rowFilterTable.Rows[level1]["Filter1"].ToString() + "'";
+                String currowString1 = "AuftragsID = " + wcDataGridView1.SelectedRows[0].Cells[0].Value.ToString() + " and " + col1 + " = '" + rowFilterTable.Rows[level1]["Filter1"].ToString().Replace("'", "''") + "'";
                 dtTemp2 = Orders.BuildFilteredTable(currlevel1, ParentID1, currowString1, col1 + ", " + col2 + ", " + col3, rowFilterTable.Rows[level1]["Filter1"], null, null, col2, ref iTotalPieces, ref dTotalPrice);
 
                 // After the level-2 call, the ref totals hold what that call summed, and they
@@ -893,7 +893,7 @@ namespace WinComeleo
                     //! # ## build level 3
                     Int32 currlevel2 = 2;
                     object ParentID2 = mergedTotalsDataTable.Rows[mergedTotalsDataTable.Rows.Count - 1]["ID"];
-                    String currowString2 = "AuftragsID = " + wcDataGridView1.SelectedRows[0].Cells[0].Value.ToString() + " and " + col1 + " = '" + rowFilterTable.Rows[level1]["Filter1"].ToString() + "' and " + col2 + " = '" + dtTemp2.Rows[level2]["Filter2"].ToString() + "'";
+                    String currowString2 = "AuftragsID = " + wcDataGridView1.SelectedRows[0].Cells[0].Value.ToString() + " and " + col1 + " = '" + rowFilterTable.Rows[level1]["Filter1"].ToString().Replace("'", "''") + "' and " + col2 + " = '" + dtTemp2.Rows[level2]["Filter2"].ToString().Replace("'", "''") + "'";
                     dtTemp3 = Orders.BuildFilteredTable(currlevel2, ParentID2, currowString2, col1 + ", " + col2 + ", " + col3, rowFilterTable.Rows[level1]["Filter1"], dtTemp2.Rows[level2]["Filter2"], null, col3, ref iTotalPieces, ref dTotalPrice);
 
                     //! # ## calc level 2 totals somehow...
@@ -907,7 +907,7 @@ namespace WinComeleo
                         //! # ## level 4: nothing to do..
                         Int32 currlevel3 = 3;
                         object ParentID3 = mergedTotalsDataTable.Rows[mergedTotalsDataTable.Rows.Count - 1]["ID"];
-                        String currowString3 = "AuftragsID = " + wcDataGridView1.SelectedRows[0].Cells[0].Value.ToString() + " and " + col1 + " = '" + rowFilterTable.Rows[level1]["Filter1"].ToString() + "' and " + col2 + " = '" + dtTemp2.Rows[level2]["Filter2"].ToString() + "' and " + col3 + " = '" + dtTemp3.Rows[level3]["Filter3"].ToString() + "'";
+                        String currowString3 = "AuftragsID = " + wcDataGridView1.SelectedRows[0].Cells[0].Value.ToString() + " and " + col1 + " = '" + rowFilterTable.Rows[level1]["Filter1"].ToString().Replace("'", "''") + "' and " + col2 + " = '" + dtTemp2.Rows[level2]["Filter2"].ToString().Replace("'", "''") + "' and " + col3 + " = '" + dtTemp3.Rows[level3]["Filter3"].ToString().Replace("'", "''") + "'";
                         // The returned table is dropped. The call is made only for the totals it
                         // leaves in the ref arguments, which are then written into this level-3
                         // row.

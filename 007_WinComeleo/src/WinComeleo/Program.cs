@@ -46,7 +46,8 @@ namespace WinComeleo
 
             Global.Init();
             Global.CheckNewDownloads();
-            foreach (string config in Directory.GetFiles(Path.Combine(Application.StartupPath, "printconfig"), "*printconfig.xml"))
+            string printconfig = Path.Combine(Application.StartupPath, "printconfig");
+            foreach (string config in Directory.Exists(printconfig) ? Directory.GetFiles(printconfig, "*printconfig.xml") : new string[0])
             {
                 string target = Path.Combine(Global.DataLocation, Path.GetFileName(config));
                 if (!File.Exists(target))
