@@ -190,9 +190,15 @@ namespace UniReport.PDF
     // Finds the TrueType files of the families the callers name among the fonts installed here.
     public class FontResolver : PdfSharpCore.Fonts.IFontResolver
     {
+        // PdfSharpCore takes a resolver only before its first use: once another PDF writer of the
+        // process (the plug-in, Crystal's stand-in) has used the default one, that one stays.
         public static void Use()
         {
-            if (!(PdfSharpCore.Fonts.GlobalFontSettings.FontResolver is FontResolver)) PdfSharpCore.Fonts.GlobalFontSettings.FontResolver = new FontResolver();
+            try
+            {
+                if (!(PdfSharpCore.Fonts.GlobalFontSettings.FontResolver is FontResolver)) PdfSharpCore.Fonts.GlobalFontSettings.FontResolver = new FontResolver();
+            }
+            catch (InvalidOperationException) { }
         }
 
         public string DefaultFontName => "Helvetica";

@@ -17,10 +17,10 @@ namespace WinComeleo.Tests
     /// statistics. The PDF folder is set in the registry, so no folder dialog opens; a stand-in
     /// xdg-open on PATH notes the file the program shows instead of opening a viewer.
     /// </summary>
-    [TestFixture, Timeout(60000)]
+    [TestFixture, Timeout(30000)]
     public class PrintTests
     {
-        private string dir, pdfDir, shown, mdb, path;
+        private string dir, pdfDir, shown, mdb, path, cwd;
         private int id;
 
         private static string Repo(string file)
@@ -38,6 +38,7 @@ namespace WinComeleo.Tests
             File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh\necho \"$1\" >> '" + shown + "'\n");
             Process.Start("chmod", "+x " + Path.Combine(dir, "xdg-open")).WaitForExit();
             path = Environment.GetEnvironmentVariable("PATH");
+            cwd = Environment.CurrentDirectory;
             Environment.SetEnvironmentVariable("PATH", dir + ":" + path);
 
             Orders.Kunde = kunde;
@@ -108,10 +109,11 @@ namespace WinComeleo.Tests
         public void TearDown()
         {
             Environment.SetEnvironmentVariable("PATH", path);
+            Environment.CurrentDirectory = cwd;
             Database.Disconnect(false);
             foreach (string file in new[] { mdb, mdb + "-wal", mdb + "-shm" })
                 File.Delete(file);
-            if (Environment.GetEnvironmentVariable("KEEPDIR") == null) Directory.Delete(dir, true);
+            Directory.Delete(dir, true);
         }
 
         /// <summary>Runs the handler of a button of the order list with the order selected.</summary>
@@ -155,10 +157,6 @@ namespace WinComeleo.Tests
             Prepare("COMELEO");
             foreach (string file in new[] { "COMELEO.html", "COMELEO.jpg" })
                 File.Copy(Repo("stubs/Server/files/COMELEO/" + file), Path.Combine(dir, "COMELEO", file));
-            // The texts are read beside the program, which is the test runner here.
-            string texts = Path.Combine(System.Windows.Forms.Application.StartupPath, "CSLanguageV21.xml");
-            if (!File.Exists(texts))
-                File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSLanguageV21.xml"), texts);
             Orders.SelectedPrintID = id;
             Orders.Print();
 
@@ -170,6 +168,23 @@ namespace WinComeleo.Tests
             StringAssert.Contains((5 * 19.95m).ToString("#,##0.00") + " €", page);
             StringAssert.Contains((5 * 19.95 * 1.19).ToString("#,##0.00") + " €", page);
             StringAssert.DoesNotMatch("@[A-Z0-9]+@|>_[A-Z]", page);
+        }
+
+        [Test]
+        public void HtmlPrint_OwnLayoutCustomer_FillsItsTemplate_AndShowsPage()
+        {
+            Prepare("LORDEVAN");
+            File.WriteAllText(Orders.HTMLFileName, "<html>@KUNDE@\n<tr><td colspan=\"7\">SPLIT</td></tr>\n<p>@DETAILS@</p>\n"
+                + "<tr><td colspan=\"7\">SPLIT</td></tr>\n@TOTALMENGE@ @TOTAL@</html>");
+            File.Copy(Repo("stubs/Server/files/COMELEO/COMELEO.jpg"), Orders.JPEGFileName);
+            Orders.SelectedPrintID = id;
+            Orders.Print();
+
+            string page = File.ReadAllText(Shown());
+            StringAssert.EndsWith("LORDEVAN_1.html", Shown());
+            StringAssert.Contains("Modehaus Nord GmbH", page);
+            StringAssert.Contains("Shirt Basic", page);
+            StringAssert.Contains((5 * 19.95 * 1.19).ToString("#,##0.00"), page);
         }
 
         [Test]
@@ -238,12 +253,14 @@ namespace WinComeleo.Tests
         {
             Prepare("JOKER");
             File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "printconfig", "JOKERprintconfig.xml"), Path.Combine(Path.GetDirectoryName(mdb), "JOKERprintconfig.xml"), true);
+            // The plug-in's template path is relative to the program folder.
             Environment.CurrentDirectory = TestContext.CurrentContext.TestDirectory;
             ClickOnOrderList("btnOfflinePrint_Click");
 
-            string text = PdfText(Shown());
+            string pdf = Shown(), text = PdfText(pdf);
+            File.Delete(pdf);
             StringAssert.Contains("Modehaus Nord GmbH", text);
-            StringAssert.Contains("Shirt Basic", text);
+            StringAssert.Contains("A100 Shirt Basic 10 weiss 5 Stk", text);
         }
 
         [Test, SetCulture("de-DE")]
