@@ -4,6 +4,13 @@
 # The registry is pointed at the stand-in server where it names no server yet.
 set -e
 cd "$(dirname "$0")"
+# What a clean machine lacks: Mono, Xvfb, and the viewers xdg-open hands the printed files to.
+need=""
+for p in mono:mono-complete xvfb-run:xvfb xauth:xauth xdg-open:xdg-utils mupdf:mupdf dillo:dillo; do
+  command -v "${p%%:*}" >/dev/null || need="$need ${p#*:}"
+done
+[ -e /usr/share/fonts/truetype/dejavu/DejaVuSans.ttf ] || need="$need fonts-dejavu-core"
+[ -z "$need" ] || { apt-get update -qq && apt-get install -y -qq $need >/dev/null; }
 bin=$PWD/007_WinComeleo/src/WinComeleo/bin/Debug
 [ -e "$bin/WinComeleo_V4.exe" ] || dotnet build WinComeleo.slnx -nologo -v q -clp:ErrorsOnly
 export MONO_IOMAP=all
