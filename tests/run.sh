@@ -19,7 +19,7 @@ tools="$packages/nunit.consolerunner/3.16.3/tools"
 passed=0; failed=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   # The runner sits beside the tests, so the program finds its files in Application.StartupPath.
-  cp -rn "$tools"/. "$(dirname "$dll")/"
+  cp -rn "$tools"/. "$(dirname "$dll")/" || true
   runner="$(dirname "$dll")/nunit3-console.exe"
   # Each test assembly gets a fresh home (Mono's registry, %APPDATA%) and at most 15 minutes.
   home=$(mktemp -d)
