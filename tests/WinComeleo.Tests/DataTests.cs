@@ -34,18 +34,15 @@ namespace WinComeleo.Tests
             extensions.Columns.Add("ErweiterungsWert");
             Orders.Settings.SetSetting(Orders.ProgamSettings.EinProdBerProAuftrag.ToString(), false);
             Database.DataSource.Settings.Clear();
-            mdb = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", Orders.Kunde + ".mdb");
-            ServerDatabase.Build(mdb);
+            mdb = Sample.BuildDatabase(Orders.Kunde);
             Database.Connect(Orders.Kunde);
         }
 
         [TearDown]
         public void TearDown()
         {
-            Database.Disconnect(false);
+            Sample.DeleteDatabase(mdb);
             Environment.SetEnvironmentVariable("SERVER_DATABASE_FOLDER", null);
-            foreach (string file in new[] { mdb, mdb + "-wal", mdb + "-shm" })
-                File.Delete(file);
             Directory.Delete(dir, true);
         }
 

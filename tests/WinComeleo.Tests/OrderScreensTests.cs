@@ -29,12 +29,7 @@ namespace WinComeleo.Tests
             Orders.VertreterID = 1;
             Orders.LangArr = new string[10000];
             Orders.LangArrLang = "GE";
-            Global.DataLocation = dir;
-            Orders.Init(dir);
-            Orders.AuftragsDataset = new DataSet();
-            Orders.AuftragsDataset.ReadXmlSchema(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSDataSetV21.xsd"));
-            Orders.AuftragserweiterungenDataset = new DataSet();
-            Orders.AuftragserweiterungenDataset.Tables.Add("Auftragserweiterungen").Columns.Add("AuftragsID", typeof(int));
+            Sample.OpenOrders(dir);
             Orders.AuftragsArten = new Dictionary<int, AuftragsArt> { { 1, new AuftragsArt { AuftragsArtID = 1 } }, { 2, new AuftragsArt { AuftragsArtID = 2 } } };
             Database.DataSource.Settings.Clear();
 

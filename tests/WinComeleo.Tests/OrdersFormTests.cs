@@ -33,15 +33,7 @@ namespace WinComeleo.Tests
             Orders.VertreterID = 1;
             Orders.LangArr = new string[10000];
             Orders.LangArrLang = "GE";
-            Global.DataLocation = dir;
-            Orders.Init(dir);
-            Orders.AuftragsDataset = new DataSet();
-            Orders.AuftragsDataset.ReadXmlSchema(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSDataSetV21.xsd"));
-            Orders.AuftragserweiterungenDataset = new DataSet();
-            DataTable extensions = Orders.AuftragserweiterungenDataset.Tables.Add("Auftragserweiterungen");
-            extensions.Columns.Add("AuftragsID", typeof(int));
-            extensions.Columns.Add("ErweiterungsName");
-            extensions.Columns.Add("ErweiterungsWert");
+            Sample.OpenOrders(dir);
             Database.DataSource.Settings.Clear();
             // The download writes these user settings (Win_Benutzer) to the registry.
             foreach (Orders.ProgamSettings setting in new[] { Orders.ProgamSettings.EinProdBerProAuftrag, Orders.ProgamSettings.VerfuegbarkeitsCheckErzwingen })
@@ -50,8 +42,7 @@ namespace WinComeleo.Tests
             Orders.Settings.SetSetting(Orders.ProgamSettings.ZeigeLfzBis.ToString(), true);
 
             // The sample server database serves as the local one: customer 1001 gets a second discount kind.
-            mdb = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", Orders.Kunde + ".mdb");
-            ServerDatabase.Build(mdb);
+            mdb = Sample.BuildDatabase(Orders.Kunde);
             using (JetConnection connection = new JetConnection("Data Source=" + mdb))
             {
                 connection.Open();
@@ -81,9 +72,7 @@ namespace WinComeleo.Tests
         {
             form.Close();
             form.Dispose();
-            Database.Disconnect(false);
-            foreach (string file in new[] { mdb, mdb + "-wal", mdb + "-shm" })
-                File.Delete(file);
+            Sample.DeleteDatabase(mdb);
             Directory.Delete(dir, true);
         }
 

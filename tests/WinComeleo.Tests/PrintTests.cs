@@ -47,20 +47,11 @@ namespace WinComeleo.Tests
             Orders.BenutzerVollName = Orders.VertreterVollName = "Anna Adler";
             Orders.VertreterEmail = "anna@example.com";
             Orders.LangArrLang = "GE";
-            Global.DataLocation = dir;
             Global.RegWrite("PDFPrintingFolder", pdfDir);
             Global.RegWrite("Language", "GE");
-            Orders.Init(dir);
-            Orders.AuftragsDataset = new DataSet();
-            Orders.AuftragsDataset.ReadXmlSchema(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSDataSetV21.xsd"));
-            Orders.AuftragserweiterungenDataset = new DataSet();
-            DataTable extensions = Orders.AuftragserweiterungenDataset.Tables.Add("Auftragserweiterungen");
-            extensions.Columns.Add("AuftragsID", typeof(int));
-            extensions.Columns.Add("ErweiterungsName");
-            extensions.Columns.Add("ErweiterungsWert");
+            Sample.OpenOrders(dir);
 
-            mdb = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", kunde + ".mdb");
-            ServerDatabase.Build(mdb);
+            mdb = Sample.BuildDatabase(kunde);
             Database.Connect(kunde);
             Database.LoadSettingsAndTexts();
             Database.DataSource.Settings.Clear();
@@ -110,9 +101,7 @@ namespace WinComeleo.Tests
         {
             Environment.SetEnvironmentVariable("PATH", path);
             Environment.CurrentDirectory = cwd;
-            Database.Disconnect(false);
-            foreach (string file in new[] { mdb, mdb + "-wal", mdb + "-shm" })
-                File.Delete(file);
+            Sample.DeleteDatabase(mdb);
             Directory.Delete(dir, true);
         }
 

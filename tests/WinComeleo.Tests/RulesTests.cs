@@ -27,19 +27,11 @@ namespace WinComeleo.Tests
             Orders.LangArr = new string[10000];
             Orders.LangArr[168] = "PLZ/Ort";
             Orders.LangArrLang = "GE";
-            Global.DataLocation = dir;
-            Orders.Init(dir);
-            Orders.AuftragsDataset = new DataSet();
-            Orders.AuftragsDataset.ReadXmlSchema(Path.Combine(TestContext.CurrentContext.TestDirectory, "CSDataSetV21.xsd"));
-            DataTable extensions = Orders.AuftragserweiterungenDataset.Tables.Add("Auftragserweiterungen");
-            extensions.Columns.Add("AuftragsID", typeof(int));
-            extensions.Columns.Add("ErweiterungsName");
-            extensions.Columns.Add("ErweiterungsWert");
+            Sample.OpenOrders(dir);
             Database.DataSource.Settings.Clear();
             Orders.Settings.SetSetting(Orders.ProgamSettings.EinProdBerProAuftrag.ToString(), false);
             Orders.Settings.SetSetting(Orders.ProgamSettings.BildFarbenformat.ToString(), 4);
-            mdb = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", Orders.Kunde + ".mdb");
-            ServerDatabase.Build(mdb);
+            mdb = Sample.BuildDatabase(Orders.Kunde);
             Database.Connect(Orders.Kunde);
         }
 
@@ -48,9 +40,7 @@ namespace WinComeleo.Tests
         {
             Global.strKopfRabattLogik = "PR";
             Global.decKopfRabatt = 0;
-            Database.Disconnect(false);
-            foreach (string file in new[] { mdb, mdb + "-wal", mdb + "-shm" })
-                File.Delete(file);
+            Sample.DeleteDatabase(mdb);
             Directory.Delete(dir, true);
         }
 
