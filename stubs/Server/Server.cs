@@ -4,7 +4,7 @@
 // SOAP 1.1 requests the program's proxies send, from the server database (the data stand-in's SQLite file
 // CS<Kunde>.sqlite, see stubs/Data) and from folders of sample files and update files.
 // Start: mono Server.exe [port] [database folder] [files folder] [updates folder]; the database folder defaults to
-// the data stand-in's setting SERVER_DATABASE_FOLDER.
+// the data stand-in's folder (ServerDatabase.Folder).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -31,7 +31,7 @@ namespace WinComeleoServer
         public static void Main(string[] args)
         {
             string port = args.Length > 0 ? args[0] : "8085";
-            dataFolder = Path.GetFullPath(args.Length > 1 ? args[1] : Environment.GetEnvironmentVariable("SERVER_DATABASE_FOLDER") ?? "ServerDatabase");
+            dataFolder = Path.GetFullPath(args.Length > 1 ? args[1] : DataStandIn.ServerDatabase.Folder);
             filesFolder = Path.GetFullPath(args.Length > 2 ? args[2] : "files");
             updatesFolder = Path.GetFullPath(args.Length > 3 ? args[3] : "updates");
             zipFolder = Path.Combine(Path.GetTempPath(), "WinComeleoServer" + port);
