@@ -10,14 +10,16 @@ namespace DataStandIn
     public static class ServerDatabase
     {
         /// <summary>The folder of the server database files: appSettings key ServerDatabaseFolder of the running
-        /// program, else the environment variable SERVER_DATABASE_FOLDER, else ServerDatabase beside the program.</summary>
+        /// program, else the environment variable SERVER_DATABASE_FOLDER, else winCOMELEO/ServerDatabase in the user's
+        /// application data (~/.config under Mono), the folder start.sh uses.</summary>
         public static string Folder
         {
             get
             {
                 string folder = ConfigurationManager.AppSettings["ServerDatabaseFolder"];
                 if (string.IsNullOrEmpty(folder)) folder = Environment.GetEnvironmentVariable("SERVER_DATABASE_FOLDER");
-                if (string.IsNullOrEmpty(folder)) folder = "ServerDatabase";
+                if (string.IsNullOrEmpty(folder))
+                    folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "ServerDatabase");
                 return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, folder);
             }
         }

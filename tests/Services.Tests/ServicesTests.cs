@@ -24,6 +24,7 @@ namespace Services.Tests
         public void StartServer()
         {
             dir = Path.Combine(Path.GetTempPath(), "ServicesTests" + Process.GetCurrentProcess().Id);
+            Environment.SetEnvironmentVariable("SERVER_DATABASE_FOLDER", Path.Combine(dir, "ServerDatabase"));
             serverDb = Path.Combine(DataStandIn.ServerDatabase.Folder, "CSCOMELEO.sqlite");
             DataStandIn.ServerDatabase.Build(serverDb);
             string updates = Directory.CreateDirectory(Path.Combine(dir, "updates", "999999999")).Parent.FullName;

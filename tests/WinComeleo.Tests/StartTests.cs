@@ -57,10 +57,12 @@ namespace WinComeleo.Tests
                 Assert.AreEqual(1, grid.Rows.Count);
                 Assert.AreEqual("Kunde von Vertreter 1", ((DataRowView)grid.Rows[0].DataBoundItem)["KundeName1"]);
                 Assert.IsNotEmpty(Orders.LangArr[39], "language texts from the local database");
+                grid.Rows[0].Selected = true;
             }
             finally
             {
-                Program.AppMainForm.Close();
+                // As Application.Exit does at the restart after a download: the main window goes with an order selected.
+                Program.AppMainForm.Dispose();
                 Database.Disconnect(false);
             }
         }

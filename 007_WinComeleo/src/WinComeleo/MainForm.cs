@@ -124,6 +124,18 @@ namespace WinComeleo
                 GlobalUtils.SendMessage(target.Handle, message, 0, 0);
         }
 
+        /// <summary>
+        /// The children go first, while this window still has its handle: under Mono a grid clears its
+        /// selection when it is disposed, and the order list then posts its button states here.
+        /// </summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+                foreach (Form child in MdiChildren)
+                    child.Dispose();
+            base.Dispose(disposing);
+        }
+
         protected override void WndProc(ref Message m)
         {
             bool enabled = m.LParam != IntPtr.Zero;
