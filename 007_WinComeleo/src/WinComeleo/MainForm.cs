@@ -80,7 +80,12 @@ namespace WinComeleo
             if (!File.Exists(Path.Combine(Global.DataLocation, Orders.Kunde + ".mdb")))
                 StartDownload();
             else
+            {
                 m_Screens[MenuActions.Auftrags](this, e);
+                // Under Mono the child's activation takes the focus from its grid with no Enter after it, and
+                // only the grid's Enter enables "Neu": the focus goes to the next control and back.
+                BeginInvoke((MethodInvoker)(() => { Control grid = ActiveMdiChild.ActiveControl; ActiveMdiChild.SelectNextControl(grid, true, true, true, true); grid.Select(); }));
+            }
         }
 
         /// <summary>Shows customer, representative and the date of the last data download.</summary>
