@@ -157,6 +157,7 @@ namespace WinComeleo
             if (Orders.KundenRabattTable == null)
                 Orders.initKundenRabattTable();
             lstPositionen.ImageFolder = Orders.Location + "\\" + Orders.Kunde;
+            lstPositionen.KundenID = KundenID;
             lblStatus.Text = (AuftragsArt == null ? "" : AuftragsArt.AuftragsArtText) + "  " + ProduktbereichText + "  "
                 + TerminAb.ToShortDateString() + " - " + TerminBis.ToShortDateString() + "  " + KopfterminText;
             Fill(cbFilter1, Database.GetFilter1(FilterProduktbereichID, AuftragsArt, KopfterminText, TerminAb, TerminBis, AuftragsID));

@@ -75,6 +75,8 @@ namespace WinComeleo.Components
             get { return m_AllowMultiSelect; }
             set { m_AllowMultiSelect = value; }
         }
+        /// <summary>The order's customer, whose pack-unit rule a click on a size box follows.</summary>
+        public int KundenID { get; set; }
 
         private Hashtable Bild1Hash = new System.Collections.Hashtable();
         private Hashtable Bild2Hash = new System.Collections.Hashtable();
@@ -565,7 +567,7 @@ namespace WinComeleo.Components
 
                         // The quantity is changed directly on the item. The Invalidate below then
                         // repaints the new totals.
-                        ali.Increase(asb.Groessen);
+                        ali.Increase(asb.Groessen, 1, KundenID, ali.ProduktbereichID);
                         m_GroessenClick = true;
                     }
                 }

@@ -2313,74 +2313,6 @@ namespace WinComeleo.Components
         }
 
         /// <summary>
-        /// Adds one unit to the quantity of size slot gr, counted from 1. Any gr outside 1 to 19
-        /// matches no case and is silently ignored. The increment is unchecked int arithmetic.
-        /// </summary>
-        public void Increase(int gr)
-        {
-            switch (gr)
-            {
-                case 1:
-                    m_ME01++;
-                    break;
-                case 2:
-                    m_ME02++;
-                    break;
-                case 3:
-                    m_ME03++;
-                    break;
-                case 4:
-                    m_ME04++;
-                    break;
-                case 5:
-                    m_ME05++;
-                    break;
-                case 6:
-                    m_ME06++;
-                    break;
-                case 7:
-                    m_ME07++;
-                    break;
-                case 8:
-                    m_ME08++;
-                    break;
-                case 9:
-                    m_ME09++;
-                    break;
-                case 10:
-                    m_ME10++;
-                    break;
-                case 11:
-                    m_ME11++;
-                    break;
-                case 12:
-                    m_ME12++;
-                    break;
-                case 13:
-                    m_ME13++;
-                    break;
-                case 14:
-                    m_ME14++;
-                    break;
-                case 15:
-                    m_ME15++;
-                    break;
-                case 16:
-                    m_ME16++;
-                    break;
-                case 17:
-                    m_ME17++;
-                    break;
-                case 18:
-                    m_ME18++;
-                    break;
-                case 19:
-                    m_ME19++;
-                    break;
-            }
-        }
-
-        /// <summary>
         /// Adds anzahl sales units to size column gr (1 to 19), or one assortment when gr is 0, or
         /// toggles half mode when gr is -1. When the availability check is enforced and the new
         /// value would exceed stock, the change is undone and the method returns.
@@ -2394,7 +2326,7 @@ namespace WinComeleo.Components
 
             //*** wird WinComeleo nur eingessetzt wenn die hier angehängte SQL-Anweisung true ergibt ***
             // Kunden-Abfrage, ob "keine Griffeinhaliten" markiert worden ist
-            DataTable dtKundenStammdatenWerbemittel = Database.Execute("SELECT * FROM Kunden WHERE KundenID = " + iKundenID + "AND KundenText01 = '" + iProduktbereichID + "'");
+            DataTable dtKundenStammdatenWerbemittel = Database.Execute("SELECT * FROM Kunden WHERE KundenID = " + iKundenID + " AND KundenText01 = '" + iProduktbereichID + "'");
 
 
 
