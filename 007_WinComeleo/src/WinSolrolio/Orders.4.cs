@@ -94,19 +94,17 @@ namespace WinComeleo
                             : Orders.LangArr[(int)GetSettingString("OrderDetailFilter1LabelTextID", Properties.Settings.Default.OrderDetailFilter1LabelTextID)];
 
 
-            // Filter 2 and filter 3 pass the filter 1 default to GetSettingString but fall back to
-            // their own default index, so the two lookups can use different indexes.
-            chkFilter2.Text = Orders.LangArr[(int)GetSettingString("OrderDetailFilter2LabelTextID", Properties.Settings.Default.OrderDetailFilter1LabelTextID)] == null
+            chkFilter2.Text = Orders.LangArr[(int)GetSettingString("OrderDetailFilter2LabelTextID", Properties.Settings.Default.OrderDetailFilter2LabelTextID)] == null
                             ? (Orders.LangArr[Properties.Settings.Default.OrderDetailFilter2LabelTextID] == null
                                     ? "Level2"
                                     : Orders.LangArr[Properties.Settings.Default.OrderDetailFilter2LabelTextID])
-                            : Orders.LangArr[(int)GetSettingString("OrderDetailFilter2LabelTextID", Properties.Settings.Default.OrderDetailFilter1LabelTextID)];
+                            : Orders.LangArr[(int)GetSettingString("OrderDetailFilter2LabelTextID", Properties.Settings.Default.OrderDetailFilter2LabelTextID)];
 
-            chkFilter3.Text = Orders.LangArr[(int)GetSettingString("OrderDetailFilter3LabelTextID", Properties.Settings.Default.OrderDetailFilter1LabelTextID)] == null
+            chkFilter3.Text = Orders.LangArr[(int)GetSettingString("OrderDetailFilter3LabelTextID", Properties.Settings.Default.OrderDetailFilter3LabelTextID)] == null
                             ? (Orders.LangArr[Properties.Settings.Default.OrderDetailFilter3LabelTextID] == null
                                     ? "Level3"
                                     : Orders.LangArr[Properties.Settings.Default.OrderDetailFilter3LabelTextID])
-                            : Orders.LangArr[(int)GetSettingString("OrderDetailFilter3LabelTextID", Properties.Settings.Default.OrderDetailFilter1LabelTextID)];
+                            : Orders.LangArr[(int)GetSettingString("OrderDetailFilter3LabelTextID", Properties.Settings.Default.OrderDetailFilter3LabelTextID)];
         }
 
         /// <summary>
@@ -607,7 +605,7 @@ namespace WinComeleo
 
             for (int row = 0; row < gr.RowCount; row++)
             {
-                gr.Rows[row].Height = 16;
+                gr.Rows[row].Height = 18;
                 for (int col = 0; col < gr.ColumnCount; col++)
                 {
                     if (row == 0)
