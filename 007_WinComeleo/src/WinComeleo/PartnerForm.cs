@@ -69,7 +69,14 @@ namespace WinComeleo
                 int auftragsID = CreateOrder(((DataRowView)gridCustomers.CurrentRow.DataBoundItem).Row);
                 using (Kunde header = new Kunde(auftragsID, false))
                 {
-                    header.ShowDialog(this);
+                    // A cancelled header takes its new order away again.
+                    if (header.ShowDialog(this) != DialogResult.OK)
+                    {
+                        Orders.AuftragsDataset.Tables["Auftraege"].Rows.Remove(Orders.AuftragsDataset.Tables["Auftraege"].Select("AuftragsID = " + auftragsID)[0]);
+                        foreach (DataRow extension in Orders.AuftragserweiterungenDataset.Tables["Auftragserweiterungen"].Select("AuftragsID = " + auftragsID))
+                            extension.Table.Rows.Remove(extension);
+                        Orders.WriteOrdersFile();
+                    }
                 }
             }
             this.DialogResult = DialogResult.OK;
