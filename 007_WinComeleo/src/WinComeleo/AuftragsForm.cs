@@ -375,6 +375,7 @@ namespace WinComeleo
                 }
                 Orders.AuftragsDataset.AcceptChanges();
             }
+            Orders.WriteOrdersFile();
 
             //Pulisco variabili globali
             GlobalClipboard.OrderItem = null;
