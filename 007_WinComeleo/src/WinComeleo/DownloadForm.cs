@@ -207,18 +207,20 @@ namespace WinComeleo
                 {
                     Log.Error("Fehler beim Ticketholen auf " + Orders.ServiceServerAddress + ": " + ex2.Message, ex2);
                     MessageBox.Show(strLanguage, Orders.LangArr[36], MessageBoxButtons.OK, MessageBoxIcon.Error);
+                    return false;
                 }
             }
-            if (sValue == null)
+            if (sValue == null || sValue.ToString().Length == 0 || !CheckIstGeperrt(Benutzer1, Kunde))
             {
-                return false;
-            };
-            if (sValue.ToString().Length == 0)
-            {
+                if (Orders.LangArrLang.ToUpper() == "GE")
+                    strLanguage = "Die Anmeldung von " + Benutzer1 + " wurde abgelehnt.";
+                else
+                    strLanguage = "The login of " + Benutzer1 + " was refused.";
+                MessageBox.Show(strLanguage, Orders.LangArr[36], MessageBoxButtons.OK, MessageBoxIcon.Error);
                 return false;
             };
 
-            return CheckIstGeperrt(Benutzer1, Kunde);            
+            return true;
         }
 
         private static bool CheckIstGeperrt(string BenutzerName, string Kunde)
