@@ -172,7 +172,7 @@ namespace WinComeleo
             {
                 AuftragsArt art = arten[cboAuftragsart.SelectedIndex];
                 order["AuftragsartID"] = art.AuftragsArtID;
-                order["AuftragsartText"] = art.AuftragsartTextNLS;
+                order["AuftragsartText"] = art.AuftragsartTextNLS ?? art.AuftragsArtText;
             }
 
             int auftragsID = Convert.ToInt32(order["AuftragsID"]);
