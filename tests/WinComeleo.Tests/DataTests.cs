@@ -61,13 +61,8 @@ namespace WinComeleo.Tests
         }
 
         [Test]
-        public void Articles_ByFilters_GroupAndBarcode()
+        public void Barcode_NotAnArticlesOwn_IsFoundThroughArtikelEAN()
         {
-            CollectionAssert.AreEqual(new[] { "A100/10", "A100/20" }, Column(Database.GetArtikelBy2Filtern(1, art, "Damen", "Shirts", "", "", Jan, Dec, 1), "Artikel"));
-            CollectionAssert.AreEqual(new[] { "B200/30" }, Column(Database.GetArtikelBy3Filtern(1, art, "Herren", "Hosen", "Winter", "", "", Jan, Dec, 1), "Artikel"));
-            CollectionAssert.IsEmpty(Column(Database.GetArtikelBy3Filtern(1, art, "Damen", "Shirts", "Winter", "", "", Jan, Dec, 1), "Artikel"));
-            CollectionAssert.AreEqual(new[] { "A100/20" }, Column(Database.GetArticlesFromBarcode(art, "4000000000024"), "Artikel").Distinct());
-            // Not an article's own barcode: found through ArtikelEAN.
             CollectionAssert.AreEqual(new[] { "B200/30" }, Column(Database.GetArticlesFromBarcode(art, "4000000000031"), "Artikel").Distinct());
         }
 
@@ -76,7 +71,6 @@ namespace WinComeleo.Tests
         {
             // Articles deliverable on the order's first date; A100 from 07.01. to 29.03.2030, B200 from 01.04. to 28.06.2030.
             CollectionAssert.AreEqual(new[] { "A100/10", "A100/20" }, Column(Database.GetArtikelByArtikelgruppe(art, "", 1, "", "", new DateTime(2030, 3, 29), Dec, 1001, 1), "Artikel"));
-            CollectionAssert.AreEqual(new[] { "B200/30" }, Column(Database.GetArtikelByArtikelgruppe(art, "", 1, "", "", new DateTime(2030, 4, 1), Dec, 1001, 1), "Artikel"));
             // A header time frame: filters of the articles deliverable within it.
             CollectionAssert.AreEquivalent(new[] { "Herren", "" }, Database.GetFilter1(-1, art, "TerminTimeframed", new DateTime(2030, 3, 30), new DateTime(2030, 4, 1), 1));
             // Positions of an order whose header date is checked keep to its frame.

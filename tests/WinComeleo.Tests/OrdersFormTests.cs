@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using DataStandIn;
@@ -21,7 +22,7 @@ namespace WinComeleo.Tests
         private string dir;
         private string mdb;
         private OrdersForm form;
-        private readonly Queue<KeyValuePair<Func<Form, bool>, Action<Form>>> steps = new Queue<KeyValuePair<Func<Form, bool>, Action<Form>>>();
+        private readonly Dialogs dialogs = new Dialogs();
 
         [SetUp]
         public void SetUp()
@@ -81,20 +82,9 @@ namespace WinComeleo.Tests
             return (T)f.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).GetValue(f);
         }
 
-        /// <summary>A step for the next dialog of type T (the topmost open form).</summary>
-        private void Then<T>(Action<T> step) where T : Form
-        {
-            steps.Enqueue(new KeyValuePair<Func<Form, bool>, Action<Form>>(f => f is T, f => step((T)f)));
-        }
-
-        private void ThenCloseMessageBox()
-        {
-            steps.Enqueue(new KeyValuePair<Func<Form, bool>, Action<Form>>(f => f.GetType().Name.Contains("MessageBox"), f => f.Close()));
-        }
-
         private void Positions(string me01, string discount1, string discount2, string button)
         {
-            Then<PositionForm>(f =>
+            dialogs.Then<PositionForm>(f =>
             {
                 if (me01 != null) Field<TextBox>(f, "ME01").Text = me01;
                 Field<TextBox>(f, "rabattWert01").Text = discount1;
@@ -103,31 +93,9 @@ namespace WinComeleo.Tests
             });
         }
 
-        /// <summary>Works the queued steps while the screen's code runs its dialogs; after 20 s every dialog is closed.</summary>
         private void Run(Action screen)
         {
-            int ticks = 0;
-            Timer timer = new Timer { Interval = 100 };
-            timer.Tick += (s, e) =>
-            {
-                Form top = Application.OpenForms[Application.OpenForms.Count - 1];
-                if (++ticks > 200)
-                {
-                    timer.Stop();
-                    for (int i = Application.OpenForms.Count - 1; i >= 0; i--)
-                        if (Application.OpenForms[i] != form) Application.OpenForms[i].Close();
-                }
-                else if (steps.Count > 0 && top.Visible && steps.Peek().Key(top))
-                {
-                    // Run after the tick: a message box opened by the step must not block the timer.
-                    Action<Form> step = steps.Dequeue().Value;
-                    top.BeginInvoke((MethodInvoker)(() => step(top)));
-                }
-            };
-            timer.Start();
-            screen();
-            timer.Stop();
-            Assert.AreEqual(0, steps.Count, "dialog steps left");
+            dialogs.Run(screen, form);
         }
 
         private DataRow Article(string description, int farbnummer)
@@ -159,7 +127,7 @@ namespace WinComeleo.Tests
             Run(() => { form.AddArticle(Article("Shirt", 10)); form.AddArticle(Article("Shirt", 20)); form.AddArticle(Article("Chino", 30)); });
             form.SelectAllPositions();
 
-            Then<MultiSelectedPositionForm>(f =>
+            dialogs.Then<MultiSelectedPositionForm>(f =>
             {
                 Field<CheckBox>(f, "checkBoxAuswahl01").CheckState = CheckState.Unchecked;
                 Field<Button>(f, "button1").PerformClick();
@@ -182,8 +150,7 @@ namespace WinComeleo.Tests
         {
             DataRow row = null;
             Positions("6", "60", "50", "button1");
-            ThenCloseMessageBox();
-            Then<PositionForm>(f => Field<Button>(f, "button2").PerformClick());
+            dialogs.ThenAnswer("OK").Then<PositionForm>(f => Field<Button>(f, "button2").PerformClick());
             Run(() => row = form.AddArticle(Article("Shirt", 10)));
 
             Assert.IsNull(row);
@@ -203,11 +170,52 @@ namespace WinComeleo.Tests
                 Assert.IsTrue(positionForm.MindestmengeErreicht(item));
             }
 
-            ArtikelsListItem trousers = new ArtikelsListItem { Artikel = "B200" };
-            trousers.Increase(1, 1, 1001, 2);
-            trousers.Increase(2, 3, 1001, 2);
-            Assert.AreEqual(2, trousers.ME01);
-            Assert.AreEqual(6, trousers.ME02);
+            // A click on the first size box of the trousers (pack unit 2) adds a pack, and the position is saved.
+            Positions("2", "0", "0", "button1");
+            Run(() => form.AddArticle(Article("Chino", 30)));
+            form.lstPositionen.Refresh();
+            SortimentBox box = (SortimentBox)((System.Collections.Hashtable)typeof(ArtikelsListBox).GetField("Sortiments", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form.lstPositionen))["0.1"];
+            int width = form.lstPositionen.Width, click = Enumerable.Range(0, width * form.lstPositionen.Height).First(i => box.inRect(i % width, i / width));
+            typeof(Control).GetMethod("OnMouseUp", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(form.lstPositionen, new object[] { new MouseEventArgs(MouseButtons.Left, 1, click % width, click / width, 0) });
+            Application.DoEvents();
+            Assert.AreEqual(4, Orders.AuftragsDataset.Tables["Auftragspositionen"].Select("AuftragsID = 1").Single()["ME01"]);
+            StringAssert.Contains("<ME01>4</ME01>", File.ReadAllText(Path.Combine(dir, Orders.Kunde + "Dataset.xml")));
+        }
+
+        [Test]
+        public void ExistingPosition_ChangedInPositionForm_AndSaved()
+        {
+            Positions("6", "10", "0", "button1");
+            Run(() => form.AddArticle(Article("Shirt", 10)));
+            form.lstPositionen.SelectedIndex = 0;
+
+            Positions("8", "5", "0", "button1");
+            Run(() => form.ChangeSelectedPositions());
+
+            DataRow row = Orders.AuftragsDataset.Tables["Auftragspositionen"].Select("AuftragsID = 1").Single();
+            Assert.AreEqual(8, row["ME01"]);
+            Assert.AreEqual(5m, row["Rabatt1Value"]);
+            Assert.AreEqual(8 * 19.95m * 0.95m, Convert.ToDecimal(row["TotalWertMitPositionsrabatt"]));
+            Assert.AreEqual(8, form.lstPositionen[0].ME01);
+            StringAssert.Contains("<ME01>8</ME01>", File.ReadAllText(Path.Combine(dir, Orders.Kunde + "Dataset.xml")));
+        }
+
+        [Test]
+        public void Articles_PickedByFiltersSearchBoxAndBarcode()
+        {
+            Func<string[]> shown = () => ((DataTable)form.gridArtikel.DataSource).Rows.Cast<DataRow>().Select(r => r["Artikel"] + "/" + r["Farbnummer"]).ToArray();
+            // The search by article group finds what is deliverable on the order's first date (shirts from 07.01.2030).
+            form.TerminAb = new DateTime(2030, 2, 1);
+            form.cbFilter1.SelectedItem = "Herren";
+            form.cbFilter2.SelectedItem = "Hosen";
+            CollectionAssert.AreEqual(new[] { "B200/30" }, shown());
+            form.txtSearch.Text = "A100";
+            CollectionAssert.AreEqual(new[] { "A100/10", "A100/20" }, shown());
+            form.cbFilter3.SelectedItem = "Winter";
+            CollectionAssert.AreEqual(new[] { "B200/30" }, shown());
+            form.cbSearchKind.SelectedIndex = 3;
+            form.txtSearch.Text = "4000000000024";
+            CollectionAssert.AreEqual(new[] { "A100/20" }, shown().Distinct());
         }
     }
 }
