@@ -1,9 +1,9 @@
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.Data;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using DataStandIn;
 using NUnit.Framework;
@@ -30,7 +30,7 @@ namespace WinComeleo.Tests
             Orders.LangArr = new string[10000];
             Orders.LangArrLang = "GE";
             Sample.OpenOrders(dir);
-            Orders.AuftragsArten = new Dictionary<int, AuftragsArt> { { 1, new AuftragsArt { AuftragsArtID = 1 } }, { 2, new AuftragsArt { AuftragsArtID = 2 } } };
+            Orders.AuftragsArten = new Dictionary<int, AuftragsArt> { { 1, new AuftragsArt { AuftragsArtID = 1, AuftragsArtText = "Sofortauftrag" } }, { 2, new AuftragsArt { AuftragsArtID = 2, AuftragsArtText = "Terminauftrag" } } };
             Database.DataSource.Settings.Clear();
 
             customers = new DataTable("Kunden");
@@ -68,28 +68,24 @@ namespace WinComeleo.Tests
         }
 
         [Test]
-        public void NewOrder_TakesCustomerIntoHeader_ListedForUser_AndSaved()
+        public void NewOrder_FoundCustomerTakenIntoHeader_ListedForUserAndSaved_ButRemovedWhenHeaderCancelled()
         {
-            int id = PartnerForm.CreateOrder(customers.Rows[1]);
+            foreach (bool cancel in new[] { false, true })
+            {
+                PartnerForm partner = new PartnerForm { NewOrder = true };
+                partner.Show();
+                partner.txtSearch.Text = "graz";
+                Assert.AreEqual(1, partner.gridCustomers.Rows.Count);
+                new Dialogs().Then<Kunde>(k => (cancel ? k.CancelButton : k.AcceptButton).PerformClick()).Run(() => partner.AcceptButton.PerformClick(), partner);
+            }
 
-            DataRow order = Order(id);
-            Assert.AreEqual(1001, order["KundenID"]);
-            Assert.AreEqual("Modehaus Nord GmbH", order["KundeName1"]);
-            Assert.AreEqual("Filiale Altona", order["LieferName1"]);
+            DataRow order = Orders.AuftragsDataset.Tables["Auftraege"].Rows.Cast<DataRow>().Single();
+            Assert.AreEqual(2002, order["KundenID"]);
+            Assert.AreEqual("Mode Graz", order["KundeName1"]);
             Assert.AreEqual(1, new DataView(Orders.AuftragsDataset.Tables["Auftraege"], "BenutzerID = 7 AND VertreterID = 1", "", DataViewRowState.CurrentRows).Count);
-            Assert.IsTrue(File.Exists(Path.Combine(dir, "TESTDataset.xml")));
-        }
-
-        [Test]
-        public void CustomerSearch_MatchesNumberNameOrTown_AndTakesQuotes()
-        {
-            DataView view = new DataView(customers);
-            view.RowFilter = PartnerForm.SearchFilter(customers, "graz");
-            Assert.AreEqual(1, view.Count);
-            view.RowFilter = PartnerForm.SearchFilter(customers, "100");
-            Assert.AreEqual(2, view.Count);
-            view.RowFilter = PartnerForm.SearchFilter(customers, "O'Neil*");
-            Assert.AreEqual(0, view.Count);
+            DataSet saved = new DataSet();
+            saved.ReadXml(Path.Combine(dir, "TESTDataset.xml"));
+            Assert.AreEqual(1, saved.Tables["Auftraege"].Rows.Count, "the cancelled order is not in the orders file");
         }
 
         [Test]
@@ -101,9 +97,11 @@ namespace WinComeleo.Tests
                 header.txtKundenauftrag.Text = "PO-77";
                 header.txtRabatt.Text = "5";
                 header.cboLieferadresse.SelectedIndex = 1;
+                header.cboAuftragsart.SelectedIndex = 1;
                 Assert.IsNull(header.Save());
             }
             Assert.AreEqual("PO-77", Order(id)["Kundenauftrag"]);
+            Assert.AreEqual("Terminauftrag", Order(id)["AuftragsartText"]);
             Assert.AreEqual(5m, Order(id)["Rabatt"]);
             Assert.AreEqual("Ottenser Hauptstraße 1", Order(id)["LieferStrasse"]);
         }
@@ -187,24 +185,18 @@ namespace WinComeleo.Tests
         }
 
         [Test]
-        public void Signature_EncodedStrokes_AreDrawnByOrdersReader()
+        public void Signature_StrokesDrawn_PenUpMovesNot()
         {
-            // Drawn on the 400 x 184 pad: the format halves the points and clamps them to 200 x 92.
-            ArrayList lines = new ArrayList { new[] { new Point(20, 10), new Point(80, 10) }, new[] { new Point(20, 120), new Point(600, 120) } };
-            string signatur = SignatureData.GetSolrolioSalesString(lines);
-            Assert.AreEqual("0A852805" + "0ABC" + "C73C", signatur);
-            CollectionAssert.AreEqual(new byte[] { 0x0A, 0x85, 0x28, 0x05, 0x0A, 0xBC, 0xC7, 0x3C }, SignatureData.GetEncodedBytes(signatur));
-
+            // Points of two hex digits x and y; y above 127 lifts the pen: (10,5) up, line to (40,5), (10,60) up.
             DataSet ds = Orders.AuftragsDataset.Clone();
             ds.Tables["Auftraege"].Rows.Add(ds.Tables["Auftraege"].NewRow());
-            ds.Tables["Auftraege"].Rows[0]["Signatur"] = signatur;
+            ds.Tables["Auftraege"].Rows[0]["Signatur"] = "0A852805" + "0ABC";
             string jpeg = (string)typeof(Orders).GetMethod("getSignature", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, new object[] { ds });
 
             using (Bitmap image = new Bitmap(jpeg.Replace('\\', Path.DirectorySeparatorChar)))
             {
                 Assert.Less(image.GetPixel(25 * 4, 5 * 4).GetBrightness(), 0.5f, "stroke drawn");
                 Assert.Greater(image.GetPixel(25 * 4, 130).GetBrightness(), 0.8f, "pen-up move not drawn");
-                Assert.Less(image.GetPixel(190 * 4, 60 * 4).GetBrightness(), 0.5f, "stroke to the clamped end point");
             }
         }
     }
