@@ -1,6 +1,8 @@
 using System;
+using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
@@ -90,7 +92,22 @@ namespace Services.Tests
         public void CheckLogin(string user, string password, bool expected)
         {
             Login(user, password);
+            // A refused login is told in one message box, which the user closes.
+            List<Form> boxes = new List<Form>();
+            System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 100 };
+            timer.Tick += (s, e) =>
+            {
+                Form box = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.GetType().Name.Contains("MessageBox") && f.Visible && !boxes.Contains(f));
+                if (box != null)
+                {
+                    boxes.Add(box);
+                    box.Close();
+                }
+            };
+            timer.Start();
             Assert.AreEqual(expected, DownloadForm.CheckLogin(null));
+            timer.Stop();
+            Assert.AreEqual(expected ? 0 : 1, boxes.Count);
         }
 
         [Test]
