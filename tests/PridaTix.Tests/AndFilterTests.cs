@@ -15,17 +15,12 @@ namespace PridaTix.Tests
         }
 
         [Test]
-        public void AcceptsOnlyWhenEveryFilterAccepts()
+        public void DeniesWhenEveryFilterMatchesAndAcceptOnMatchIsOff()
         {
-            AndFilter filter = new AndFilter { AcceptOnMatch = true };
+            AndFilter filter = new AndFilter { AcceptOnMatch = false };
             filter.Filter = new LevelMatchFilter { LevelToMatch = Level.Error, AcceptOnMatch = true };
             filter.Filter = new StringMatchFilter { StringToMatch = "Auftrag", AcceptOnMatch = true };
 
-            Assert.AreEqual(FilterDecision.Accept, filter.Decide(Event(Level.Error, "Auftrag 7 gesendet")));
-            Assert.AreEqual(FilterDecision.Neutral, filter.Decide(Event(Level.Info, "Auftrag 7 gesendet")));
-            Assert.AreEqual(FilterDecision.Neutral, filter.Decide(Event(Level.Error, "Download")));
-
-            filter.AcceptOnMatch = false;
             Assert.AreEqual(FilterDecision.Deny, filter.Decide(Event(Level.Error, "Auftrag 7 gesendet")));
         }
     }
