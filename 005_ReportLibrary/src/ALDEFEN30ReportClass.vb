@@ -60,7 +60,7 @@ Public Class ALDEFEN30ReportClass
         Dim strConn As String = ""
         ' VB does not treat \\ as an escape, so this segment contains two literal backslashes.
         ' The database file is named after Customer.
-        strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), Me.Customer + ".mdb")
+        strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Me.Customer + ".mdb")
 
         Dim myConnection As New OleDbConnection(strConn)
         Dim cmd As New OleDbCommand(strsql, myConnection)
@@ -1009,7 +1009,7 @@ Public Class ALDEFEN30ReportClass
 
         Dim ds As New DataSet
         Dim strCon As String = ""
-        strCon = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), Me.Customer + ".mdb")
+        strCon = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Me.Customer + ".mdb")
 
         Dim cn As New OleDbConnection
         cn = New OleDbConnection(strCon)

@@ -1578,7 +1578,7 @@ Public Class HUBERHOLDING40MetroReportClass
 
 
         myDB = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
-                                  System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), Customer & ".mdb")
+                                  System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Customer & ".mdb")
 
         Dim cmd As OleDb.OleDbConnection = New OleDb.OleDbConnection
         cmd = New OleDb.OleDbConnection(myDB)

@@ -1768,7 +1768,7 @@ Public Class HUBERHOLDING40ReportClass
 
         sSql = "SELECT * FROM Kunden"
 
-        _connectto = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), Customer & ".mdb")
+        _connectto = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Customer & ".mdb")
 
         Dim oledbconnection As New OleDb.OleDbConnection
         oledbconnection = New OleDb.OleDbConnection(_connectto)

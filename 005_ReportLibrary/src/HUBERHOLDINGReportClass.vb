@@ -2410,7 +2410,7 @@ YP2,
         strSQL = "SELECT * FROM " & "Kunden"
 
         constr = ""
-        constr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), Customer & ".mdb")
+        constr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Customer & ".mdb")
 
         con = New System.Data.OleDb.OleDbConnection
 

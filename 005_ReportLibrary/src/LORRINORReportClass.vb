@@ -1284,7 +1284,7 @@ Public Class LORRINORReportClass
         Dim strConnect As String
         strConnect = ""
         '''''
-        strConnect = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), Customer & ".mdb")
+        strConnect = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Customer & ".mdb")
 
         Dim conn As OleDbConnection
         conn = New OleDbConnection

@@ -585,7 +585,7 @@ Public Class ZALSAVO30ReportClass
         sqlConnectionBuilder.Provider = "Microsoft.Jet.OLEDB.4.0"
         ' The settings database is the per-customer Access file under the user's application data
         ' folder.
-        sqlConnectionBuilder.DataSource = System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winSOLROLIO\\winSOLROLIO"), Customer + ".mdb")
+        sqlConnectionBuilder.DataSource = System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Customer + ".mdb")
         sqlConnection.ConnectionString = sqlConnectionBuilder.ConnectionString
 
         ' Fill opens and closes the connection itself. Any read error is swallowed, and

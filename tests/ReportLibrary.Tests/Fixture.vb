@@ -61,7 +61,7 @@ Module Fixture
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Folder, "config"))
         Environment.SetEnvironmentVariable("SERVER_DATABASE_FOLDER", Path.Combine(Folder, "server"))
-        Dim local As String = Path.Combine(Folder, "config", "winSOLROLIO", "winSOLROLIO")
+        Dim local As String = Path.Combine(Folder, "config", "winCOMELEO", "winCOMELEO")
         Sqlite(Path.Combine(local, "ZALSAVO30.mdb"), "Settings", "SettingName, SettingValue, SettingHeader",
                {"FilterColumn1Name", "ProduktbereichText", ""}, {"FilterColumn2Name", "Artikelgruppe", ""}, {"FilterColumn3Name", "Farbe", ""})
         Sqlite(Path.Combine(local, "LORRINOR.mdb"), "Vertreter", "VertreterID int, Name1, Strasse, PLZ, Ort, Telefon, Telefax, Email",
