@@ -4,8 +4,8 @@ Imports UniReport.PDF.Enumerators
 
 ''' <summary>
 ''' The plain order confirmation, A4 portrait: the order header, one line per position with its
-''' sizes and quantities below it, and the order total. RENVALIA, PROX and OGE print with it too.
-''' It needs only LangArr and PDFFolder, and writes PDFFolder\Auftrag_&lt;AuftragsID&gt;.pdf.
+''' sizes, quantities and prices below it, and the order total after the discounts. RENVALIA, PROX
+''' and OGE print with it too. It needs only LangArr and PDFFolder, and writes PDFFolder\Auftrag_&lt;AuftragsID&gt;.pdf.
 ''' </summary>
 Public Class COMELEOReportClass
     Inherits ReportBaseClass
@@ -27,17 +27,23 @@ Public Class COMELEOReportClass
             page.addText(pos("Bezeichnung1"), 120, y, predefinedFont.Helvetica, 8)
             page.addText(pos("Farbe"), 270, y, predefinedFont.Helvetica, 8)
             page.addText(GetGermanDate(pos("LfzAb")), 360, y, predefinedFont.Helvetica, 8)
+            ' The position's value less its five discounts, as the program's order list takes it.
+            Dim discount As Decimal = 0
+            For i As Integer = 1 To 5
+                discount += Amount(pos("Rabatt" & i & "Value"))
+            Next
+            Dim value As Decimal = Amount(pos("TotalEKWert")) * (1 - discount / 100)
             page.addParagraph(Amount(pos("TotalCount")).ToString("0"), 410, y, predefinedFont.Helvetica, 8, 40, 0, predefinedAlignment.Right)
-            page.addParagraph(Amount(pos("EKPreis")).ToString("#,##0.00"), 450, y, predefinedFont.Helvetica, 8, 50, 0, predefinedAlignment.Right)
-            page.addParagraph(Amount(pos("TotalEKWert")).ToString("#,##0.00"), 500, y, predefinedFont.Helvetica, 8, 70, 0, predefinedAlignment.Right)
-            ' Sizes with a quantity, e.g. "38: 2   40: 1".
+            If discount <> 0 Then page.addParagraph(discount.ToString("#,##0.00") & " %", 450, y, predefinedFont.Helvetica, 8, 50, 0, predefinedAlignment.Right)
+            page.addParagraph(value.ToString("#,##0.00"), 500, y, predefinedFont.Helvetica, 8, 70, 0, predefinedAlignment.Right)
+            ' Sizes with a quantity and their price, e.g. "38: 2 x 49,90   40: 1 x 52,90".
             Dim sizes As String = String.Empty
             For i As Integer = 1 To 19
-                If Amount(pos("ME" & i.ToString("00"))) <> 0 Then sizes &= pos("GR" & i.ToString("00")).ToString.Trim & ": " & pos("ME" & i.ToString("00")).ToString & "   "
+                If Amount(pos("ME" & i.ToString("00"))) <> 0 Then sizes &= pos("GR" & i.ToString("00")).ToString.Trim & ": " & pos("ME" & i.ToString("00")).ToString & " x " & Amount(pos("PR" & i.ToString("00"))).ToString("#,##0.00") & "   "
             Next
             page.addText(sizes, 120, y - 10, predefinedFont.Helvetica, 7)
             totalPieces += CInt(Amount(pos("TotalCount")))
-            totalValue += Amount(pos("TotalEKWert"))
+            totalValue += value
             y -= 26
         Next
 
@@ -45,6 +51,13 @@ Public Class COMELEOReportClass
         page.addText(LangArr(422), 50, y - 2, predefinedFont.HelveticaBold, 9)
         page.addParagraph(totalPieces.ToString, 410, y - 2, predefinedFont.HelveticaBold, 9, 40, 0, predefinedAlignment.Right)
         page.addParagraph(totalValue.ToString("#,##0.00") & " " & order("KundeWaehrung").ToString, 470, y - 2, predefinedFont.HelveticaBold, 9, 100, 0, predefinedAlignment.Right)
+        ' The header discount comes off the total of the positions.
+        Dim rabatt As Decimal = Amount(order("Rabatt"))
+        If rabatt <> 0 Then
+            page.addText(LangArr(473) & " " & rabatt.ToString("#,##0.00") & " %", 50, y - 14, predefinedFont.Helvetica, 9)
+            page.addParagraph("-" & (totalValue * rabatt / 100).ToString("#,##0.00") & " " & order("KundeWaehrung").ToString, 470, y - 14, predefinedFont.Helvetica, 9, 100, 0, predefinedAlignment.Right)
+            page.addParagraph((totalValue * (1 - rabatt / 100)).ToString("#,##0.00") & " " & order("KundeWaehrung").ToString, 470, y - 26, predefinedFont.HelveticaBold, 9, 100, 0, predefinedAlignment.Right)
+        End If
 
         For i As Integer = 0 To doc.pdfPages.Count - 1
             doc.pdfPages(i).addParagraph(LangArr(438) & " " & (i + 1).ToString & " " & LangArr(439) & " " & doc.pdfPages.Count.ToString, 0, 40, predefinedFont.Helvetica, 8, 595, 0, predefinedAlignment.Center)
@@ -81,8 +94,8 @@ Public Class COMELEOReportClass
         page.addText(LangArr(446), 270, 580, predefinedFont.HelveticaBold, 8)
         page.addText(LangArr(1003), 360, 580, predefinedFont.HelveticaBold, 8)
         page.addParagraph(LangArr(113), 410, 580, predefinedFont.HelveticaBold, 8, 40, 0, predefinedAlignment.Right)
-        page.addParagraph(LangArr(149), 450, 580, predefinedFont.HelveticaBold, 8, 50, 0, predefinedAlignment.Right)
-        page.addParagraph(LangArr(422), 500, 580, predefinedFont.HelveticaBold, 8, 70, 0, predefinedAlignment.Right)
+        page.addParagraph(LangArr(473), 450, 580, predefinedFont.HelveticaBold, 8, 50, 0, predefinedAlignment.Right)
+        page.addParagraph(LangArr(149), 500, 580, predefinedFont.HelveticaBold, 8, 70, 0, predefinedAlignment.Right)
         page.drawLine(50, 575, 570, 575, predefinedColor.Black, 1)
         Return page
     End Function
