@@ -60,11 +60,38 @@ INSERT INTO TextTable VALUES
   (1565, 'GE', 'EK'), (1565, 'EN', 'Cost'), (1567, 'GE', 'VK'), (1567, 'EN', 'Price'), (1568, 'GE', 'VK'), (1568, 'EN', 'Price'),
   (2007, 'GE', 'Werbemittel'), (2007, 'EN', 'Advertising material'),
   (3006, 'GE', 'Sind Sie sicher, dass Sie alle gewählten Aufträge senden möchten?'), (3006, 'EN', 'Send all selected orders?');
+-- What the PDF layouts of the sample's customers read (COMELEO, PROX, RENVALIA, JOKER, HUBERHOLDING30/40,
+-- ALDEFEN30, the totals and the statistics): headings, labels, the month names and the size rows of the
+-- HUBERHOLDING layout (1501-1510 the sizes of grid 1, 1511-1520 those of grid 2)
+INSERT INTO TextTable VALUES
+  (105, 'GE', 'Bezeichnung'), (105, 'EN', 'Description'), (113, 'GE', 'Menge'), (113, 'EN', 'Quantity'),
+  (160, 'GE', 'Kundennummer'), (160, 'EN', 'Customer no.'), (215, 'GE', 'Vertreter'), (215, 'EN', 'Representative'),
+  (309, 'GE', 'USt-IdNr.'), (309, 'EN', 'VAT ID'), (325, 'GE', 'Auftrag'), (325, 'EN', 'Order'), (372, 'GE', 'Datum'), (372, 'EN', 'Date'),
+  (417, 'GE', 'Unterschrift'), (417, 'EN', 'Signature'), (445, 'GE', 'Pos.'), (445, 'EN', 'Pos.'), (446, 'GE', 'Farbe'), (446, 'EN', 'Colour'),
+  (449, 'GE', 'Lieferung'), (449, 'EN', 'Delivery'), (460, 'GE', 'MwSt.'), (460, 'EN', 'VAT'), (461, 'GE', 'Gesamtbetrag'), (461, 'EN', 'Total amount'),
+  (465, 'GE', 'Warenwert'), (465, 'EN', 'Goods value'), (471, 'GE', 'Lieferanschrift'), (471, 'EN', 'Delivery address'),
+  (480, 'GE', 'Liefertermin'), (480, 'EN', 'Delivery date'), (740, 'GE', 'Auftragsbestätigung'), (740, 'EN', 'Order confirmation'),
+  (741, 'GE', 'Auftrag Nr.'), (741, 'EN', 'Order no.'), (742, 'GE', 'Ihre Bestellnr.'), (742, 'EN', 'Your order no.'),
+  (744, 'GE', 'Menge'), (744, 'EN', 'Quantity'), (745, 'GE', 'Stück'), (745, 'EN', 'Pieces'),
+  (1000, 'GE', 'Auftragsbestätigung'), (1000, 'EN', 'Order confirmation'), (1001, 'GE', 'Datum'), (1001, 'EN', 'Date'),
+  (1002, 'GE', 'Auftrag Nr.'), (1002, 'EN', 'Order no.'), (1003, 'GE', 'Liefertermin'), (1003, 'EN', 'Delivery'),
+  (1004, 'GE', 'Gesamt'), (1004, 'EN', 'Total'), (1005, 'GE', 'Positionen'), (1005, 'EN', 'Positions'),
+  (1050, 'GE', 'Januar'), (1050, 'EN', 'January'), (1051, 'GE', 'Februar'), (1051, 'EN', 'February'), (1052, 'GE', 'März'), (1052, 'EN', 'March'),
+  (1053, 'GE', 'April'), (1053, 'EN', 'April'), (1054, 'GE', 'Mai'), (1054, 'EN', 'May'), (1055, 'GE', 'Juni'), (1055, 'EN', 'June'),
+  (1056, 'GE', 'Juli'), (1056, 'EN', 'July'), (1057, 'GE', 'August'), (1057, 'EN', 'August'), (1058, 'GE', 'September'), (1058, 'EN', 'September'),
+  (1059, 'GE', 'Oktober'), (1059, 'EN', 'October'), (1060, 'GE', 'November'), (1060, 'EN', 'November'), (1061, 'GE', 'Dezember'), (1061, 'EN', 'December'),
+  (1500, 'GE', 'Größen'), (1500, 'EN', 'Sizes'), (1501, 'GE', 'S'), (1501, 'EN', 'S'), (1502, 'GE', 'M'), (1502, 'EN', 'M'), (1503, 'GE', 'L'), (1503, 'EN', 'L'),
+  (1504, 'GE', 'XL'), (1504, 'EN', 'XL'), (1505, 'GE', 'XXL'), (1505, 'EN', 'XXL'), (1511, 'GE', '46'), (1511, 'EN', '46'), (1512, 'GE', '48'), (1512, 'EN', '48'),
+  (1513, 'GE', '50'), (1513, 'EN', '50'), (1514, 'GE', '52'), (1514, 'EN', '52'), (2500, 'GE', 'Termin'), (2500, 'EN', 'Date'),
+  (2501, 'GE', 'Größen'), (2501, 'EN', 'Sizes'), (5013, 'GE', 'Summe'), (5013, 'EN', 'Total');
 CREATE VIEW Win_TextTable AS SELECT bv.BenutzerID, bv.VertreterID, t.* FROM TextTable t, Win_BenutzerVertreter bv;
 CREATE TABLE Defaultlanguage (Kundeland nvarchar(5), Kundesprache nvarchar(5));
 INSERT INTO Defaultlanguage VALUES ('DE', 'GE'), ('AT', 'GE');
 CREATE TABLE KundenTexte (KundenID nvarchar(10), LANG nvarchar(5), [Row] int, Texte nvarchar(255));
-INSERT INTO KundenTexte VALUES ('0', 'GE', 1, 'Muster Mode GmbH'), ('0', 'GE', 2, 'Hafenstraße 1, 20457 Hamburg'), ('0', 'GE', 3, 'Zahlbar in 30 Tagen netto');
+INSERT INTO KundenTexte VALUES ('0', 'GE', 1, 'Muster Mode GmbH'), ('0', 'GE', 2, 'Hafenstraße 1, 20457 Hamburg'), ('0', 'GE', 3, 'Zahlbar in 30 Tagen netto'),
+  ('0', 'GE', 4, 'Tel. +49 40 000000'), ('0', 'GE', 5, 'info@mustermode.example'), ('0', 'GE', 6, 'www.mustermode.example'),
+  ('0', 'GE', 7, 'USt-IdNr. DE000000000'), ('0', 'GE', 8, 'Amtsgericht Hamburg HRB 00000'), ('0', 'GE', 9, 'Lieferung frei Haus ab 500 EUR Warenwert'),
+  ('0', 'GE', 10, 'Es gelten unsere Allgemeinen Geschäftsbedingungen.');
 CREATE VIEW Win_KundenTexte AS SELECT bv.BenutzerID, bv.VertreterID, t.* FROM KundenTexte t, Win_BenutzerVertreter bv;
 
 -- Order types: both read the articles of Win_Artikel (locally Lager and Win_Artikel) and their price lists
