@@ -176,19 +176,26 @@ namespace WinComeleo.Tests
             StringAssert.Contains((5 * 19.95 * 1.19).ToString("#,##0.00"), page);
         }
 
-        [Test]
-        public void MenuPrint_PdfCustomer_WritesReportClassPdf()
+        /// <summary>
+        /// Datei > Drucken for the customers Startup.xml names: each layout gets the data it reads, and the
+        /// plain layout (PROX) takes the sizes' prices less the position and the header discount.
+        /// </summary>
+        [TestCase("LANVOTEC", "Shirt Basic"), TestCase("JOKER", "Shirt Basic"), TestCase("HUBERHOLDING30", "Shirt Basic"),
+         TestCase("HUBERHOLDING40", "Shirt Basic"), TestCase("ALDEFEN30", "Shirt Basic"), TestCase("PROX", "-2,84 EUR 91,92 EUR"), SetCulture("de-DE")]
+        public void MenuPrint_PdfCustomer_WritesReportClassPdf(string kunde, string expected)
         {
-            Prepare("LANVOTEC");
-            Orders.PDFAvailable = new[] { "LANVOTEC" };
-            // This customer's article groups carry the article before a ">".
+            Prepare(kunde);
+            typeof(Program).GetMethod("ReadStartupFile", BindingFlags.Static | BindingFlags.NonPublic).Invoke(null, null);
+            // LANVOTEC's article groups carry the article before a ">".
             Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Artikelgruppe"] = "A100>Shirts";
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Rabatt1Value"] = 5m;
+            Orders.AuftragsDataset.Tables["Auftraege"].Rows[0]["Rabatt"] = 3m;
             Assert.IsTrue(Orders.CheckPDFPrintingAvailable());
             Orders.PrintPDF(id);
 
             string text = PdfText(Shown());
             StringAssert.Contains("Modehaus Nord GmbH", text);
-            StringAssert.Contains("Shirt Basic", text);
+            StringAssert.Contains(expected, text);
         }
 
         [Test]

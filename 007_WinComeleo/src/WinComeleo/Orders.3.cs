@@ -81,6 +81,7 @@ namespace WinComeleo
                 var rptLaufdetail = new ReportLibrary.ALDEFEN30ReportClass();
                 rptLaufdetail.setLoginData(strDBUsername, strDBPassword, ServerAddress, ServerPort);
                 rptLaufdetail.LangArr = LangArr;
+                rptLaufdetail.dtKundenTexts = Database.DataSource.KundenTexte;
                 rptLaufdetail.PDFFolder = strPDFFolder;
                 rptLaufdetail.Customer = m_Kunde;
 
@@ -270,6 +271,7 @@ namespace WinComeleo
                     rptLaufdetail.LangArr = LangArr;
                     rptLaufdetail.Vertreter = Database.Execute("select * from Vertreter");
                     rptLaufdetail.dtKundenTexts = Database.DataSource.KundenTexte;
+                    rptLaufdetail.dtAuftragserweiterungen = Orders.AuftragserweiterungenDataset.Tables["Auftragserweiterungen"];
                     rptLaufdetail.PDFFolder = strPDFFolder;
                     rptLaufdetail.Customer = m_Kunde;
 
@@ -290,6 +292,7 @@ namespace WinComeleo
                     // Only this branch supplies the Kundenartikelnummer table. It is read in full
                     // on every call.
                     rptLaufdetail.dtKundenArtikelnummer = Database.Execute("select * from Kundenartikelnummer");
+                    rptLaufdetail.dtAuftragserweiterungen = Orders.AuftragserweiterungenDataset.Tables["Auftragserweiterungen"];
                     rptLaufdetail.PDFFolder = strPDFFolder;
                     rptLaufdetail.Customer = m_Kunde;
 
@@ -468,7 +471,7 @@ namespace WinComeleo
                     rptLaufdetail.PDFFolder = strPDFFolder;
                     rptLaufdetail.Customer = m_Kunde;
 
-                    if (!rptLaufdetail.CreatePDF(m_AuftragsDataset, OrderID))
+                    if (!rptLaufdetail.CreatePDF(MakeDataSetWithVKPrices(m_AuftragsDataset, OrderID), OrderID))
                     {
                         MessageBox.Show("File generation process was failed!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error);
                         return;
