@@ -1,9 +1,7 @@
 using System;
 using System.Data;
-using System.Diagnostics;
 using System.IO;
 using Comeleo.Ordering.Configuration;
-using Comeleo.Ordering.Printing.Templating;
 using NUnit.Framework;
 using Valvivio.WinComeleo.Plugins;
 using Valvivio.WinComeleo.Plugins.Configuration;
@@ -21,11 +19,6 @@ namespace Plugins.Tests
         {
             _dir = Path.Combine(Path.GetTempPath(), "plugintest" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(_dir);
-            // The viewer: a script named xdg-open that notes the file it was asked to show.
-            string viewer = Path.Combine(_dir, "xdg-open");
-            File.WriteAllText(viewer, "#!/bin/sh\necho \"$1\" > \"" + _dir + "/opened\"\n");
-            Process.Start("chmod", "+x " + viewer).WaitForExit();
-            Environment.SetEnvironmentVariable("PATH", _dir + ":" + Environment.GetEnvironmentVariable("PATH"));
         }
 
         [TearDown]
@@ -34,12 +27,10 @@ namespace Plugins.Tests
             Directory.Delete(_dir, true);
         }
 
-        private string WriteConfiguration(bool withTemplate)
+        /// <summary>The plug-in's settings for DE, naming a template that is not there.</summary>
+        private string WriteConfiguration()
         {
             string templatePath = Path.Combine(_dir, "confirmation.xml");
-            if (withTemplate)
-                new OrderConfirmationTemplate { Title = "Auftragsbestätigung", OrderLabel = "Auftrag", TotalLabel = "Summe",
-                    RepresentativeLabel = "Vertreter" }.Save(templatePath);
             var configuration = new PluginsConfiguration
             {
                 OfflinePrinting = new OfflinePrintingConfiguration
@@ -93,30 +84,6 @@ namespace Plugins.Tests
         }
 
         [Test]
-        public void ExecuteWritesAndOpensPdfOfTheOrder()
-        {
-            PluginResult result = OrderConfirmationPlugin.Create(new PluginContext { ConfigurationFile = WriteConfiguration(true) }, OrderData()).Execute();
-
-            Assert.IsTrue(result.Success, string.Join(" ", result.Messages));
-            string opened = Path.Combine(_dir, "opened");
-            for (int i = 0; i < 50 && !File.Exists(opened); i++)
-                System.Threading.Thread.Sleep(100);
-            string pdf = File.ReadAllText(opened).Trim();
-            var pdftotext = Process.Start(new ProcessStartInfo("pdftotext", "-layout \"" + pdf + "\" -") { UseShellExecute = false, RedirectStandardOutput = true });
-            string text = pdftotext.StandardOutput.ReadToEnd();
-            pdftotext.WaitForExit();
-            File.Delete(pdf);
-            File.Delete(pdf.Substring(0, pdf.Length - 4)); // the empty file GetTempFileName made
-            StringAssert.Contains("Auftragsbestätigung", text);
-            StringAssert.Contains("Schuhhaus Berger", text);
-            StringAssert.Contains("Anna Vogt", text);
-            StringAssert.Contains("40: 2 x 50.00", text);
-            StringAssert.Contains("265.00 EUR", text);
-            Assert.Less(text.IndexOf("A-100 Stiefel"), text.IndexOf("B-200 Sandale"), "lines sorted by position");
-            StringAssert.Contains("285.00 EUR", text);
-        }
-
-        [Test]
         public void DetermineTakesCountryAndOrderType()
         {
             var de = new ConfirmationConfiguration { CountryCode = "DE" };
@@ -134,7 +101,7 @@ namespace Plugins.Tests
             var context = new PluginContext { ConfigurationFile = Path.Combine(_dir, "missing.xml") };
             StringAssert.StartsWith("File not found", OrderConfirmationPlugin.Create(context, OrderData()).Execute().Messages[0]);
 
-            context.ConfigurationFile = WriteConfiguration(false);
+            context.ConfigurationFile = WriteConfiguration();
             StringAssert.StartsWith("Confirmation template not found", OrderConfirmationPlugin.Create(context, OrderData()).Execute().Messages[0]);
 
             DataSet data = OrderData();

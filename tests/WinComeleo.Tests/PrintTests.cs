@@ -251,12 +251,16 @@ namespace WinComeleo.Tests
             File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "printconfig", "JOKERprintconfig.xml"), Path.Combine(Path.GetDirectoryName(mdb), "JOKERprintconfig.xml"), true);
             // The plug-in's template path is relative to the program folder.
             Environment.CurrentDirectory = TestContext.CurrentContext.TestDirectory;
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Rabatt1Value"] = 5m;
+            Orders.AuftragsDataset.Tables["Auftraege"].Rows[0]["Rabatt"] = 3m;
             ClickOnOrderList("btnOfflinePrint_Click");
 
+            // The position and then the order less their discounts, as in the order list.
             string pdf = Shown(), text = PdfText(pdf);
             File.Delete(pdf);
             StringAssert.Contains("Modehaus Nord GmbH", text);
-            StringAssert.Contains("A100 Shirt Basic 10 weiss 5 Stk", text);
+            StringAssert.Contains("A100 Shirt Basic 10 weiss 5 Stk " + (5 * 19.95m * 0.95m).ToString("#,##0.00") + " EUR", text);
+            StringAssert.Contains("Summe 5 " + (5 * 19.95m * 0.95m * 0.97m).ToString("#,##0.00") + " EUR", text);
         }
 
         [Test, SetCulture("de-DE")]

@@ -50,6 +50,10 @@ namespace Comeleo.Model.Orders
         public string Color { get; set; }
         public string Unit { get; set; }
         public string Image { get; set; }
+        /// <summary>
+        /// The line's five discounts added up, in percent of its amount.
+        /// </summary>
+        public decimal Discount { get; set; }
         public List<OrderlineSize> Sizes { get; set; }
 
         public int CompareTo(Orderline other)

@@ -101,13 +101,15 @@ namespace Comeleo.Ordering.Printing
                     x += ImageSize + 8;
                 }
                 int quantity = line.Sizes.Sum(s => s.Quantity);
-                decimal amount = line.Sizes.Sum(s => s.Quantity * s.Price);
+                // As the order list: the line's discounts come off its amount, the order's discount off the total.
+                decimal amount = line.Sizes.Sum(s => s.Quantity * s.Price) * (1 - line.Discount / 100);
                 totalQuantity += quantity;
                 totalAmount += amount;
                 gfx.DrawString(line.Article + "  " + line.Description + "  " + line.Color, font, XBrushes.Black, x, y);
                 gfx.DrawString(quantity + " " + line.Unit, font, XBrushes.Black, new XRect(380, y - 9, 60, 12), XStringFormats.TopRight);
                 gfx.DrawString(amount.ToString("#,##0.00") + " " + order.Currency, font, XBrushes.Black, new XRect(Right - 90, y - 9, 90, 12), XStringFormats.TopRight);
-                string sizes = string.Join("   ", line.Sizes.Select(s => s.Size + ": " + s.Quantity + " x " + s.Price.ToString("#,##0.00")));
+                string sizes = string.Join("   ", line.Sizes.Select(s => s.Size + ": " + s.Quantity + " x " + s.Price.ToString("#,##0.00")))
+                    + (line.Discount != 0 ? "   - " + line.Discount.ToString("#,##0.00") + " %" : "");
                 gfx.DrawString(sizes, font, XBrushes.Black, x, y + 13);
                 y += Math.Max(x > Left ? ImageSize + 6 : 0, 32);
                 gfx.DrawLine(XPens.LightGray, Left, y - 12, Right, y - 12);

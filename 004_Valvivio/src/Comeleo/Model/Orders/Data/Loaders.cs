@@ -80,7 +80,8 @@ namespace Comeleo.Model.Orders.Data
 
     /// <summary>
     /// Builds an order line from a row of the "Auftragspositionen" table of DataSetConfirmAuftraege;
-    /// of the 19 size columns GRnn/MEnn/PRnn only sizes with a quantity are kept.
+    /// of the 19 size columns GRnn/MEnn/PRnn only sizes with a quantity are kept, and the discounts
+    /// Rabatt1Value to Rabatt5Value are added up.
     /// </summary>
     public static class OrderlineLoader
     {
@@ -93,6 +94,8 @@ namespace Comeleo.Model.Orders.Data
             line.Color = (reader.GetString("Farbnummer") + " " + reader.GetString("Farbe")).Trim();
             line.Unit = reader.GetString("Einheit");
             line.Image = reader.GetString("Bild");
+            for (int i = 1; i <= 5; i++)
+                line.Discount += reader.GetDecimal("Rabatt" + i + "Value");
             for (int i = 1; i <= 19; i++)
             {
                 int quantity = reader.GetInt32("ME" + i.ToString("00"));
