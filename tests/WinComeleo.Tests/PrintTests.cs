@@ -3,6 +3,7 @@ using System.Data;
 using System.Diagnostics;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Threading;
@@ -273,6 +274,27 @@ namespace WinComeleo.Tests
             string text = PdfText(Shown());
             StringAssert.Contains("1. ( 07.01.2030 )", text);
             StringAssert.Contains(" 5 99,75 ", text);
+
+            // Datei > Drucken in the order's positions window: the statistic of its selected positions,
+            // by delivery week first.
+            File.Delete(shown);
+            Global.DataLocation = Path.GetDirectoryName(mdb);
+            typeof(Program).GetProperty("AppMainForm").SetValue(null, new MainForm());
+            try
+            {
+                Program.AppMainForm.Show();
+                AuftragsForm list = Program.AppMainForm.MdiChildren.OfType<AuftragsForm>().Single();
+                typeof(AuftragsForm).GetMethod("wcDataGridView1_DoSelectRow", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(list, new object[] { null, EventArgs.Empty });
+                Program.AppMainForm.MdiChildren.OfType<OrdersForm>().Single().SelectAllPositions();
+                typeof(MainForm).GetMethod("PrintSelectedOrder", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(Program.AppMainForm, new object[] { null, EventArgs.Empty });
+                text = PdfText(Shown());
+                StringAssert.Contains("1. ( KW 02/2030 )", text);
+                StringAssert.Contains(" 5 99,75 ", text);
+            }
+            finally
+            {
+                Program.AppMainForm.Close();
+            }
         }
     }
 }

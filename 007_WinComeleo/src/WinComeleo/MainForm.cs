@@ -101,7 +101,10 @@ namespace WinComeleo
         {
             if (Orders.SelectedPrintID < 0)
                 return;
-            if (Orders.CheckPDFPrintingAvailable())
+            // In an order's positions window it prints the statistic of the selected positions.
+            if (ActiveMdiChild is OrdersForm)
+                ((OrdersForm)ActiveMdiChild).PrintSelectedPositions();
+            else if (Orders.CheckPDFPrintingAvailable())
                 Orders.PrintPDF((int)Orders.SelectedPrintID);
             else
                 Orders.Print();

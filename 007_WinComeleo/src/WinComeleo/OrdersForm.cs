@@ -135,7 +135,8 @@ namespace WinComeleo
             // MouseUp event), so the position is saved once that has run.
             lstPositionen.MouseUp += (s, e) => BeginInvoke((MethodInvoker)SaveSizeClick);
             lstPositionen.Enter += lstPositionen_Enter;
-            lstPositionen.Leave += (s, e) => { foreach (MenuItems item in Enum.GetValues(typeof(MenuItems))) GlobalUtils.SetMainMenuState(lstPositionen, item, false); };
+            // Mono's MDI activation raises Leave while the list keeps the focus; the menu stays as Enter set it then.
+            lstPositionen.Leave += (s, e) => { if (!lstPositionen.Focused) foreach (MenuItems item in Enum.GetValues(typeof(MenuItems))) GlobalUtils.SetMainMenuState(lstPositionen, item, false); };
 
             this.Load += OrdersForm_Load;
             this.Shown += (s, e) => { if (_bSearchCall || lstPositionen.Count() == 0) txtSearch.Focus(); else lstPositionen.Focus(); };
@@ -434,6 +435,16 @@ namespace WinComeleo
                 lstPositionen.SelectedItems.Add(lstPositionen[i]);
             }
             lstPositionen.Invalidate();
+        }
+
+        /// <summary>The order statistic of the selected positions (Datei > Drucken while this window is active).</summary>
+        internal void PrintSelectedPositions()
+        {
+            DataSet selected = Orders.AuftragsDataset.Clone();
+            selected.Tables["Auftraege"].ImportRow(Orders.AuftragsDataset.Tables["Auftraege"].Select("AuftragsID = " + AuftragsID)[0]);
+            foreach (ArtikelsListItem item in lstPositionen.SelectedItems)
+                selected.Tables["Auftragspositionen"].ImportRow(PositionRow(item));
+            Orders.PrintOrderPositionDetails(AuftragsID, selected);
         }
 
         private void SaveSizeClick()
