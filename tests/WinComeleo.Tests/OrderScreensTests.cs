@@ -30,6 +30,9 @@ namespace WinComeleo.Tests
             Orders.LangArr = new string[10000];
             Orders.LangArrLang = "GE";
             Sample.OpenOrders(dir);
+            // A sent order is saved as a PDF (the customer's Crystal Reports layout) into the PDF folder.
+            Global.RegWrite("PDFPrintingFolder", dir);
+            File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "../../../../stubs/Server/files/COMELEO/OfflineReport/Report-COMELEO.rpt"), Path.Combine(dir, "TEST", "Report-TEST.rpt"));
             Orders.AuftragsArten = new Dictionary<int, AuftragsArt> { { 1, new AuftragsArt { AuftragsArtID = 1 } }, { 2, new AuftragsArt { AuftragsArtID = 2 } } };
             Database.DataSource.Settings.Clear();
 
@@ -59,6 +62,10 @@ namespace WinComeleo.Tests
         private void AddPosition(int auftragsID, int me01)
         {
             DataRow p = Orders.AuftragsDataset.Tables["Auftragspositionen"].NewRow();
+            // As PositionForm saves a position: every number is set.
+            foreach (DataColumn c in p.Table.Columns)
+                if (!c.ReadOnly && (c.DataType == typeof(int) || c.DataType == typeof(decimal)))
+                    p[c] = 0;
             p["AuftragsID"] = auftragsID;
             p["Artikel"] = "1000-BLAU";
             for (int i = 1; i <= 19; i++)
@@ -166,6 +173,9 @@ namespace WinComeleo.Tests
             Assert.AreEqual(UploadForm.StatusSent, Order(id)["StatusID"]);
             Assert.AreEqual("einkauf@nord.example", Order(id)["KundeEmail"]);
             Assert.AreEqual("", Order(id)["Signatur"]);
+            // The sent order's PDF and its data file, in the PDF folder.
+            Assert.AreEqual(1, Directory.GetFiles(dir, "1_1001_" + id + "_*.pdf").Length);
+            Assert.AreEqual(1, Directory.GetFiles(dir, "1_1001_" + id + "_*_Dataset.xml").Length);
         }
 
         [Test]

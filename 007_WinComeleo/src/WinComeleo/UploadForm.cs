@@ -13,7 +13,7 @@ namespace WinComeleo
     /// the server database CS&lt;Kunde&gt;, into its tables Auftraege and Auftragspositionen. Where
     /// the setting SignatureNeeded asks for it, the customer signs here; the signature is kept in
     /// Auftraege.Signatur, which locks the order in the list. A sent order gets StatusID 2 and the
-    /// time of sending as StatusText.
+    /// time of sending as StatusText, and its PDF and data file are saved in the PDF folder.
     /// </summary>
     public class UploadForm : Form
     {
@@ -172,6 +172,9 @@ namespace WinComeleo
             order["Signatur"] = header["Signatur"];
             order["StatusID"] = StatusSent;
             order["StatusText"] = PartnerForm.Lang("Gesendet ", "Sent ") + DateTime.Now.ToString("dd.MM.yyyy HH:mm");
+            // The sent order is kept as its PDF and as a file of its data in the PDF folder.
+            Orders.SaveLocalPDF(auftragsID);
+            Orders.SaveSendOrdersFile(Orders.Kunde, auftragsID, sent);
             return null;
         }
 
