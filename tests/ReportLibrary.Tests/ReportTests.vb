@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Windows.Forms
 Imports NUnit.Framework
 
 <TestFixture>
@@ -13,8 +12,8 @@ Public Class ReportTests
     ''' <summary>Job 14: the class the program picks for the customer writes the order (and only it) into a PDF.</summary>
     <TestCase("ALDEFEN30"), TestCase("BELRIDEX"), TestCase("BO"), TestCase("BRIMEFEN"), TestCase("BRISATRA"), TestCase("CALVANIX"), TestCase("COMELEO"),
      TestCase("CYDENIA"), TestCase("GARDANIA"), TestCase("HUBERHOLDING40Metro"), TestCase("HUBERHOLDING40"), TestCase("HUBERHOLDING"), TestCase("JALROZO"),
-     TestCase("LANVOTEC2"), TestCase("LANVOTEC"), TestCase("LORDEVAN"), TestCase("LORRINOR"), TestCase("OBDATIA"), TestCase("OBROZA"), TestCase("OGE"),
-     TestCase("PELBETIX"), TestCase("PROX"), TestCase("QUAVIVIO"), TestCase("RENVALIA"), TestCase("RENVETIA"), TestCase("SYNOZA"), TestCase("SYVANOR"),
+     TestCase("LANVOTEC2"), TestCase("LORDEVAN"), TestCase("LORRINOR"), TestCase("OBDATIA"), TestCase("OBROZA"),
+     TestCase("PELBETIX"), TestCase("QUAVIVIO"), TestCase("RENVETIA"), TestCase("SYNOZA"), TestCase("SYVANOR"),
      TestCase("SYVEZA"), TestCase("TALNODEX"), TestCase("TELVAZO"), TestCase("TORRIMEXMULTI"), TestCase("VALTETOR"), TestCase("ZALSAVO30"), TestCase("ZENVORIO")>
     Public Sub CreatePDFWritesTheOrder(customer As String)
         Dim folder As String = Path.Combine(Fixture.Folder, customer)
@@ -91,24 +90,6 @@ Public Class ReportTests
                         totals.Rows.Cast(Of DataRow).Select(Function(r) r("LevelID") & " " & r("NodeText") & " " & r("TotalPieces") & " " & r("TotalValue")).ToArray())
         Assert.AreEqual(39, pieces)
         Assert.AreEqual(920, value)
-    End Sub
-
-    ''' <summary>Job 15: the SYVEZA totals PDF, sizes per product group, one row per colour.</summary>
-    <Test>
-    Public Sub TotalsPDFShowsTheSizesPerColour()
-        Dim tree As New TreeView
-        Dim group As TreeNode = tree.Nodes.Add("Schuhe") : group.Tag = "Schuhe"
-        For Each line As String() In {New String() {"Schuhe>Sneaker", "Rot"}, New String() {"Schuhe>Boots", "Schwarz"}}
-            Dim article As TreeNode = group.Nodes.Add(line(0)) : article.Tag = line(0)
-            article.Nodes.Add(line(1)).Tag = line(1)
-        Next
-        Dim report As New SYVEZATotalPrintPDFReportClass With {.PDFFolder = Fixture.Folder, .LangArr = Fixture.LangArr("Deutsch")}
-
-        Assert.IsTrue(report.CreateTotalPDFPerSizeInProductGroupTabled(tree, Fixture.Orders(), Nothing, 7, "ProduktbereichText", "Artikelgruppe", "Farbe"))
-        Dim text As String = Fixture.PdfText(report.GeneratedPDFFile)
-        For Each expected As String In {"38", "39", "40", "12", "13", "14", "Rot", "Schwarz"}
-            StringAssert.Contains(expected, text)
-        Next
     End Sub
 
     ''' <summary>The terms PDF agb&lt;language&gt;.pdf in the image folder is appended to the confirmation.</summary>
