@@ -3,6 +3,7 @@ using System.Data;
 using System.Diagnostics;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Threading;
@@ -176,19 +177,26 @@ namespace WinComeleo.Tests
             StringAssert.Contains((5 * 19.95 * 1.19).ToString("#,##0.00"), page);
         }
 
-        [Test]
-        public void MenuPrint_PdfCustomer_WritesReportClassPdf()
+        /// <summary>
+        /// Datei > Drucken for the customers Startup.xml names: each layout gets the data it reads, and the
+        /// plain layout (PROX) takes the sizes' prices less the position and the header discount.
+        /// </summary>
+        [TestCase("LANVOTEC", "Shirt Basic"), TestCase("JOKER", "Shirt Basic"), TestCase("HUBERHOLDING30", "Shirt Basic"),
+         TestCase("HUBERHOLDING40", "Shirt Basic"), TestCase("ALDEFEN30", "Shirt Basic"), TestCase("PROX", "-2,84 EUR 91,92 EUR"), SetCulture("de-DE")]
+        public void MenuPrint_PdfCustomer_WritesReportClassPdf(string kunde, string expected)
         {
-            Prepare("LANVOTEC");
-            Orders.PDFAvailable = new[] { "LANVOTEC" };
-            // This customer's article groups carry the article before a ">".
+            Prepare(kunde);
+            typeof(Program).GetMethod("ReadStartupFile", BindingFlags.Static | BindingFlags.NonPublic).Invoke(null, null);
+            // LANVOTEC's article groups carry the article before a ">".
             Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Artikelgruppe"] = "A100>Shirts";
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Rabatt1Value"] = 5m;
+            Orders.AuftragsDataset.Tables["Auftraege"].Rows[0]["Rabatt"] = 3m;
             Assert.IsTrue(Orders.CheckPDFPrintingAvailable());
             Orders.PrintPDF(id);
 
             string text = PdfText(Shown());
             StringAssert.Contains("Modehaus Nord GmbH", text);
-            StringAssert.Contains("Shirt Basic", text);
+            StringAssert.Contains(expected, text);
         }
 
         [Test]
@@ -244,12 +252,16 @@ namespace WinComeleo.Tests
             File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "printconfig", "JOKERprintconfig.xml"), Path.Combine(Path.GetDirectoryName(mdb), "JOKERprintconfig.xml"), true);
             // The plug-in's template path is relative to the program folder.
             Environment.CurrentDirectory = TestContext.CurrentContext.TestDirectory;
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Rabatt1Value"] = 5m;
+            Orders.AuftragsDataset.Tables["Auftraege"].Rows[0]["Rabatt"] = 3m;
             ClickOnOrderList("btnOfflinePrint_Click");
 
+            // The position and then the order less their discounts, as in the order list.
             string pdf = Shown(), text = PdfText(pdf);
             File.Delete(pdf);
             StringAssert.Contains("Modehaus Nord GmbH", text);
-            StringAssert.Contains("A100 Shirt Basic 10 weiss 5 Stk", text);
+            StringAssert.Contains("A100 Shirt Basic 10 weiss 5 Stk " + (5 * 19.95m * 0.95m).ToString("#,##0.00") + " EUR", text);
+            StringAssert.Contains("Summe 5 " + (5 * 19.95m * 0.95m * 0.97m).ToString("#,##0.00") + " EUR", text);
         }
 
         [Test, SetCulture("de-DE")]
@@ -262,6 +274,27 @@ namespace WinComeleo.Tests
             string text = PdfText(Shown());
             StringAssert.Contains("1. ( 07.01.2030 )", text);
             StringAssert.Contains(" 5 99,75 ", text);
+
+            // Datei > Drucken in the order's positions window: the statistic of its selected positions,
+            // by delivery week first.
+            File.Delete(shown);
+            Global.DataLocation = Path.GetDirectoryName(mdb);
+            typeof(Program).GetProperty("AppMainForm").SetValue(null, new MainForm());
+            try
+            {
+                Program.AppMainForm.Show();
+                AuftragsForm list = Program.AppMainForm.MdiChildren.OfType<AuftragsForm>().Single();
+                typeof(AuftragsForm).GetMethod("wcDataGridView1_DoSelectRow", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(list, new object[] { null, EventArgs.Empty });
+                Program.AppMainForm.MdiChildren.OfType<OrdersForm>().Single().SelectAllPositions();
+                typeof(MainForm).GetMethod("PrintSelectedOrder", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(Program.AppMainForm, new object[] { null, EventArgs.Empty });
+                text = PdfText(Shown());
+                StringAssert.Contains("1. ( KW 02/2030 )", text);
+                StringAssert.Contains(" 5 99,75 ", text);
+            }
+            finally
+            {
+                Program.AppMainForm.Close();
+            }
         }
     }
 }
