@@ -80,12 +80,27 @@ namespace WinComeleo
             if (!File.Exists(Path.Combine(Global.DataLocation, Orders.Kunde + ".mdb")))
                 StartDownload();
             else
-            {
                 m_Screens[MenuActions.Auftrags](this, e);
-                // Under Mono the child's activation takes the focus from its grid with no Enter after it, and
-                // only the grid's Enter enables "Neu": the focus goes to the next control and back.
-                BeginInvoke((MethodInvoker)(() => { Control grid = ActiveMdiChild.ActiveControl; ActiveMdiChild.SelectNextControl(grid, true, true, true, true); grid.Select(); }));
-            }
+        }
+
+        /// <summary>
+        /// Under Mono a child's activation takes the focus from its control with no Enter after it, and only
+        /// that Enter sets the toolbar and the menu (order list, positions): the focus goes to the next control and back.
+        /// </summary>
+        protected override void OnMdiChildActivate(EventArgs e)
+        {
+            base.OnMdiChildActivate(e);
+            Form child = ActiveMdiChild;
+            if (child != null)
+                BeginInvoke((MethodInvoker)(() =>
+                {
+                    Control focused = child.ActiveControl;
+                    if (focused != null && !focused.IsDisposed)
+                    {
+                        child.SelectNextControl(focused, true, true, true, true);
+                        focused.Select();
+                    }
+                }));
         }
 
         /// <summary>Shows customer, representative and the date of the last data download.</summary>

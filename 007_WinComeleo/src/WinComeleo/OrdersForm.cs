@@ -135,8 +135,7 @@ namespace WinComeleo
             // MouseUp event), so the position is saved once that has run.
             lstPositionen.MouseUp += (s, e) => BeginInvoke((MethodInvoker)SaveSizeClick);
             lstPositionen.Enter += lstPositionen_Enter;
-            // Mono's MDI activation raises Leave while the list keeps the focus; the menu stays as Enter set it then.
-            lstPositionen.Leave += (s, e) => { if (!lstPositionen.Focused) foreach (MenuItems item in Enum.GetValues(typeof(MenuItems))) GlobalUtils.SetMainMenuState(lstPositionen, item, false); };
+            lstPositionen.Leave += (s, e) => { foreach (MenuItems item in Enum.GetValues(typeof(MenuItems))) GlobalUtils.SetMainMenuState(lstPositionen, item, false); };
 
             this.Load += OrdersForm_Load;
             this.Shown += (s, e) => { if (_bSearchCall || lstPositionen.Count() == 0) txtSearch.Focus(); else lstPositionen.Focus(); };
