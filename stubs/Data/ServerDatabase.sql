@@ -28,7 +28,7 @@ INSERT INTO TextTable VALUES
   (39, 'GE', 'Aufträge'), (39, 'EN', 'Orders'), (41, 'GE', 'Daten herunterladen'), (41, 'EN', 'Download data'),
   (42, 'GE', 'Bilder herunterladen'), (42, 'EN', 'Download images'), (85, 'GE', 'Hinweis'), (85, 'EN', 'Note'),
   (88, 'GE', 'Mengen'), (88, 'EN', 'Quantities'), (89, 'GE', 'Position'), (89, 'EN', 'Position'), (95, 'GE', 'Lieferbar ab'), (95, 'EN', 'Available from'),
-  (110, 'GE', 'Produktbereich'), (110, 'EN', 'Product range'), (123, 'GE', 'Preise'), (123, 'EN', 'Prices'), (138, 'GE', 'Der Druck ist fehlgeschlagen.'), (138, 'EN', 'Printing failed.'),
+  (110, 'GE', 'Produktbereich'), (110, 'EN', 'Product range'), (111, 'GE', 'Artikelgruppe'), (111, 'EN', 'Article group'), (123, 'GE', 'Preise'), (123, 'EN', 'Prices'), (138, 'GE', 'Der Druck ist fehlgeschlagen.'), (138, 'EN', 'Printing failed.'),
   (148, 'GE', 'Bemerkung'), (148, 'EN', 'Remark'), (149, 'GE', 'EK gesamt'), (149, 'EN', 'Total cost'), (150, 'GE', 'Kundenartikel'), (150, 'EN', 'Customer article'),
   (161, 'GE', 'Name'), (161, 'EN', 'Name'), (167, 'GE', 'Land'), (167, 'EN', 'Country'), (168, 'GE', 'PLZ/Ort'), (168, 'EN', 'Postcode/City'),
   (169, 'GE', 'Straße'), (169, 'EN', 'Street'), (171, 'GE', 'USt-ID'), (171, 'EN', 'VAT ID'), (172, 'GE', 'Telefon'), (172, 'EN', 'Phone'),

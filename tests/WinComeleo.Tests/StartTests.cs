@@ -50,7 +50,7 @@ namespace WinComeleo.Tests
                 order["VertreterID"] = o[0];
                 order["KundenID"] = o[1];
                 order["KundeName1"] = "Kunde von Vertreter " + o[0];
-                order["Signatur"] = o[1] == 1002 ? "0A852805" : "";
+                order["Signatur"] = o[1] == 1001 ? "0A852805" : "";
                 orders.Tables["Auftraege"].Rows.Add(order);
                 DataRow position = orders.Tables["Auftragspositionen"].NewRow();
                 position["AuftragsID"] = order["AuftragsID"];
@@ -115,6 +115,7 @@ namespace WinComeleo.Tests
             Assert.AreEqual("Kunde von Vertreter 1", ((DataRowView)grid.Rows[1].DataBoundItem)["KundeName1"]);
             Assert.IsNotEmpty(Orders.LangArr[39], "language texts from the local database");
             Assert.IsTrue(Toolbar("Neu").Enabled, "the grid has the focus");
+            CollectionAssert.AreEqual(new[] { "Produktbereich", "Artikelgruppe", "Farbe" }, new[] { 1, 2, 3 }.Select(i => list.Controls.Find("chkFilter" + i, true)[0].Text), "the totals' level captions");
             // As Application.Exit does at the restart after a download: the main window goes with an order selected.
             Select(1001);
             Program.AppMainForm.Dispose();
@@ -123,20 +124,22 @@ namespace WinComeleo.Tests
         [Test, Timeout(120000)]
         public void OrderList_DeletesCopiesAndPastesOrders_ButNoSignedOne_AndSavesTheOrdersFile()
         {
-            Select(1002);
+            Select(1001);
             new Dialogs().ThenAnswer("OK").Run(() => Toolbar("Löschen").PerformClick(), Program.AppMainForm);
             CollectionAssert.AreEqual(new[] { 1001, 1002 }, Customers(), "a signed order is not deleted");
 
-            Select(1001);
+            Select(1002);
             Press(Keys.Control | Keys.C);
             new Dialogs().ThenAnswer("Yes").Run(() => Press(Keys.Control | Keys.V), Program.AppMainForm);
-            CollectionAssert.AreEqual(new[] { 1001, 1002, 1001 }, Saved().Select(r => (int)r["KundenID"]), "the pasted order is saved");
+            CollectionAssert.AreEqual(new[] { 1001, 1002, 1002 }, Saved().Select(r => (int)r["KundenID"]), "the pasted order is saved");
 
-            Select(1001);
+            // The middle row: the grid's selection moves on while it goes.
+            Select(1002);
             new Dialogs().ThenAnswer("OK").Run(() => Toolbar("Löschen").PerformClick(), Program.AppMainForm);
             DataRow[] saved = Saved();
-            CollectionAssert.AreEqual(new[] { 1002, 1001 }, saved.Select(r => (int)r["KundenID"]), "the copied order is deleted from the orders file");
+            CollectionAssert.AreEqual(new[] { 1001, 1002 }, saved.Select(r => (int)r["KundenID"]), "the copied order is deleted from the orders file");
             Assert.AreEqual(1, saved[1].Table.DataSet.Tables["Auftragspositionen"].Select("AuftragsID = " + saved[1]["AuftragsID"]).Length, "the pasted order has the copied position");
+            Assert.AreEqual("Kunde von Vertreter 1", list.Controls.Find("lblCustomer", true)[0].Text, "the totals show the order then selected");
         }
     }
 }

@@ -185,6 +185,10 @@ namespace WinComeleo
 
             if (MessageBox.Show(Orders.LangArr[765], Orders.LangArr[618], MessageBoxButtons.OKCancel) == DialogResult.OK)
             {
+                // Under Mono the grid moves its selection onto the next row while a row is
+                // removed, a row that is gone when it was the last; the totals follow the
+                // selection again once the orders are deleted.
+                wcDataGridView1.SelectionChanged -= wcDataGridView1_SelectionChanged;
                 foreach (DataGridViewRow orderRow in wcDataGridView1.SelectedRows)
                 {
                     Int32 iTemp = Convert.ToInt32(orderRow.Cells["auftragsIDDataGridViewTextBoxColumn"].Value);
@@ -286,6 +290,7 @@ namespace WinComeleo
                 // AcceptChanges turns the deleted rows into removed ones before WriteOrdersFile
                 // runs. Without it they would remain in the tables in Deleted state.
                 Orders.AuftragsDataset.AcceptChanges();
+                wcDataGridView1.SelectionChanged += wcDataGridView1_SelectionChanged;
 
                 Orders.WriteOrdersFile();
                 SelectLastAuftrag();

@@ -150,7 +150,7 @@ namespace WinComeleo.Properties {
         
         [global::System.Configuration.ApplicationScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
-        [global::System.Configuration.DefaultSettingValueAttribute("0")]
+        [global::System.Configuration.DefaultSettingValueAttribute("111")]
         public int OrderDetailFilter2LabelTextID {
             get {
                 return ((int)(this["OrderDetailFilter2LabelTextID"]));
@@ -159,7 +159,7 @@ namespace WinComeleo.Properties {
         
         [global::System.Configuration.ApplicationScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
-        [global::System.Configuration.DefaultSettingValueAttribute("0")]
+        [global::System.Configuration.DefaultSettingValueAttribute("446")]
         public int OrderDetailFilter3LabelTextID {
             get {
                 return ((int)(this["OrderDetailFilter3LabelTextID"]));
