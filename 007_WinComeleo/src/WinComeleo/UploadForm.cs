@@ -4,6 +4,7 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Drawing;
 using System.Windows.Forms;
+using log4net;
 using WinComeleo.Components;
 
 namespace WinComeleo
@@ -19,6 +20,7 @@ namespace WinComeleo
     {
         /// <summary>StatusID of a sent order (a new one has 1).</summary>
         internal const int StatusSent = 2;
+        private static readonly ILog Log = LogManager.GetLogger(typeof(UploadForm));
 
         public TextBox txtEmail = new TextBox();
         public TextBox txtTelefax = new TextBox();
@@ -172,8 +174,16 @@ namespace WinComeleo
             order["Signatur"] = header["Signatur"];
             order["StatusID"] = StatusSent;
             order["StatusText"] = PartnerForm.Lang("Gesendet ", "Sent ") + DateTime.Now.ToString("dd.MM.yyyy HH:mm");
-            // The sent order is kept as its PDF and as a file of its data in the PDF folder.
-            Orders.SaveLocalPDF(auftragsID);
+            // The sent order is kept as its PDF and as a file of its data in the PDF folder. It is
+            // sent even where its PDF can't be made.
+            try
+            {
+                Orders.SaveLocalPDF(auftragsID);
+            }
+            catch (Exception ex)
+            {
+                Log.Error("Fehler beim Speichern des PDF zu Auftrag " + auftragsID + ": " + ex.Message, ex);
+            }
             Orders.SaveSendOrdersFile(Orders.Kunde, auftragsID, sent);
             return null;
         }
