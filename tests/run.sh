@@ -14,8 +14,10 @@ if [ -n "$need" ]; then
   apt-get update -qq && apt-get install -y -qq $need >/dev/null
 fi
 locale -a | grep -qx de_DE.utf8 || localedef -i de_DE -f UTF-8 de_DE.UTF-8
-# One display for the whole run where none is set.
-[ -n "$DISPLAY" ] || exec xvfb-run -a bash "$PWD/tests/run.sh" "$@"
+# One display for the whole run where none is set. Without -noreset Xvfb resets when its last client
+# leaves, and Mono's System.Drawing closes its display just before Windows Forms opens its own: on a
+# busy machine that connection comes during the reset and is refused ("Could not open display").
+[ -n "$DISPLAY" ] || exec xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" bash "$PWD/tests/run.sh" "$@"
 export MONO_IOMAP=all
 dotnet build WinComeleo.slnx -nologo -v q -clp:ErrorsOnly
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')

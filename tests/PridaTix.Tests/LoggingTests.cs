@@ -1,6 +1,5 @@
 using System;
 using System.IO;
-using System.Xml;
 using log4net;
 using log4net.Config;
 using NUnit.Framework;
@@ -8,88 +7,68 @@ using PridaTix;
 
 namespace PridaTix.Tests
 {
+    /// <summary>The program's logging: its config/log4net.config, loaded as Program.Start loads it.</summary>
     [TestFixture, NonParallelizable]
     public class LoggingTests
     {
         private string _dir;
+        private StringWriter _console;
 
         [SetUp]
         public void SetUp()
         {
-            _dir = Path.Combine(Path.GetTempPath(), "logtest" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(_dir);
+            _dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", "log");
+            _console = new StringWriter();
+            Console.SetOut(_console);
+            LogManager.ResetConfiguration();
+            XmlConfigurator.ConfigureAndWatch(new FileInfo(Path.Combine(TestContext.CurrentContext.TestDirectory, LoggingConstants.LOGFILE)));
         }
 
         [TearDown]
         public void TearDown()
         {
-            LogManager.ResetConfiguration();
+            LogManager.Shutdown();
+            Console.SetOut(new StreamWriter(Console.OpenStandardOutput()) { AutoFlush = true });
             Directory.Delete(_dir, true);
         }
 
-        private static void Configure(string xml)
-        {
-            var document = new XmlDocument();
-            document.LoadXml(xml);
-            LogManager.ResetConfiguration();
-            XmlConfigurator.Configure(document.DocumentElement);
-        }
-
         [Test]
-        public void ConfiguredAndFilterPassesOnlyOrderEntriesFromProcessToAlert()
+        public void FileTakesInfoAndUp_ConsoleOnlyTheProgramsOwnEntries()
         {
-            string file = Path.Combine(_dir, "app.log");
-            Configure(@"<log4net>
-  <level><name value='PROCESS' /><value value='45000' /></level>
-  <appender name='File' type='log4net.Appender.FileAppender'>
-    <file value='" + file + @"' />
-    <layout type='log4net.Layout.PatternLayout'><conversionPattern value='%level %message %property{CustomObject}%newline' /></layout>
-    <filter type='PridaTix.AndFilter, PridaTix'>
-      <filter type='log4net.Filter.LevelRangeFilter'><levelMin value='PROCESS' /><levelMax value='ALERT' /><acceptOnMatch value='true' /></filter>
-      <filter type='log4net.Filter.StringMatchFilter'><stringToMatch value='Auftrag' /></filter>
-      <acceptOnMatch value='true' />
-    </filter>
-    <filter type='log4net.Filter.DenyAllFilter' />
-  </appender>
-  <root><level value='ALL' /><appender-ref ref='File' /></root>
-</log4net>");
-            ILog log = LogManager.GetLogger(typeof(LoggingTests));
+            ILog program = LogManager.GetLogger("WinComeleo.Orders");
+            ILog other = LogManager.GetLogger("System.Net");
 
-            log.Process("Auftrag 7 gesendet", null, 4711);
-            log.Notice("Auftrag 8 gespeichert");
-            log.Alert("Auftrag 9 gesperrt", null, "");
-            log.Notice("Download fertig");
-            log.Info("Auftrag 10 geöffnet");
-            log.Emergency("Auftrag 11 verloren");
+            program.Debug("Auftrag 7 geöffnet");
+            program.Process("Auftrag 7 gesendet", null, 4711);
+            other.Info("Verbindung offen");
+            other.Debug("Verbindung Puffer");
             LogManager.Shutdown();
 
-            CollectionAssert.AreEqual(new[] { "PROCESS Auftrag 7 gesendet 4711", "NOTICE Auftrag 8 gespeichert <NULL>", "ALERT Auftrag 9 gesperrt <EMPTY>" },
-                File.ReadAllLines(file));
+            string file = File.ReadAllText(Path.Combine(_dir, "WinComeleo.log"));
+            StringAssert.Contains("PROCESS  WinComeleo.Orders - Auftrag 7 gesendet [4711]", file);
+            StringAssert.Contains("INFO     System.Net - Verbindung offen", file);
+            StringAssert.DoesNotContain("geöffnet", file);
+            StringAssert.DoesNotContain("Puffer", file);
+            string console = _console.ToString();
+            StringAssert.Contains("DEBUG    WinComeleo.Orders - Auftrag 7 geöffnet", console);
+            StringAssert.Contains("Auftrag 7 gesendet", console);
+            StringAssert.DoesNotContain("Verbindung", console);
         }
 
         [Test]
         public void CleanUpLogfilesDeletesOldLogfilesOnly()
         {
-            string file = Path.Combine(_dir, "app.log");
-            Configure(@"<log4net>
-  <appender name='Rolling' type='log4net.Appender.RollingFileAppender'>
-    <file value='" + file + @"' />
-    <layout type='log4net.Layout.SimpleLayout' />
-  </appender>
-  <root><level value='ALL' /><appender-ref ref='Rolling' /></root>
-</log4net>");
-            foreach (string name in new[] { "app.log.1", "app.log.2", "notes.txt" })
-            {
+            foreach (string name in new[] { "WinComeleo.log20261001", "WinComeleo.log20261210", "notes.txt" })
                 File.WriteAllText(Path.Combine(_dir, name), "x");
+            foreach (string name in new[] { "WinComeleo.log20261001", "notes.txt" })
+            {
+                File.SetCreationTime(Path.Combine(_dir, name), DateTime.Now.AddDays(-40));
+                File.SetLastWriteTime(Path.Combine(_dir, name), DateTime.Now.AddDays(-40));
             }
-            File.SetCreationTime(Path.Combine(_dir, "app.log.1"), DateTime.Now.AddDays(-40));
-            File.SetLastWriteTime(Path.Combine(_dir, "app.log.1"), DateTime.Now.AddDays(-40));
-            File.SetCreationTime(Path.Combine(_dir, "notes.txt"), DateTime.Now.AddDays(-40));
-            File.SetLastWriteTime(Path.Combine(_dir, "notes.txt"), DateTime.Now.AddDays(-40));
 
             new LogfileHelper().CleanUpLogfiles(DateTime.Now.AddDays(-30));
 
-            CollectionAssert.AreEquivalent(new[] { "app.log", "app.log.2", "notes.txt" }, Array.ConvertAll(Directory.GetFiles(_dir), Path.GetFileName));
+            CollectionAssert.AreEquivalent(new[] { "WinComeleo.log", "WinComeleo.log20261210", "notes.txt" }, Array.ConvertAll(Directory.GetFiles(_dir), Path.GetFileName));
         }
     }
 }

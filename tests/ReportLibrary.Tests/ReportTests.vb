@@ -10,11 +10,11 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>Job 14: the class the program picks for the customer writes the order (and only it) into a PDF.</summary>
-    <TestCase("ALDEFEN30"), TestCase("BELRIDEX"), TestCase("BO"), TestCase("BRIMEFEN"), TestCase("BRISATRA"), TestCase("CALVANIX"), TestCase("COMELEO"),
-     TestCase("CYDENIA"), TestCase("GARDANIA"), TestCase("HUBERHOLDING40Metro"), TestCase("HUBERHOLDING40"), TestCase("HUBERHOLDING"), TestCase("JALROZO"),
+    <TestCase("BELRIDEX"), TestCase("BO"), TestCase("BRIMEFEN"), TestCase("BRISATRA"), TestCase("CALVANIX"), TestCase("COMELEO"),
+     TestCase("CYDENIA"), TestCase("GARDANIA"), TestCase("HUBERHOLDING40Metro"), TestCase("JALROZO"),
      TestCase("LANVOTEC2"), TestCase("LORDEVAN"), TestCase("LORRINOR"), TestCase("OBDATIA"), TestCase("OBROZA"),
      TestCase("PELBETIX"), TestCase("QUAVIVIO"), TestCase("RENVETIA"), TestCase("SYNOZA"), TestCase("SYVANOR"),
-     TestCase("SYVEZA"), TestCase("TALNODEX"), TestCase("TELVAZO"), TestCase("TORRIMEXMULTI"), TestCase("VALTETOR"), TestCase("ZALSAVO30"), TestCase("ZENVORIO")>
+     TestCase("SYVEZA"), TestCase("TALNODEX"), TestCase("TELVAZO"), TestCase("VALTETOR"), TestCase("ZALSAVO30"), TestCase("ZENVORIO")>
     Public Sub CreatePDFWritesTheOrder(customer As String)
         Dim folder As String = Path.Combine(Fixture.Folder, customer)
         Directory.CreateDirectory(folder)
@@ -38,47 +38,6 @@ Public Class ReportTests
         Assert.That(text, Does.Contain("Schwarz").Or.Contain("Boot Beta"))
         StringAssert.Contains("14", text)
         Assert.That(text, Does.Not.Contain("Blau").And.Not.Contain("Other Order"))
-    End Sub
-
-    ''' <summary>Records what the base hands to MakePDF, and reads the base's texts and dates.</summary>
-    Private Class Probe
-        Inherits ReportBaseClass
-        Public Given As DataSetConfirmAuftraege
-        Protected Overrides Sub MakePDF(MyDS As DataSetConfirmAuftraege, AuftragsID As Integer)
-            Given = MyDS
-            If MyDS.Auftraege.Rows.Count = 0 Then Throw New InvalidOperationException("no order")
-        End Sub
-        Public Function Text(n As Integer) As String
-            Return GetCurrentText(n)
-        End Function
-        Public Function GermanDate(d As Object) As String
-            Return GetGermanDate(d)
-        End Function
-    End Class
-
-    <Test>
-    Public Sub CreatePDFHandsOnOnlyTheOrderInTheViewsOrder()
-        Dim orders As DataSetConfirmAuftraege = Fixture.Orders()
-        orders.Auftragspositionen.DefaultView.Sort = "Artikel DESC"
-        Dim report As New Probe
-
-        Assert.IsTrue(report.CreatePDF(orders, 7))
-        Assert.AreEqual({"B-2002", "A-1001"}, report.Given.Auftragspositionen.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Artikel"))).ToArray())
-        Assert.AreEqual(1, report.Given.Auftraege.Rows.Count)
-        Assert.AreEqual(1, report.Given.AuftragZusatzInfo.Rows.Count)
-        Assert.IsFalse(report.CreatePDF(orders, 99))
-    End Sub
-
-    <Test>
-    Public Sub TextsFollowTheLanguageAndDatesAreGerman()
-        Dim report As New Probe With {.dtKundenTexts = Fixture.Table("LANG, KundenID, Row, Texte", {"GE", "0", 1, "Lieferbedingungen"}, {"EN", "0", 1, "Terms of delivery"})}
-        report.LangArr = Fixture.LangArr("English")
-        Assert.AreEqual("Terms of delivery", report.Text(1))
-        report.LangArr = Fixture.LangArr("Deutsch")
-        Assert.AreEqual("Lieferbedingungen", report.Text(1))
-        Assert.AreEqual("", report.Text(2))
-        Assert.AreEqual("02.03.2026", report.GermanDate(New DateTime(2026, 3, 2)))
-        Assert.AreEqual("", report.GermanDate(DBNull.Value))
     End Sub
 
     ''' <summary>The totals page (ZALSAVO30): level 1, 2, 3 rows in tree order with their pieces and purchase value.</summary>

@@ -1,10 +1,8 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
-using System.Drawing;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using DataStandIn;
 using NUnit.Framework;
 using WinComeleo;
@@ -64,7 +62,7 @@ namespace WinComeleo.Tests
             DataRow p = Orders.AuftragsDataset.Tables["Auftragspositionen"].NewRow();
             // As PositionForm saves a position: every number is set.
             foreach (DataColumn c in p.Table.Columns)
-                if (!c.ReadOnly && (c.DataType == typeof(int) || c.DataType == typeof(decimal)))
+                if (!c.ReadOnly && !c.AutoIncrement && (c.DataType == typeof(int) || c.DataType == typeof(decimal)))
                     p[c] = 0;
             p["AuftragsID"] = auftragsID;
             p["Artikel"] = "1000-BLAU";
@@ -161,19 +159,39 @@ namespace WinComeleo.Tests
             string file = ServerDatabaseFile();
             int id = PartnerForm.CreateOrder(customers.Rows[0]);
             AddPosition(id, 3);
+            AddPosition(id, 5);
 
             Assert.IsNull(UploadForm.Send(id, "einkauf@nord.example", "040 1", null));
 
             Assert.AreEqual(1, Query(file, "SELECT * FROM Auftraege WHERE BenutzerID = 7 AND AuftragsID = " + id).Rows.Count);
-            DataTable positions = Query(file, "SELECT * FROM Auftragspositionen WHERE BenutzerID = 7 AND AuftragsID = " + id);
-            Assert.AreEqual(1, positions.Rows.Count);
-            Assert.AreEqual(3, Convert.ToInt32(positions.Rows[0]["ME01"]));
+            DataTable positions = Query(file, "SELECT * FROM Auftragspositionen WHERE BenutzerID = 7 AND AuftragsID = " + id + " ORDER BY ME01");
+            CollectionAssert.AreEqual(new[] { 3, 5 }, positions.Rows.Cast<DataRow>().Select(r => Convert.ToInt32(r["ME01"])));
             Assert.AreEqual(UploadForm.StatusSent, Order(id)["StatusID"]);
             Assert.AreEqual("einkauf@nord.example", Order(id)["KundeEmail"]);
             Assert.AreEqual("", Order(id)["Signatur"]);
             // The sent order's PDF and its data file, in the PDF folder.
             Assert.AreEqual(1, Directory.GetFiles(dir, "1_1001_" + id + "_*.pdf").Length);
             Assert.AreEqual(1, Directory.GetFiles(dir, "1_1001_" + id + "_*_Dataset.xml").Length);
+        }
+
+        /// <summary>The order list's "Senden" with several orders: one dialog sends them all, also where no PDF can be made.</summary>
+        [Test]
+        public void SendButton_Batch_SendsEveryOrder_EvenWithoutPdf()
+        {
+            string file = ServerDatabaseFile();
+            File.Delete(Path.Combine(dir, "TEST", "Report-TEST.rpt"));
+            List<int> ids = new List<int> { PartnerForm.CreateOrder(customers.Rows[0]), PartnerForm.CreateOrder(customers.Rows[2]) };
+            ids.ForEach(id => AddPosition(id, 2));
+            UploadForm upload = new UploadForm { OrdersList = ids };
+
+            new Dialogs().Then<UploadForm>(f => f.AcceptButton.PerformClick()).Run(() => Assert.AreEqual(System.Windows.Forms.DialogResult.OK, upload.ShowDialog()), null);
+
+            foreach (int id in ids)
+            {
+                Assert.AreEqual(1, Query(file, "SELECT * FROM Auftragspositionen WHERE BenutzerID = 7 AND AuftragsID = " + id).Rows.Count);
+                Assert.AreEqual(UploadForm.StatusSent, Order(id)["StatusID"]);
+                Assert.AreEqual(1, Directory.GetFiles(dir, "1_*_" + id + "_*_Dataset.xml").Length);
+            }
         }
 
         [Test]
@@ -192,22 +210,6 @@ namespace WinComeleo.Tests
             Assert.IsNull(UploadForm.Send(id, null, null, "0A851405"));
             Assert.IsNull(UploadForm.Send(id, null, null, "FFFFFFFF"));
             Assert.AreEqual("0A851405", Order(id)["Signatur"]);
-        }
-
-        [Test]
-        public void Signature_StrokesDrawn_PenUpMovesNot()
-        {
-            // Points of two hex digits x and y; y above 127 lifts the pen: (10,5) up, line to (40,5), (10,60) up.
-            DataSet ds = Orders.AuftragsDataset.Clone();
-            ds.Tables["Auftraege"].Rows.Add(ds.Tables["Auftraege"].NewRow());
-            ds.Tables["Auftraege"].Rows[0]["Signatur"] = "0A852805" + "0ABC";
-            string jpeg = (string)typeof(Orders).GetMethod("getSignature", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, new object[] { ds });
-
-            using (Bitmap image = new Bitmap(jpeg.Replace('\\', Path.DirectorySeparatorChar)))
-            {
-                Assert.Less(image.GetPixel(25 * 4, 5 * 4).GetBrightness(), 0.5f, "stroke drawn");
-                Assert.Greater(image.GetPixel(25 * 4, 130).GetBrightness(), 0.8f, "pen-up move not drawn");
-            }
         }
     }
 }

@@ -16,19 +16,20 @@ namespace WinComeleo.Tests
     /// The positions screen (OrdersForm) with PositionForm and MultiSelectedPositionForm, over the
     /// sample database as the local database. The dialogs are worked by a timer, as a user would.
     /// </summary>
-    [TestFixture]
+    [TestFixture, Timeout(60000)]
     public class OrdersFormTests
     {
         private string dir;
         private string mdb;
         private OrdersForm form;
-        private readonly Dialogs dialogs = new Dialogs();
+        private Dialogs dialogs;
 
         [SetUp]
         public void SetUp()
         {
             dir = Path.Combine(Path.GetTempPath(), "wc-positions-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(dir);
+            dialogs = new Dialogs();
             Orders.Kunde = "OFTEST";
             Orders.BenutzerID = 1;
             Orders.VertreterID = 1;
@@ -82,11 +83,12 @@ namespace WinComeleo.Tests
             return (T)f.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).GetValue(f);
         }
 
-        private void Positions(string me01, string discount1, string discount2, string button)
+        private void Positions(string me01, string discount1, string discount2, string button, string me02 = null)
         {
             dialogs.Then<PositionForm>(f =>
             {
                 if (me01 != null) Field<TextBox>(f, "ME01").Text = me01;
+                if (me02 != null) Field<TextBox>(f, "ME02").Text = me02;
                 Field<TextBox>(f, "rabattWert01").Text = discount1;
                 Field<TextBox>(f, "rabattWert02").Text = discount2;
                 Field<Button>(f, button).PerformClick();
@@ -185,7 +187,7 @@ namespace WinComeleo.Tests
         [Test]
         public void ExistingPosition_ChangedInPositionForm_AndSaved()
         {
-            Positions("6", "10", "0", "button1");
+            Positions("6", "10", "0", "button1", "3");
             Run(() => form.AddArticle(Article("Shirt", 10)));
             form.lstPositionen.SelectedIndex = 0;
 
@@ -194,8 +196,9 @@ namespace WinComeleo.Tests
 
             DataRow row = Orders.AuftragsDataset.Tables["Auftragspositionen"].Select("AuftragsID = 1").Single();
             Assert.AreEqual(8, row["ME01"]);
+            Assert.AreEqual(3, row["ME02"], "the second size is kept");
             Assert.AreEqual(5m, row["Rabatt1Value"]);
-            Assert.AreEqual(8 * 19.95m * 0.95m, Convert.ToDecimal(row["TotalWertMitPositionsrabatt"]));
+            Assert.AreEqual(11 * 19.95m * 0.95m, Convert.ToDecimal(row["TotalWertMitPositionsrabatt"]));
             Assert.AreEqual(8, form.lstPositionen[0].ME01);
             StringAssert.Contains("<ME01>8</ME01>", File.ReadAllText(Path.Combine(dir, Orders.Kunde + "Dataset.xml")));
         }

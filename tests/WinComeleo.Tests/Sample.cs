@@ -87,8 +87,8 @@ namespace WinComeleo.Tests
                 }
             };
             timer.Start();
-            screen();
-            timer.Stop();
+            try { screen(); }
+            finally { timer.Stop(); }
             Assert.AreEqual(0, steps.Count, "dialog steps left");
         }
     }
