@@ -113,6 +113,10 @@ namespace WinComeleo
             string updateVersionAvailable = string.Empty;
 
             winComeleoVersions.IwinComeleoVersionsClient winComeleoVersions = new winComeleoVersions.IwinComeleoVersionsClient();
+            // Under Mono the WCF client finishes a call through the thread's synchronization context,
+            // which a window sets: on the window's thread, waiting for the answer, it would wait for itself.
+            SynchronizationContext context = SynchronizationContext.Current;
+            SynchronizationContext.SetSynchronizationContext(null);
             try
             {
                 if (Global.updateSERVER.ToUpper().Equals("NOSETTING"))
@@ -134,6 +138,10 @@ namespace WinComeleo
             catch (System.Exception ex)
             {
                 Log.Error("Fehler in CheckUpdate(): " + ex.Message, ex);
+            }
+            finally
+            {
+                SynchronizationContext.SetSynchronizationContext(context);
             }
             return updateVersionAvailable;
         }
@@ -218,6 +226,9 @@ namespace WinComeleo
                 Log.Debug("Try to Download files ....");
 
                 WinComeleo.winComeleoVersions.IwinComeleoVersionsClient _versionWS = new winComeleoVersions.IwinComeleoVersionsClient();
+                // As in CheckUpdate: the answers must not wait for the window's thread.
+                SynchronizationContext context = SynchronizationContext.Current;
+                SynchronizationContext.SetSynchronizationContext(null);
 
                 try
                 {
@@ -246,6 +257,7 @@ namespace WinComeleo
                 finally
                 {
                     ((IDisposable)_versionWS).Dispose();
+                    SynchronizationContext.SetSynchronizationContext(context);
                 }
 
                 f.WriteFileToList("");
