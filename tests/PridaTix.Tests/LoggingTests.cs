@@ -13,12 +13,14 @@ namespace PridaTix.Tests
     {
         private string _dir;
         private StringWriter _console;
+        private TextWriter _out;
 
         [SetUp]
         public void SetUp()
         {
             _dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "winCOMELEO", "winCOMELEO", "log");
             _console = new StringWriter();
+            _out = Console.Out;
             Console.SetOut(_console);
             LogManager.ResetConfiguration();
             XmlConfigurator.ConfigureAndWatch(new FileInfo(Path.Combine(TestContext.CurrentContext.TestDirectory, LoggingConstants.LOGFILE)));
@@ -28,7 +30,7 @@ namespace PridaTix.Tests
         public void TearDown()
         {
             LogManager.Shutdown();
-            Console.SetOut(new StreamWriter(Console.OpenStandardOutput()) { AutoFlush = true });
+            Console.SetOut(_out);
             Directory.Delete(_dir, true);
         }
 
