@@ -110,6 +110,8 @@ namespace WinComeleo.Components
             set
             {
                 m_SelectedBackColor = value;
+                m_Brushes[BrushStyles.BackSelected].Dispose();
+                m_Brushes[BrushStyles.BackSelected] = new SolidBrush(value);
                 Invalidate();
             }
         }
@@ -124,6 +126,8 @@ namespace WinComeleo.Components
             set
             {
                 m_SelectedForeColor = value;
+                m_Brushes[BrushStyles.TextSelected].Dispose();
+                m_Brushes[BrushStyles.TextSelected] = new SolidBrush(value);
                 Invalidate();
             }
         }
@@ -195,6 +199,7 @@ namespace WinComeleo.Components
             if (m_Items[i].ME16 > 0) bret = true;
             if (m_Items[i].ME17 > 0) bret = true;
             if (m_Items[i].ME18 > 0) bret = true;
+            if (m_Items[i].ME19 > 0) bret = true;
 
             return bret;
         }
@@ -353,8 +358,8 @@ namespace WinComeleo.Components
 
             // create reusable objects
             m_Brushes = new SortedList<BrushStyles, Brush>();
-            // These brushes copy the colours at construction time. Changing BackColor or the
-            // selected colours later does not update them.
+            // These brushes copy the colours at construction time. Changing BackColor later does
+            // not update them.
             m_Brushes.Add(BrushStyles.BackNormal, new SolidBrush(BackColor));
             m_Brushes.Add(BrushStyles.BackSelected, new SolidBrush(m_SelectedBackColor));
             m_Brushes.Add(BrushStyles.TextNormal, new SolidBrush(ForeColor));
@@ -686,14 +691,16 @@ namespace WinComeleo.Components
                     if (m_ActiveIndex > 0)
                     {
                         // PageUp moves by LargeChange, which is 1 while scrolling is enabled, and
-                        // then puts the active item at the top of the view.
+                        // then puts the active item at the top of the view as far as the scroll
+                        // range allows.
                         m_ActiveIndex = m_ActiveIndex - this.m_VScrollBar.LargeChange;
                         if (m_ActiveIndex < 0)
                             m_ActiveIndex = 0;
                         SelectedIndex = m_ActiveIndex;
 
-                        if (m_VScrollBar.Value != m_ActiveIndex)
-                            m_VScrollBar.Value = m_ActiveIndex;
+                        int newScrollValue = Math.Min(m_ActiveIndex, m_VScrollBar.Maximum);
+                        if (m_VScrollBar.Value != newScrollValue)
+                            m_VScrollBar.Value = newScrollValue;
                         else
                             Invalidate();
                     }
@@ -797,6 +804,7 @@ namespace WinComeleo.Components
                     // Only the top-left ImageSize square of the file is drawn at 1:1 pixel scale.
                     // Yellow pixels become transparent through the colour key.
                     e.Graphics.DrawImage(image1, destinationRectangle1, 0, 0, m_ArtikelLayout.ImageSize, m_ArtikelLayout.ImageSize, System.Drawing.GraphicsUnit.Pixel, m_IconAttributes);
+                    image1.Dispose();
                     // Keyed by visible row, so each row has at most one entry per picture. The
                     // tables are cleared at each paint, so Add does not meet a duplicate key.
                     Bild1Hash.Add(visiblecount.ToString(),
@@ -812,6 +820,7 @@ namespace WinComeleo.Components
                     // plus a gap.
                     Rectangle destinationRectangle2 = new Rectangle(e.Bounds.Left + 2, e.Bounds.Top + 42, m_ArtikelLayout.ImageSize, m_ArtikelLayout.ImageSize);
                     e.Graphics.DrawImage(image2, destinationRectangle2, 0, 0, m_ArtikelLayout.ImageSize, m_ArtikelLayout.ImageSize, System.Drawing.GraphicsUnit.Pixel, m_IconAttributes);
+                    image2.Dispose();
                     Bild2Hash.Add(visiblecount.ToString(),
                         new BildBox(
                             ali.Bild2,
