@@ -385,7 +385,7 @@ namespace WinSolrolio.Components
                 return (m_ME01 + m_ME02 + m_ME03 + m_ME04 + m_ME05 +
                     m_ME06 + m_ME07 + m_ME08 + m_ME09 + m_ME10 +
                     m_ME11 + m_ME12 + m_ME13 + m_ME14 + m_ME15 +
-                    m_ME16 + m_ME17 + m_ME18) * m_AnzahlSortimente;
+                    m_ME16 + m_ME17 + m_ME18 + m_ME19) * m_AnzahlSortimente;
             }
             set { m_TotalMenge = value; }
         }
@@ -404,7 +404,7 @@ namespace WinSolrolio.Components
                     (decimal)m_ME11 * m_PR11 + (decimal)m_ME12 * m_PR12 + (decimal)m_ME13 * m_PR13 + (decimal)m_ME14 * m_PR14 + (decimal)m_ME15 * m_PR15 +
                     (decimal)m_ME16 * m_PR16 + (decimal)m_ME17 * m_PR17 + (decimal)m_ME18 * m_PR18 + (decimal)m_ME19 * m_PR19) * (decimal)m_AnzahlSortimente +
                     ((decimal)(m_ME01 + m_ME02 + m_ME03 + m_ME04 + m_ME05 + m_ME06 + m_ME07 + m_ME08 + m_ME09 + m_ME10 +
-                    m_ME11 + m_ME12 + m_ME13 + m_ME14 + m_ME15 + m_ME16 + m_ME17 + m_ME18) * m_AnzahlSortimente) * m_EKPreis;
+                    m_ME11 + m_ME12 + m_ME13 + m_ME14 + m_ME15 + m_ME16 + m_ME17 + m_ME18 + m_ME19) * m_AnzahlSortimente) * m_EKPreis;
             }
             set { m_TotalWert = value; }
         }
@@ -985,6 +985,7 @@ namespace WinSolrolio.Components
                 row["ME16"] = m_ME16;
                 row["ME17"] = m_ME17;
                 row["ME18"] = m_ME18;
+                row["ME19"] = m_ME19;
 
                 row["PR01"] = m_PR01;
                 row["PR02"] = m_PR02;
@@ -1004,6 +1005,7 @@ namespace WinSolrolio.Components
                 row["PR16"] = m_PR16;
                 row["PR17"] = m_PR17;
                 row["PR18"] = m_PR18;
+                row["PR19"] = m_PR19;
                 row["AnzahlSortimente"] = m_AnzahlSortimente;
                 row["Artikelbemerkung"] = m_Artikelbemerkung;
                 row["Kundenartikel"] = m_Kundenartikel;

@@ -392,11 +392,11 @@ namespace WinComeleo.Components
         public int TotalMenge
         {
             // This is computed from the size quantities on every read, so the setter and the
-            // imported TotalMenge column never change what is returned. It sums ME01 to ME18 only,
-            // so ME19 is not counted. Example: ME01=2, ME02=4 and AnzahlSortimente=3 give 18.
-            get { return (m_ME01 + m_ME02 + m_ME03 + m_ME04 + m_ME05 + m_ME06 + m_ME07 + m_ME08 + m_ME09 + m_ME10 + m_ME11 + m_ME12 + m_ME13 + m_ME14 + m_ME15 + m_ME16 + m_ME17 + m_ME18) * m_AnzahlSortimente; }
+            // imported TotalMenge column never change what is returned. It sums ME01 to ME19.
+            // Example: ME01=2, ME02=4 and AnzahlSortimente=3 give 18.
+            get { return (m_ME01 + m_ME02 + m_ME03 + m_ME04 + m_ME05 + m_ME06 + m_ME07 + m_ME08 + m_ME09 + m_ME10 + m_ME11 + m_ME12 + m_ME13 + m_ME14 + m_ME15 + m_ME16 + m_ME17 + m_ME18 + m_ME19) * m_AnzahlSortimente; }
             // The stored field is kept only for import symmetry. Reads always recompute from ME01
-            // to ME18.
+            // to ME19.
             set { m_TotalMenge = value; }
         }
 
@@ -405,11 +405,11 @@ namespace WinComeleo.Components
         public decimal TotalWert
         {
             // The value is the per-size sum of quantity times size price, times the assortment
-            // count, plus the summed quantities of sizes 01 to 18, times the assortment count,
-            // times EKPreis. Size 19 enters only through its price term. Example: ME01=2, PR01=10,
+            // count, plus the summed quantities of sizes 01 to 19, times the assortment count,
+            // times EKPreis. Example: ME01=2, PR01=10,
             // ME02=4, PR02=12, EKPreis=5 and AnzahlSortimente=3 give (20+48)*3 + (6*3)*5 = 204 +
             // 90 = 294.
-            get { return ((System.Convert.ToDecimal(m_ME01) * m_PR01) + (System.Convert.ToDecimal(m_ME02) * m_PR02) + (System.Convert.ToDecimal(m_ME03) * m_PR03) + (System.Convert.ToDecimal(m_ME04) * m_PR04) + (System.Convert.ToDecimal(m_ME05) * m_PR05) + (System.Convert.ToDecimal(m_ME06) * m_PR06) + (System.Convert.ToDecimal(m_ME07) * m_PR07) + (System.Convert.ToDecimal(m_ME08) * m_PR08) + (System.Convert.ToDecimal(m_ME09) * m_PR09) + (System.Convert.ToDecimal(m_ME10) * m_PR10) + (System.Convert.ToDecimal(m_ME11) * m_PR11) + (System.Convert.ToDecimal(m_ME12) * m_PR12) + (System.Convert.ToDecimal(m_ME13) * m_PR13) + (System.Convert.ToDecimal(m_ME14) * m_PR14) + (System.Convert.ToDecimal(m_ME15) * m_PR15) + (System.Convert.ToDecimal(m_ME16) * m_PR16) + (System.Convert.ToDecimal(m_ME17) * m_PR17) + (System.Convert.ToDecimal(m_ME18) * m_PR18) + (System.Convert.ToDecimal(m_ME19) * m_PR19)) * System.Convert.ToDecimal(m_AnzahlSortimente) + ((System.Convert.ToDecimal(m_ME01) + System.Convert.ToDecimal(m_ME02) + System.Convert.ToDecimal(m_ME03) + System.Convert.ToDecimal(m_ME04) + System.Convert.ToDecimal(m_ME05) + System.Convert.ToDecimal(m_ME06) + System.Convert.ToDecimal(m_ME07) + System.Convert.ToDecimal(m_ME08) + System.Convert.ToDecimal(m_ME09) + System.Convert.ToDecimal(m_ME10) + System.Convert.ToDecimal(m_ME11) + System.Convert.ToDecimal(m_ME12) + System.Convert.ToDecimal(m_ME13) + System.Convert.ToDecimal(m_ME14) + System.Convert.ToDecimal(m_ME15) + System.Convert.ToDecimal(m_ME16) + System.Convert.ToDecimal(m_ME17) + System.Convert.ToDecimal(m_ME18)) * m_AnzahlSortimente) * (m_EKPreis) + System.Convert.ToDecimal(0); }
+            get { return ((System.Convert.ToDecimal(m_ME01) * m_PR01) + (System.Convert.ToDecimal(m_ME02) * m_PR02) + (System.Convert.ToDecimal(m_ME03) * m_PR03) + (System.Convert.ToDecimal(m_ME04) * m_PR04) + (System.Convert.ToDecimal(m_ME05) * m_PR05) + (System.Convert.ToDecimal(m_ME06) * m_PR06) + (System.Convert.ToDecimal(m_ME07) * m_PR07) + (System.Convert.ToDecimal(m_ME08) * m_PR08) + (System.Convert.ToDecimal(m_ME09) * m_PR09) + (System.Convert.ToDecimal(m_ME10) * m_PR10) + (System.Convert.ToDecimal(m_ME11) * m_PR11) + (System.Convert.ToDecimal(m_ME12) * m_PR12) + (System.Convert.ToDecimal(m_ME13) * m_PR13) + (System.Convert.ToDecimal(m_ME14) * m_PR14) + (System.Convert.ToDecimal(m_ME15) * m_PR15) + (System.Convert.ToDecimal(m_ME16) * m_PR16) + (System.Convert.ToDecimal(m_ME17) * m_PR17) + (System.Convert.ToDecimal(m_ME18) * m_PR18) + (System.Convert.ToDecimal(m_ME19) * m_PR19)) * System.Convert.ToDecimal(m_AnzahlSortimente) + ((System.Convert.ToDecimal(m_ME01) + System.Convert.ToDecimal(m_ME02) + System.Convert.ToDecimal(m_ME03) + System.Convert.ToDecimal(m_ME04) + System.Convert.ToDecimal(m_ME05) + System.Convert.ToDecimal(m_ME06) + System.Convert.ToDecimal(m_ME07) + System.Convert.ToDecimal(m_ME08) + System.Convert.ToDecimal(m_ME09) + System.Convert.ToDecimal(m_ME10) + System.Convert.ToDecimal(m_ME11) + System.Convert.ToDecimal(m_ME12) + System.Convert.ToDecimal(m_ME13) + System.Convert.ToDecimal(m_ME14) + System.Convert.ToDecimal(m_ME15) + System.Convert.ToDecimal(m_ME16) + System.Convert.ToDecimal(m_ME17) + System.Convert.ToDecimal(m_ME18) + System.Convert.ToDecimal(m_ME19)) * m_AnzahlSortimente) * (m_EKPreis) + System.Convert.ToDecimal(0); }
             // The stored field is written by import and by this setter, but the getter above
             // ignores it and always recomputes from sizes and prices.
             set { m_TotalWert = value; }
