@@ -265,6 +265,8 @@ namespace WinComeleo
 
                     //delete ZusatzLieferTermine
                     String fileFullPath = Path.Combine(Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), @"winCOMELEO\winCOMELEO"), "" + Orders.Kunde + "zusatzLieferTermine.xml");
+                    if (!File.Exists(fileFullPath))
+                        continue;
                     DataSet ds = new DataSet("ZusatzLieferTermine");
                     ds.ReadXml(fileFullPath);
                     DataView dv = new DataView(ds.Tables[0]);
