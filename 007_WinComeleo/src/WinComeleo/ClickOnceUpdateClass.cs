@@ -63,7 +63,7 @@ namespace WinComeleo
                 result = UpdateFailures.UnderUpdateProcess;
             }
             if (!updateAvailable)
-                return UpdateFailures.NoUpdateAvailable;
+                return result == UpdateFailures.NotNetworkDeployed ? UpdateFailures.NoUpdateAvailable : result;
 
             try
             {
