@@ -1605,7 +1605,7 @@ namespace WinComeleo.Components
         }
         /// <summary>
         /// Sorts the order positions table by LfzKW and writes this item into
-        /// each row of the sorted view.
+        /// the row of the sorted view that has the same AuftragspositionID.
         /// </summary>
         /// <param name="Auftragspositionen"></param>
         public void Sort(DataTable Auftragspositionen)
@@ -1615,7 +1615,8 @@ namespace WinComeleo.Components
 
             foreach (DataRowView dr in drv)
             {
-                exportData1(dr.Row);
+                if (System.Convert.ToInt32(dr.Row["AuftragspositionID"]) == m_AuftragspositionID)
+                    exportData1(dr.Row);
             }
         }
         // --------------------------------------------------------
@@ -2344,11 +2345,11 @@ namespace WinComeleo.Components
 
                 if (ds != null)
                 {
-                    if (ds.Tables["Verkaufseinheiten"].Rows.Count > 0)
+                    if (ds.Tables["Verkaufseinheiten"].Rows.Count > 0 && gr >= 0)
                     {
                         // The sales unit is read by column position gr in the first
                         // Verkaufseinheiten row, so that table's column order must match the size
-                        // numbering. With gr -1 this index would throw.
+                        // numbering. Half mode (gr -1) skips this lookup.
                         ve = System.Convert.ToInt16(ds.Tables["Verkaufseinheiten"].Rows[0].ItemArray[gr]);
                     }
                 }
