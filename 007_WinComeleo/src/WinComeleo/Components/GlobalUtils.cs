@@ -60,7 +60,7 @@ namespace WinComeleo.Components
         public const int WM_ACCEPT = WM_USER + 1;
         public const int WM_CANCEL = WM_USER + 2;
         public const int WM_ADDNEW = WM_USER + 3;
-        public const int WM_ADDNEWPOS = WM_USER + 14;
+        public const int WM_ADDNEWPOS = WM_USER + 15;
         public const int WM_DELETE = WM_USER + 4;
         public const int WM_SETBUTTONSTATE = WM_USER + 5;
         public const int WM_MODIFY = WM_USER + 6;
