@@ -497,7 +497,7 @@ namespace WinComeleo
                     strCmd = "SELECT DISTINCT(Suchfilter3) FROM " + nAuftragsart.ClientArtikelTable + " AS Artikel WHERE VertreterID = " + Orders.VertreterID.ToString() + " AND Artikel.Suchfilter1 = '" + Filter1 + "' AND Suchfilter2 = '" + Filter2 + "' AND ( LfzAb <= " + SQLDate(nTerminBis) + " AND LfzBis >= " + SQLDate(nTerminAb) + " )";
                 }
             }
-            else
+            else if (nKopfterminText != "TerminTimeframed")
             {
                 if (nProduktbereichID > -1)
                 {
@@ -1321,13 +1321,13 @@ namespace WinComeleo
                     Connect("Provider=Microsoft.JET.OLEDB.4.0; Data Source=" + Path.Combine(Orders.Location, Orders.Kunde + ".mdb"));
                 }
 
-                using (OleDbConnection oConn = m_DataConnection)
+                using (OleDbConnection oConn = new OleDbConnection(m_DataConnection.ConnectionString))
                 {
-                    if (m_DataConnection.State != ConnectionState.Open)
+                    if (oConn.State != ConnectionState.Open)
                     {
-                        m_DataConnection.Open();
+                        oConn.Open();
                     }
-                    using (OleDbDataAdapter adapter = new OleDbDataAdapter(strCmd, m_DataConnection))
+                    using (OleDbDataAdapter adapter = new OleDbDataAdapter(strCmd, oConn))
                     {
                         adapter.Fill(dsArtikel);
                     }
@@ -1355,13 +1355,13 @@ namespace WinComeleo
                     Connect("Provider=Microsoft.JET.OLEDB.4.0; Data Source=" + Path.Combine(Orders.Location, Orders.Kunde + ".mdb"));
                 }
 
-                using (OleDbConnection oConn = m_DataConnection)
+                using (OleDbConnection oConn = new OleDbConnection(m_DataConnection.ConnectionString))
                 {
-                    if (m_DataConnection.State != ConnectionState.Open)
+                    if (oConn.State != ConnectionState.Open)
                     {
-                        m_DataConnection.Open();
+                        oConn.Open();
                     }
-                    using (OleDbCommand oComm = new OleDbCommand(strCmd, m_DataConnection))
+                    using (OleDbCommand oComm = new OleDbCommand(strCmd, oConn))
                     {
                         oComm.CommandType = CommandType.Text;
                         OleDbDataReader oDr = oComm.ExecuteReader();
@@ -1399,13 +1399,13 @@ namespace WinComeleo
                     Connect("Provider=Microsoft.JET.OLEDB.4.0; Data Source=" + Path.Combine(Orders.Location, Orders.Kunde + ".mdb"));
                 }
 
-                using (OleDbConnection oConn = m_DataConnection)
+                using (OleDbConnection oConn = new OleDbConnection(m_DataConnection.ConnectionString))
                 {
-                    if (m_DataConnection.State != ConnectionState.Open)
+                    if (oConn.State != ConnectionState.Open)
                     {
-                        m_DataConnection.Open();
+                        oConn.Open();
                     }
-                    using (OleDbCommand oComm = new OleDbCommand(strCmd, m_DataConnection))
+                    using (OleDbCommand oComm = new OleDbCommand(strCmd, oConn))
                     {
                         returnVal = Convert.ToInt32(oComm.ExecuteScalar());
                     }
@@ -1800,10 +1800,18 @@ namespace WinComeleo
         public static DataTable ExecuteToTmpMdb(string sql)
         {
             DataTable result = new System.Data.DataTable();
+            string strMainConn = null;
+            bool bMainOpen = false;
             try
             {
                 if (m_DataConnection == null || m_DataConnection.ConnectionString.Length == 0) ConnectNew("__" + Orders.Kunde);
-                else if (m_DataConnection != null) m_DataConnection.ConnectionString = "Provider=Microsoft.JET.OLEDB.4.0; Data Source=" + Path.Combine(Orders.Location, "__" + Orders.Kunde + ".mdb");
+                else if (m_DataConnection != null)
+                {
+                    strMainConn = m_DataConnection.ConnectionString;
+                    bMainOpen = m_DataConnection.State == ConnectionState.Open;
+                    m_DataConnection.Close();
+                    m_DataConnection.ConnectionString = "Provider=Microsoft.JET.OLEDB.4.0; Data Source=" + Path.Combine(Orders.Location, "__" + Orders.Kunde + ".mdb");
+                }
                 if (m_DataConnection.State != ConnectionState.Open)
                 {
                     m_DataConnection.Open();
@@ -1815,6 +1823,19 @@ namespace WinComeleo
             catch (Exception)
             {
                 result = null;
+            }
+            finally
+            {
+                if (strMainConn != null)
+                {
+                    m_DataConnection.Close();
+                    m_DataConnection.ConnectionString = strMainConn;
+                    if (bMainOpen)
+                    {
+                        try { m_DataConnection.Open(); }
+                        catch { }
+                    }
+                }
             }
             return result;
         }
