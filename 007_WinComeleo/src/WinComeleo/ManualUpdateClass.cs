@@ -226,6 +226,8 @@ namespace WinComeleo
                 Log.Debug("Try to Download files ....");
 
                 WinComeleo.winComeleoVersions.IwinComeleoVersionsClient _versionWS = new winComeleoVersions.IwinComeleoVersionsClient();
+                if (!Global.updateSERVER.ToUpper().Equals("NOSETTING") && !Global.updateSERVER.ToUpper().Equals("NOUPDATE"))
+                    _versionWS.Endpoint.Address = new EndpointAddress("http://" + Global.updateSERVER + "/cswincomversions/winComeleoVersions.svc?wsdl");
                 // As in CheckUpdate: the answers must not wait for the window's thread.
                 SynchronizationContext context = SynchronizationContext.Current;
                 SynchronizationContext.SetSynchronizationContext(null);
@@ -338,6 +340,7 @@ namespace WinComeleo
             {
                 Log.Error("Fehler in Update(): " + ex.Message, ex);
                 restoreOldSystemStatus(f, strApplicationPathP);
+                throw;
             }
         }
 
