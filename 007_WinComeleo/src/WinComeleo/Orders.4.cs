@@ -79,9 +79,10 @@ namespace WinComeleo
             if (dsLanguage != null)
             {
                 // When the customer has no matching Defaultlanguage row the query returns no rows
-                // and the texts fall back to "EN"; a row with a NULL Kundesprache gives an empty
-                // string, which matches no TextTable rows.
+                // or a row with a NULL Kundesprache; in both cases the texts fall back to "EN".
                 string Kundesprache = ((dsLanguage.Tables["Language"].Rows.Count == 0) ? "EN" : dsLanguage.Tables["Language"].Rows[0]["Kundesprache"].ToString());
+                if (Kundesprache.Trim().Length == 0)
+                    Kundesprache = "EN";
 
                 // The array is indexed directly by TextTable.ID, so every ID must lie between 0
                 // and 9999; a larger or negative ID throws IndexOutOfRangeException and stops the
@@ -701,10 +702,10 @@ namespace WinComeleo
                         rptObject = new PROXReportClass();
                         break;
 
-                    // CALVANIX leaves rptObject null and isCrystalReport false, so it reaches the
-                    // property assignments below without a report object.
+                    // CALVANIX has no offline report object, so the print is not available.
                     case "CALVANIX":
-                        break;
+                        MessageBox.Show("Offlineprint is not available.", "Unavailable", MessageBoxButtons.OK, MessageBoxIcon.Information);
+                        return false;
 
                     // Any configuration not listed is printed through Crystal Reports.
                     default:
@@ -715,12 +716,13 @@ namespace WinComeleo
             }
             catch (Exception E)
             {
-                // Errors while choosing or building the report are only shown; execution continues
-                // below with whatever state the switch reached.
+                // Errors while choosing or building the report are shown and the print is
+                // abandoned.
                 MessageBox.Show("Problem with Offlineprint: " + E.Message, "Unavailable", MessageBoxButtons.OK, MessageBoxIcon.Information);
+                return false;
             }
 
-            if (!isCrystalReport)
+            if (!isCrystalReport && rptObject != null)
             {
                 rptObject.PDFFolder = PDFFolder;
                 rptObject.ImageFolder = ImageFolder;
