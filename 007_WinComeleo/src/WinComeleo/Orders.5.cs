@@ -442,7 +442,7 @@ namespace WinComeleo
                                         {
                                             dateInWrongTimeRange = true;
                                         }
-                                        else
+                                        else if (tmpYearSchritt == tmpYearLfzKW)
                                         {
                                             System.Globalization.CultureInfo ciCurr = System.Globalization.CultureInfo.CurrentCulture;
                                             // The week number follows the current culture's week
@@ -451,9 +451,9 @@ namespace WinComeleo
                                             // regional settings.
                                             int tmpWeekSchritt = ciCurr.Calendar.GetWeekOfYear(dDatum, ciCurr.DateTimeFormat.CalendarWeekRule, ciCurr.DateTimeFormat.FirstDayOfWeek);
                                             int tmpWeekLfzKW = Convert.ToInt32(dr["LfzKW"].ToString().Substring(7));
-                                            // The weeks are compared only when the size's year is
-                                            // not later, so an earlier year with a higher week
-                                            // number is still flagged.
+                                            // The weeks are compared only when both years are
+                                            // the same, so an earlier year is never flagged,
+                                            // whatever its week number is.
                                             if (tmpWeekSchritt > tmpWeekLfzKW)
                                             {
                                                 dateInWrongTimeRange = true;
