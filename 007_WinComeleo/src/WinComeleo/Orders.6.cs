@@ -180,7 +180,7 @@ namespace WinComeleo
                 }
 
        
-                sProduktbereich = MyDsP.Tables["Auftragspositionen"].Rows[0]["ProduktbereichText"].ToString();
+                sProduktbereich = MyDsP.Tables["Auftragspositionen"].Rows[i3]["ProduktbereichText"].ToString();
 
                 // get the gesamte Summe for each position
                 dTotalPricePOS = 0;
@@ -206,6 +206,7 @@ namespace WinComeleo
                 ngesamtegroesse += (int)MyDsP.Tables["Auftragspositionen"].Rows[i3]["ME16"];
                 ngesamtegroesse += (int)MyDsP.Tables["Auftragspositionen"].Rows[i3]["ME17"];
                 ngesamtegroesse += (int)MyDsP.Tables["Auftragspositionen"].Rows[i3]["ME18"];
+                ngesamtegroesse += (int)MyDsP.Tables["Auftragspositionen"].Rows[i3]["ME19"];
 
 
                 // A per-size purchase price of zero means "no special price for this size", so the
@@ -572,9 +573,6 @@ namespace WinComeleo
                 // PosTotalQuantity holds the plain sum of the ME columns, without multiplying by
                 // the assortment count.
                 MyDsP.Tables["Auftragspositionen"].Rows[i3]["PosTotalQuantity"] = ngesamtegroesse; //write current sum in new datafield
-                // This overwrites the PosTotalPrice written in the discount branch above. The
-                // value the report sees is this one.
-                MyDsP.Tables["Auftragspositionen"].Rows[i3]["PosTotalPrice"] = dTotalPricePOS;
 
                 i++;
                 dTotalPrice += dDeductVK;
@@ -587,7 +585,7 @@ namespace WinComeleo
                 dMwst = decVat;
 
             }
-            else if (LangArr[459] != null && LangArr[459].ToString().Length < 0)
+            else if (LangArr[459] != null && LangArr[459].ToString().Length > 0)
             {
                 dMwst = Convert.ToDecimal(LangArr[459]);
             }
