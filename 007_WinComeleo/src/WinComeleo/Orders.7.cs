@@ -91,9 +91,9 @@ namespace WinComeleo
                     Graphics g = Graphics.FromImage(bm);
                     g.FillRectangle(new SolidBrush(Color.White), 0, 0, 800, 368);
                     // Customer ID and order date are drawn centred in grey behind the strokes.
-                    // Both calls use the same offset.
+                    // The ID sits above the centre and the date below it.
                     parseString(g, 0, -32, MyDS.Tables["Auftraege"].Rows[0]["KundenID"].ToString());
-                    parseString(g, 0, -32, MyDS.Tables["Auftraege"].Rows[0]["AuftragsDatum"].ToString());
+                    parseString(g, 0, 32, MyDS.Tables["Auftraege"].Rows[0]["AuftragsDatum"].ToString());
                     string temp = "";
                     if (strTemp.Length > 0)
                     {
