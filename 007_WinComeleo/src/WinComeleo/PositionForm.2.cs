@@ -118,12 +118,12 @@ namespace WinComeleo
 				// Quotes are doubled because the article is concatenated into the SQL. A null
 				// article becomes an empty string.
 				dt1 = Database.Execute("SELECT GroessenrasterID From " + AuftragsArt.ClientArtikelTable + " WHERE Artikel = '" + (myItem.Artikel ?? "").Replace("'", "''") + "' ");
-				// dt1.Rows[0] assumes the article exists. If it does not, this throws and the
-				// outer catch ends the load.
-				dt = Database.Execute("SELECT * FROM Win_UebersetzungGroessen WHERE VertreterID = " + Orders.VertreterID + " AND  GroessenrasterID = " + dt1.Rows[0]["GroessenrasterID"] + " ORDER BY Reihenfolge");
+				// If the article is not found, no translations are looked up and dt stays
+				// null.
+				dt = (dt1 != null && dt1.Rows.Count > 0) ? Database.Execute("SELECT * FROM Win_UebersetzungGroessen WHERE VertreterID = " + Orders.VertreterID + " AND  GroessenrasterID = " + dt1.Rows[0]["GroessenrasterID"] + " ORDER BY Reihenfolge") : null;
 				// Execute can return null. The retry drops ORDER BY, so the rows may come back
 				// unordered.
-				if (dt == null)
+				if (dt == null && dt1 != null && dt1.Rows.Count > 0)
 				{
 					dt = Database.Execute("SELECT * FROM Win_UebersetzungGroessen WHERE VertreterID = " + Orders.VertreterID + " AND  GroessenrasterID = " + dt1.Rows[0]["GroessenrasterID"] + "  ");
 				}
