@@ -19,9 +19,9 @@ namespace WinComeleo
                 }
                 else
                 {
-                    // A comma passes only while rabattWert01 already holds text without a comma,
+                    // A comma passes only while the typed-in field already holds text without a comma,
                     // so it can never be the first character or a second comma.
-                    if (rabattWert01.Text.Contains(",") || rabattWert01.Text.Equals(""))
+                    if (((Control)sender).Text.Contains(",") || ((Control)sender).Text.Equals(""))
                     {
                         e.Handled = true;
                     }
@@ -66,14 +66,15 @@ namespace WinComeleo
                         }
                         else
                         {
-                            int val = Convert.ToInt32(this.ActiveControl.Text);
+                            int val;
+                            bool parsed = int.TryParse(this.ActiveControl.Text, out val);
                             int gfe = -1;
                             TextBox tb = (TextBox)this.ActiveControl;
                             gfe = validateGriffeinheit(tb);
                             // A packing unit of -1 or 1 divides every value, so Enter then always
                             // confirms. With unit 6, a value of 12 confirms and 14 is reset to
                             // "0".
-                            if (val % gfe == 0)
+                            if (parsed && (gfe == 0 || val % gfe == 0))
                             {
                                 button1_Click(sender, e);
                             }
