@@ -47,6 +47,11 @@ namespace WinComeleo
 
                     string[] paths = aPath.RelativePath.Split(',');
                     string user = paths[1].Substring(paths[1].IndexOf("=") + 1).Replace("\"", " ").Trim();
+                    if (string.Equals(user, username, StringComparison.OrdinalIgnoreCase))
+                    {
+                        ret = true;
+                        break;
+                    }
                 }
             }
             catch (Exception) { }
