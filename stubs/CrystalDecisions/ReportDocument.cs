@@ -45,7 +45,7 @@ namespace CrystalDecisions.CrystalReports.Engine
         public string PrinterName { get; set; }
     }
 
-    public class ReportDocument
+    public class ReportDocument : IDisposable
     {
         private string fileName;
         private DataSet data;
@@ -60,6 +60,10 @@ namespace CrystalDecisions.CrystalReports.Engine
         }
 
         public void SetDataSource(DataSet dataSet) { data = dataSet; }
+
+        public void Close() { fileName = null; data = null; }
+
+        public void Dispose() { Close(); }
 
         public void SetParameterValue(string name, object val) { SetParameterValue(name, val, ""); }
 

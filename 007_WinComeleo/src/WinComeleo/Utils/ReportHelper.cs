@@ -395,9 +395,17 @@ namespace WinComeleo.Utils
 
             ReportDocument rptDoc = Load();
 
-            // Trimming avoids doubled or missing separators. Path "C:\Out\" and name "\a.pdf" both
-            // give "C:\Out\a.pdf".
-            rptDoc.ExportToDisk(this.ExportFormat, this.ExportPath.TrimEnd('\\') + "\\" + ExportName.TrimStart('\\'));
+            try
+            {
+                // Trimming avoids doubled or missing separators. Path "C:\Out\" and name "\a.pdf" both
+                // give "C:\Out\a.pdf".
+                rptDoc.ExportToDisk(this.ExportFormat, this.ExportPath.TrimEnd('\\') + "\\" + ExportName.TrimStart('\\'));
+            }
+            finally
+            {
+                rptDoc.Close();
+                rptDoc.Dispose();
+            }
         }
 
         /// <summary>
@@ -416,15 +424,23 @@ namespace WinComeleo.Utils
             if (rptDoc == null)
                 throw new Exception("Bericht kann nicht gedruckt werden.\nFehler beim Laden des Berichts.");
 
-            // Without a printer name, the printer stored in the report's print options stays in
-            // effect.
-            if (!String.IsNullOrEmpty(printer))
-                rptDoc.PrintOptions.PrinterName = printer;
+            try
+            {
+                // Without a printer name, the printer stored in the report's print options stays in
+                // effect.
+                if (!String.IsNullOrEmpty(printer))
+                    rptDoc.PrintOptions.PrinterName = printer;
             
 
-            // The true argument requests collated copies. startPage and endPage are passed through
-            // unchanged.
-            rptDoc.PrintToPrinter(nCopies, true, startPage, endPage);
+                // The true argument requests collated copies. startPage and endPage are passed through
+                // unchanged.
+                rptDoc.PrintToPrinter(nCopies, true, startPage, endPage);
+            }
+            finally
+            {
+                rptDoc.Close();
+                rptDoc.Dispose();
+            }
             
 
         }
