@@ -17,6 +17,7 @@ namespace WinComeleo.Components
         private Graphics _graphics = null;
         private bool _collectPoints = false;
         private Pen _pen = new Pen(Color.Black);
+        private Size _bmpControlSize = Size.Empty;
 
         /// <summary>
         /// Each entry is a Point[] for one completed stroke, added in drawing order on mouse up.
@@ -190,7 +191,7 @@ namespace WinComeleo.Components
         private void CreateGdiObjects()
         {
             // Also runs from the constructor, before any size is set.
-            if ((_bmp == null) || (_bmp.Width != Width) || (_bmp.Height != Height))
+            if ((_bmp == null) || (_bmpControlSize != Size))
             {
                 InitMemoryBitmap();
             }
@@ -201,6 +202,7 @@ namespace WinComeleo.Components
             // The bitmap always takes the resource image's size, not the control's.
             _bmp = new Bitmap(Resources.signhere_small);
             _graphics = Graphics.FromImage(_bmp);
+            _bmpControlSize = Size;
         }
 
         private void RaiseSignatureUpdateEvent()
