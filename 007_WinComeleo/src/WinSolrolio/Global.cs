@@ -457,9 +457,9 @@ namespace WinComeleo
                 {
                     rk = Registry.CurrentUser.CreateSubKey(Orders.ProgramVersionString + "\\" + Kunde);
                 }
-                string _ServerAddress = rk.GetValue("ServerAddress").ToString();
-                string _ServiceServerAddress = rk.GetValue("ServiceServerAddress").ToString();
-                string _ServerPort = rk.GetValue("ServerPort").ToString();
+                string _ServerAddress = rk.GetValue("ServerAddress", RegRead("ServerAddress", "orderserver.example")).ToString();
+                string _ServiceServerAddress = rk.GetValue("ServiceServerAddress", RegRead("ServiceServerAddress", "orderserver.example")).ToString();
+                string _ServerPort = rk.GetValue("ServerPort", RegRead("ServerPort", "1433")).ToString();
                 rk = null;
 
                 // Daten in Haupt-Registry schreiben
@@ -484,17 +484,17 @@ namespace WinComeleo
             {
                 rk = Registry.CurrentUser.CreateSubKey(Orders.ProgramVersionString + "\\" + Kunde);
             }
-            _Benutzer = rk.GetValue("Benutzer").ToString();
-            _BenutzerID = rk.GetValue("BenutzerID").ToString();
-            _BenutzerVollName = rk.GetValue("BenutzerVollName").ToString();
-            _Kunde = rk.GetValue("Kunde").ToString();
-            _Passwort = rk.GetValue("Passwort").ToString();
-            _ServerAddress = rk.GetValue("ServerAddress").ToString();
-            _ServiceServerAddress = rk.GetValue("ServiceServerAddress").ToString();
-            _ServerPort = rk.GetValue("ServerPort").ToString();
-            _VertreterEmail = rk.GetValue("VertreterEmail").ToString();
-            _VertreterID = rk.GetValue("VertreterID").ToString();
-            _VertreterName = rk.GetValue("VertreterName").ToString();
+            _Benutzer = rk.GetValue("Benutzer", "").ToString();
+            _BenutzerID = rk.GetValue("BenutzerID", "").ToString();
+            _BenutzerVollName = rk.GetValue("BenutzerVollName", "").ToString();
+            _Kunde = rk.GetValue("Kunde", "").ToString();
+            _Passwort = rk.GetValue("Passwort", "").ToString();
+            _ServerAddress = rk.GetValue("ServerAddress", "orderserver.example").ToString();
+            _ServiceServerAddress = rk.GetValue("ServiceServerAddress", "orderserver.example").ToString();
+            _ServerPort = rk.GetValue("ServerPort", "1433").ToString();
+            _VertreterEmail = rk.GetValue("VertreterEmail", "").ToString();
+            _VertreterID = rk.GetValue("VertreterID", "").ToString();
+            _VertreterName = rk.GetValue("VertreterName", "").ToString();
             _RabattVersion = rk.GetValue("RabattVersion", "True").ToString();
             _isLieferKWFarbe = rk.GetValue("isLieferKWFarbe", "False").ToString();
             rk = null;
