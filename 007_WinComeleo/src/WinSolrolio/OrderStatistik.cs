@@ -268,6 +268,7 @@ namespace WinComeleo
                                 foreach (DataRow rr in result04)
                                 {
                                     var useVK = true;
+                                    var intVorherAnzahl = intText03Anzahl;
                                     dtPosbyEbene4.ImportRow(rr);
                                     // Sums the nineteen size quantities ME01..ME19. A DBNull or
                                     // non-numeric value throws here, outside the inner try, and
@@ -284,12 +285,12 @@ namespace WinComeleo
                                             // the single VKPreis is skipped for that row.
                                             if (Convert.ToInt32(rr["ME" + s.ToString("00")]) > 0 && rr["VK" + s.ToString("00")].ToString().Length > 0)
                                             {
-                                                // Both quantity and VKnn go through Convert.ToInt32,
-                                                // so a VK value with a fractional part is rounded or
-                                                // throws. A throw is caught below, which ends the
+                                                // The quantity goes through Convert.ToInt32 and VKnn
+                                                // through Convert.ToDecimal. A throw is caught below,
+                                                // which ends the
                                                 // size loop for this row and skips the VKPreis
                                                 // fallback.
-                                                decText03VKSumme += Convert.ToInt32(rr["ME" + s.ToString("00")]) * Convert.ToInt32(rr["VK" + s.ToString("00")]);
+                                                decText03VKSumme += Convert.ToInt32(rr["ME" + s.ToString("00")]) * Convert.ToDecimal(rr["VK" + s.ToString("00")]);
                                                 useVK = false;
                                             }
                                         }
@@ -298,8 +299,8 @@ namespace WinComeleo
                                             if (rr["VKPreis"] != null)
                                             {
                                                 decimal dtmpVKPreis = Convert.ToDecimal(rr["VKPreis"].ToString());
-                                                if (dtmpVKPreis > 0 && intText03Anzahl > 0)
-                                                    decText03VKSumme = intText03Anzahl * dtmpVKPreis;
+                                                if (dtmpVKPreis > 0 && (intText03Anzahl - intVorherAnzahl) > 0)
+                                                    decText03VKSumme += (intText03Anzahl - intVorherAnzahl) * dtmpVKPreis;
                                             }
                                         }
 
@@ -354,6 +355,11 @@ namespace WinComeleo
                     }
                     // Extra spacing before the level-1 total, which adds up all of its level-3
                     // subtotals.
+                    if (ypos < cLineOffset)
+                    {
+                        pdfPage = pdfDoc.addPage(595, 842); //A4 in pixel (72dpi)
+                        ypos = 490 - 0;
+                    }
                     ypos -= fontSize;
                     ypos += 7; pdfPage.drawLine(cIndex, ypos, cSum, ypos);
                     ypos -= fontSize;
@@ -370,8 +376,13 @@ namespace WinComeleo
                     totalVK += totalVK01;
                 }
                 ypos -= fontSize;
-                // The double line marks the grand total for the sheet. It is drawn on the current
-                // page even if ypos is already below the margin.
+                // The double line marks the grand total for the sheet. A new page is started
+                // first if ypos is already below the margin.
+                if (ypos < cLineOffset)
+                {
+                    pdfPage = pdfDoc.addPage(595, 842); //A4 in pixel (72dpi)
+                    ypos = 490 - 0;
+                }
                 ypos -= fontSize - 5; pdfPage.drawLine(columOffset, ypos, cSum, ypos);
                 ypos -= 5; pdfPage.drawLine(columOffset, ypos, cSum, ypos);
                 ypos -= fontSize;
