@@ -151,8 +151,11 @@ namespace WinComeleo
         }
 
 
+        private static bool importReadFailed;
+
         public static void ReadOrdersFileAfterXMLImport(string importFile)
         {
+            importReadFailed = false;
             try
             {
                 // Imported rows go into the live AuftragsDataset one by one. If an exception stops
@@ -316,6 +319,7 @@ namespace WinComeleo
             }
             catch (Exception exc)
             {
+                importReadFailed = true;
                 MessageBox.Show("Error 3: " + exc.Message);
             }
         }
@@ -414,6 +418,11 @@ namespace WinComeleo
                 // Order matters: merge into memory, save to disk, then reload, so the in-memory
                 // data and the table check in ReadOrdersFile reflect the saved file.
                 ReadOrdersFileAfterXMLImport(importFile);
+                if (importReadFailed)
+                {
+                    ReadOrdersFile();
+                    return false;
+                }
                 WriteOrdersFile();
                 ReadOrdersFile();
                 
@@ -445,6 +454,7 @@ namespace WinComeleo
 
         public static void CopyOrders()
         {
+            bool datasetDeleted = false;
             FileStream stream;
             XmlTextReader xmlReader;
             
@@ -505,6 +515,7 @@ namespace WinComeleo
                     }
 
                     File.Delete(DatasetFileName);
+                    datasetDeleted = true;
 
                     stream = new FileStream(DatasetFileName, FileMode.Create, FileAccess.Write);
                     XmlTextWriter xmlWriter = new XmlTextWriter(stream, Encoding.Unicode);
@@ -515,8 +526,10 @@ namespace WinComeleo
                 }
 
             }
-            catch 
+            catch (Exception exc)
             {
+                if (datasetDeleted)
+                    MessageBox.Show(exc.Message);
             }
         }
 
