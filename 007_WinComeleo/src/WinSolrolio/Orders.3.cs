@@ -76,7 +76,7 @@ namespace WinComeleo
                         // 4 January plus 14 days gives 18 January 2021.
                         DateTime weekKW = firstday.AddDays((WW - 1) * 7); // addiert die Anzahl Wochen auf das das Datum des Montags der 1. WOche
                         // Ergebnis steht nun anstatt der KW im Liefertermin
-                        lieferdat = weekKW.ToString();
+                        lieferdat = weekKW.ToString("dd.MM.yyyy", CultureInfo.InvariantCulture);
                         // Reorders the text into yyyy-MM-dd for CDATE. Positions 0, 3 and 6 match
                         // a dd.MM.yyyy rendering of the date.
                         lieferdat = lieferdat.Substring(6, 4) + "-" + lieferdat.Substring(3, 2) + "-" + lieferdat.Substring(0, 2);
