@@ -415,20 +415,19 @@ namespace WinComeleo
                                 {
                                     bool dateInWrongTimeRange = false;
                                     // The text after the first '/' is the date part; it gets the
-                                    // current year appended and is parsed with the current
-                                    // culture, so a value such as "A/15.03" only parses where the
-                                    // culture reads day.month.
+                                    // current year appended and is read as day.month, so "A/15.03"
+                                    // gives 15 March under any culture.
                                     string strDatumWeek = Schritt.Substring(Schritt.IndexOf('/') + 1);
                                     try
                                     {
-                                        DateTime dDatum = Convert.ToDateTime(strDatumWeek + "." + DateTime.Now.ToString("yyyy"));
+                                        DateTime dDatum = Convert.ToDateTime(strDatumWeek + "." + DateTime.Now.ToString("yyyy"), new System.Globalization.CultureInfo("de-DE"));
                                         if (dDatum < DateTime.Now)
                                         {
                                             // A date already past this year is moved to next year,
                                             // so delivery dates are always taken as upcoming.
                                             // Example: on 20.05, "10.03" becomes 10.03 of the
                                             // following year.
-                                            dDatum = Convert.ToDateTime(dDatum.ToString("dd.MM.") + DateTime.Now.AddYears(1).ToString("yyyy"));
+                                            dDatum = Convert.ToDateTime(dDatum.ToString("dd.MM.") + DateTime.Now.AddYears(1).ToString("yyyy"), new System.Globalization.CultureInfo("de-DE"));
                                         }
                                         int tmpYearSchritt = Convert.ToInt32(dDatum.ToString("yyyy"));
                                         // LfzKW is read by fixed position: the year is the four
