@@ -142,5 +142,17 @@ namespace Services.Tests
                     update.GetField("_strUpdateFolder", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null), f, app);
             Assert.AreEqual("new", File.ReadAllText(Path.Combine(app, "WinComeleo.exe")));
         }
+
+        [Test, Order(2)]
+        public void UpdateWithAFileTheServerLacks_FailsAndKeepsTheOldFiles()
+        {
+            Global.updateSERVER = Address;
+            Type update = typeof(DownloadForm).Assembly.GetType("WinComeleo.ManualUpdateClass");
+            string app = Directory.CreateDirectory(Path.Combine(dir, "app-missing")).FullName;
+            File.WriteAllText(Path.Combine(app, "WinComeleo.exe"), "old");
+            using (Messages f = new Messages())
+                Assert.Throws<TargetInvocationException>(() => Call(update, "Update", new[] { "missing.zip" }, "missing", f, app));
+            Assert.AreEqual("old", File.ReadAllText(Path.Combine(app, "WinComeleo.exe")));
+        }
     }
 }

@@ -76,6 +76,22 @@ namespace WinComeleo.Tests
             // Positions of an order whose header date is checked keep to its frame.
             Orders.AuftragserweiterungenDataset.Tables[0].Rows.Add(1, "KopfterminChecked", "True");
             Assert.AreEqual(0, Database.GetArtikelBy2Filtern(1, art, "Damen", "Shirts", "", "", new DateTime(2030, 3, 30), Dec, 1).Tables[0].Rows.Count);
+            // With the setting KopfTerminAbFilter a frame's start alone counts: nothing is deliverable from 01.12.2029.
+            DataRow setting = Database.DataSource.Settings.NewRow();
+            setting["SettingName"] = "KopfTerminAbFilter";
+            setting["SettingValue"] = "1";
+            Database.DataSource.Settings.Rows.Add(setting);
+            CollectionAssert.AreEquivalent(new[] { "" }, Database.GetFilter3(-1, art, "Damen", "Shirts", "TerminTimeframed", new DateTime(2029, 12, 1), Dec, 1));
+        }
+
+        [Test]
+        public void CustomerArticleLookups_LeaveTheSharedConnectionToTheOthers()
+        {
+            // As PositionForm does for a customer's article numbers.
+            Database.getVerbandsIDforArticleNumber(1001);
+            Database.getKundenartikelFromDB(0);
+            Database.LoadSettingsAndTexts();
+            Assert.Greater(Database.DataSource.Settings.Rows.Count, 0);
         }
 
         [Test]

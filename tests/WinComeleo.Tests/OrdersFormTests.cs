@@ -106,6 +106,21 @@ namespace WinComeleo.Tests
         }
 
         [Test]
+        public void PageUp_OnTheLastPosition_OfAListThatDoesNotScroll()
+        {
+            foreach (int farbnummer in new[] { 10, 20 })
+            {
+                Positions("6", "0", "0", "button1");
+                Run(() => form.AddArticle(Article("Shirt", farbnummer)));
+            }
+            form.lstPositionen.Refresh();
+            MethodInfo keyDown = typeof(ArtikelsListBox).GetMethod("OnKeyDown", BindingFlags.Instance | BindingFlags.NonPublic);
+            keyDown.Invoke(form.lstPositionen, new object[] { new KeyEventArgs(Keys.End) });
+            keyDown.Invoke(form.lstPositionen, new object[] { new KeyEventArgs(Keys.PageUp) });
+            Assert.AreEqual(1, form.lstPositionen.SelectedIndex);
+        }
+
+        [Test]
         public void NewPosition_TakesPriceListAndDiscount_AndIsSaved()
         {
             DataRow row = null;

@@ -216,9 +216,13 @@ namespace WinComeleo.Tests
         {
             Prepare("COMELEO", "0A8A140A1E14");
             File.Copy(Repo("stubs/Server/files/COMELEO/OfflineReport/Report-COMELEO.rpt"), Path.Combine(dir, "COMELEO", "Report-COMELEO.rpt"));
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["Rabatt1Value"] = 5m;
+            Orders.AuftragsDataset.Tables["Auftragspositionen"].Rows[0]["AnzahlSortimente"] = 2;
             ClickOnOrderList("btnOfflinePrint_Click");
 
             string text = PdfText(Shown());
+            // Two assortments of 5 at 19,95 less 5 %.
+            StringAssert.Contains("PosTotalPrice=189,52", text);
             StringAssert.Contains("Report-COMELEO.rpt", text);
             StringAssert.Contains("KundeName1=Modehaus Nord GmbH", text);
             StringAssert.Contains("Bezeichnung1=Shirt Basic", text);
@@ -273,7 +277,7 @@ namespace WinComeleo.Tests
             // Grouped by delivery date, then the position texts: 5 pieces worth 99,75 € cost.
             string text = PdfText(Shown());
             StringAssert.Contains("1. ( 07.01.2030 )", text);
-            StringAssert.Contains(" 5 99,75 ", text);
+            StringAssert.Contains(" 5 99,75 199,75 ", text);
 
             // Datei > Drucken in the order's positions window: the statistic of its selected positions,
             // by delivery week first.

@@ -133,7 +133,8 @@ namespace WinComeleo.Tests
             new Dialogs().ThenAnswer("Yes").Run(() => Press(Keys.Control | Keys.V), Program.AppMainForm);
             CollectionAssert.AreEqual(new[] { 1001, 1002, 1002 }, Saved().Select(r => (int)r["KundenID"]), "the pasted order is saved");
 
-            // The middle row: the grid's selection moves on while it goes.
+            // The middle row: the grid's selection moves on while it goes; no order has extra delivery dates yet.
+            File.Delete(Path.Combine(data, "STARTTEST" + "zusatzLieferTermine.xml"));
             Select(1002);
             new Dialogs().ThenAnswer("OK").Run(() => Toolbar("Löschen").PerformClick(), Program.AppMainForm);
             DataRow[] saved = Saved();
