@@ -415,20 +415,19 @@ namespace WinComeleo
                                 {
                                     bool dateInWrongTimeRange = false;
                                     // The text after the first '/' is the date part; it gets the
-                                    // current year appended and is parsed with the current
-                                    // culture, so a value such as "A/15.03" only parses where the
-                                    // culture reads day.month.
+                                    // current year appended and is read as day.month, so "A/15.03"
+                                    // gives 15 March under any culture.
                                     string strDatumWeek = Schritt.Substring(Schritt.IndexOf('/') + 1);
                                     try
                                     {
-                                        DateTime dDatum = Convert.ToDateTime(strDatumWeek + "." + DateTime.Now.ToString("yyyy"));
+                                        DateTime dDatum = Convert.ToDateTime(strDatumWeek + "." + DateTime.Now.ToString("yyyy"), new System.Globalization.CultureInfo("de-DE"));
                                         if (dDatum < DateTime.Now)
                                         {
                                             // A date already past this year is moved to next year,
                                             // so delivery dates are always taken as upcoming.
                                             // Example: on 20.05, "10.03" becomes 10.03 of the
                                             // following year.
-                                            dDatum = Convert.ToDateTime(dDatum.ToString("dd.MM.") + DateTime.Now.AddYears(1).ToString("yyyy"));
+                                            dDatum = Convert.ToDateTime(dDatum.ToString("dd.MM.") + DateTime.Now.AddYears(1).ToString("yyyy"), new System.Globalization.CultureInfo("de-DE"));
                                         }
                                         int tmpYearSchritt = Convert.ToInt32(dDatum.ToString("yyyy"));
                                         // LfzKW is read by fixed position: the year is the four
@@ -442,7 +441,7 @@ namespace WinComeleo
                                         {
                                             dateInWrongTimeRange = true;
                                         }
-                                        else
+                                        else if (tmpYearSchritt == tmpYearLfzKW)
                                         {
                                             System.Globalization.CultureInfo ciCurr = System.Globalization.CultureInfo.CurrentCulture;
                                             // The week number follows the current culture's week
@@ -451,9 +450,9 @@ namespace WinComeleo
                                             // regional settings.
                                             int tmpWeekSchritt = ciCurr.Calendar.GetWeekOfYear(dDatum, ciCurr.DateTimeFormat.CalendarWeekRule, ciCurr.DateTimeFormat.FirstDayOfWeek);
                                             int tmpWeekLfzKW = Convert.ToInt32(dr["LfzKW"].ToString().Substring(7));
-                                            // The weeks are compared only when the size's year is
-                                            // not later, so an earlier year with a higher week
-                                            // number is still flagged.
+                                            // The weeks are compared only when both years are
+                                            // the same, so an earlier year is never flagged,
+                                            // whatever its week number is.
                                             if (tmpWeekSchritt > tmpWeekLfzKW)
                                             {
                                                 dateInWrongTimeRange = true;
