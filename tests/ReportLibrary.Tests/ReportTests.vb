@@ -9,7 +9,7 @@ Public Class ReportTests
         Fixture.Databases() : log4net.Config.BasicConfigurator.Configure()
     End Sub
 
-    ''' <summary>Job 14: the class the program picks for the customer writes the order (and only it) into a PDF.</summary>
+    ''' <summary>The class the program picks for the customer writes the order (and only it) into a PDF.</summary>
     <TestCase("BELRIDEX"), TestCase("BO"), TestCase("BRIMEFEN"), TestCase("BRISATRA"), TestCase("CALVANIX"), TestCase("COMELEO"),
      TestCase("CYDENIA"), TestCase("GARDANIA"), TestCase("HUBERHOLDING40Metro"), TestCase("JALROZO"),
      TestCase("LANVOTEC2"), TestCase("LORDEVAN"), TestCase("LORRINOR"), TestCase("OBDATIA"), TestCase("OBROZA"),
