@@ -1,5 +1,5 @@
 // Namespaces the project's files import without using any of their types
-// (PluginsConfiguration.cs: Comeleo.Foundation; WinComeleo Orders.6.cs: Comeleo.Data.Services.Converter).
+// (PluginsConfiguration.cs: Comeleo.Foundation; WinComeleo Orders.CalculateTotals.cs: Comeleo.Data.Services.Converter).
 namespace Comeleo.Foundation
 {
     internal static class NamespacePlaceholder { }
