@@ -87,13 +87,9 @@ namespace Services.Tests
                 .Invoke(target is Type ? null : target, args);
         }
 
-        [TestCase("anna", "anna-pw", true)]
-        [TestCase("bert", "bert-pw", false)] // locked: Win_Benutzer.IstGesperrt
-        [TestCase("anna", "wrong", false)] // no ticket
-        public void CheckLogin(string user, string password, bool expected)
+        /// <summary>Runs the action, closing each message box it shows as the user would; gives their number.</summary>
+        static int MessageBoxesWhile(Action action)
         {
-            Login(user, password);
-            // A refused login is told in one message box, which the user closes.
             List<Form> boxes = new List<Form>();
             System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 100 };
             timer.Tick += (s, e) =>
@@ -106,15 +102,35 @@ namespace Services.Tests
                 }
             };
             timer.Start();
-            Assert.AreEqual(expected, DownloadForm.CheckLogin(null));
-            timer.Stop();
-            Assert.AreEqual(expected ? 0 : 1, boxes.Count);
+            try
+            {
+                action();
+            }
+            finally
+            {
+                timer.Stop();
+            }
+            return boxes.Count;
+        }
+
+        [TestCase("anna", "anna-pw", true)]
+        [TestCase("bert", "bert-pw", false)] // locked: Win_Benutzer.IstGesperrt
+        [TestCase("anna", "wrong", false)] // no ticket
+        public void CheckLogin(string user, string password, bool expected)
+        {
+            Login(user, password);
+            // A refused login is told in one message box, which the user closes.
+            bool loggedIn = false;
+            Assert.AreEqual(expected ? 0 : 1, MessageBoxesWhile(() => loggedIn = DownloadForm.CheckLogin(null)));
+            Assert.AreEqual(expected, loggedIn);
         }
 
         [Test]
         public void ZippedDownloadGivesTheChosenRepresentativesArticles()
         {
             Login("anna", "anna-pw");
+            // The customer's first download: it has no settings of its own yet.
+            Registry.CurrentUser.DeleteSubKeyTree(Orders.ProgramVersionString + @"\COMELEO");
             Sql(serverDb, "UPDATE Settings SET SettingValue = '1' WHERE SettingName = 'ZippedDownload'");
             using (DownloadForm form = new DownloadForm())
             {
@@ -123,9 +139,10 @@ namespace Services.Tests
                 foreach (ListViewItem item in reps.Items)
                     item.Checked = item.SubItems[1].Text == "2";
                 Call(form, "UpdateSelectedVertreter");
-                Call(form, "MakeDownload");
+                Assert.AreEqual(0, MessageBoxesWhile(() => Call(form, "MakeDownload")));
             }
             Assert.AreEqual("2:3", Sql(Path.Combine(Orders.Location, "__COMELEO.mdb"), "SELECT group_concat(DISTINCT VertreterID) || ':' || COUNT(*) FROM Win_Artikel"));
+            Assert.AreEqual(Address, Registry.CurrentUser.OpenSubKey(Orders.ProgramVersionString + @"\COMELEO").GetValue("ServerAddress"), "the customer keeps the server it was downloaded from");
         }
 
         // First: once Mono's SOAP client (System.Web) has run, a test domain no longer finds the WCF endpoint in its config.
