@@ -120,10 +120,11 @@ namespace WinComeleo
 				dt1 = Database.Execute("SELECT GroessenrasterID From " + AuftragsArt.ClientArtikelTable + " WHERE Artikel = '" + (myItem.Artikel ?? "").Replace("'", "''") + "' ");
 				// If the article is not found, no translations are looked up and dt stays
 				// null.
-				dt = (dt1 != null && dt1.Rows.Count > 0) ? Database.Execute("SELECT * FROM Win_UebersetzungGroessen WHERE VertreterID = " + Orders.VertreterID + " AND  GroessenrasterID = " + dt1.Rows[0]["GroessenrasterID"] + " ORDER BY Reihenfolge") : null;
+				bool articleFound = dt1 != null && dt1.Rows.Count > 0;
+				dt = articleFound ? Database.Execute("SELECT * FROM Win_UebersetzungGroessen WHERE VertreterID = " + Orders.VertreterID + " AND  GroessenrasterID = " + dt1.Rows[0]["GroessenrasterID"] + " ORDER BY Reihenfolge") : null;
 				// Execute can return null. The retry drops ORDER BY, so the rows may come back
 				// unordered.
-				if (dt == null && dt1 != null && dt1.Rows.Count > 0)
+				if (dt == null && articleFound)
 				{
 					dt = Database.Execute("SELECT * FROM Win_UebersetzungGroessen WHERE VertreterID = " + Orders.VertreterID + " AND  GroessenrasterID = " + dt1.Rows[0]["GroessenrasterID"] + "  ");
 				}
