@@ -85,12 +85,14 @@ Public Class ALDEFEN30ReportClass
                 mwst = CInt(dr(0).ToString)
             End While
 
-            myConnection.Close()
         Catch ex As Exception
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            myConnection.Close()
         End Try
 
-        ' Any exception from here on stops the rest of the layout. This Catch is empty, so
-        ' createPDF below still writes the pages drawn so far.
+        ' Any exception from here on stops the rest of the layout. This Catch passes it on,
+        ' so createPDF below is not reached.
         Try
             ' Neues Seitenobjekt erzeugen und Kopfdaten ausgeben
             Dim pgWidth As Integer = 595
@@ -114,7 +116,7 @@ Public Class ALDEFEN30ReportClass
             ' An empty currency defaults to EUR. EUR and USD become symbols, and any other
             ' code prints as uppercase text. CreateTableHeader repeats this mapping, so change
             ' both together.
-            If MyWaehrung = "" Then MyWaehrung = "EUR"
+            If MyWaehrung.Trim = "" Then MyWaehrung = "EUR"
             MyWaehrung = UCase(MyWaehrung.Trim)
             If MyWaehrung = "EUR" Then
                 MyWaehrung = "€"
@@ -135,7 +137,9 @@ Public Class ALDEFEN30ReportClass
             Dim Saison As String
             Dim ap As Integer
 
-            PreisEKdesArtikels = Convert.ToDecimal(MyDS.Tables("Auftragspositionen").Rows(ap)("VKPreis"))
+            If MyDS.Tables("Auftragspositionen").Rows.Count > 0 AndAlso Not IsDBNull(MyDS.Tables("Auftragspositionen").Rows(ap)("VKPreis")) Then
+                PreisEKdesArtikels = Convert.ToDecimal(MyDS.Tables("Auftragspositionen").Rows(ap)("VKPreis"))
+            End If
             PreisEKdesArtikels = 0D
 
             ' Order type "2" always prints the delivery date. Other types print LangArr(743)
@@ -291,8 +295,11 @@ Public Class ALDEFEN30ReportClass
                 End If
             Next
 
-            ' The totals block is always drawn at y 105 on the last item page, wherever the
-            ' items ended.
+            ' The totals block is drawn at y 105 on the last item page, or on a new page when
+            ' the items ended too low for it.
+            If iAbs < PDF_SeitenumbruchSumme Then
+                pdfPge = pdfDoc.addPage(pgHeigth, pgWidth)
+            End If
             iAbs = 105 : Dim foot1 As Integer = 50 : Dim foot2 As Integer = 200
 
             Dim foot3 As Integer = 260
@@ -432,7 +439,7 @@ Public Class ALDEFEN30ReportClass
                 index = index + 1
 
                 ' Positionen dieser Gruppe auswählen
-                drAuftraegeGrRaster = tmpStamm_zulaufAppts.Select(S_Zu_fur & " = '" & rAuftr(S_Zu_fur) & "' ")
+                drAuftraegeGrRaster = tmpStamm_zulaufAppts.Select(GetSelectFilter(S_Zu_fur, rAuftr(S_Zu_fur)))
                 For Each rS_Stamm As DataRow In drAuftraegeGrRaster
                     DV1.ImportRow(rS_Stamm)
                 Next
@@ -440,7 +447,7 @@ Public Class ALDEFEN30ReportClass
                 Dim DVStufe2 As DataTable = DV1.DefaultView.ToTable(True, ElbenorLfzExtText)
                 For Each rGrRaster As DataRow In DVStufe2.Rows
                     Dim DV2 As DataTable = MyDS.Tables("Auftragspositionen").Clone
-                    drAuftraegeGrRaster = DV1.Select(ElbenorLfzExtText & " = '" & rGrRaster(ElbenorLfzExtText) & "' ")
+                    drAuftraegeGrRaster = DV1.Select(GetSelectFilter(ElbenorLfzExtText, rGrRaster(ElbenorLfzExtText)))
                     For Each ro As DataRow In drAuftraegeGrRaster
                         DV2.ImportRow(ro)
                     Next
@@ -450,7 +457,7 @@ Public Class ALDEFEN30ReportClass
                         Dim DV3 As DataTable = MyDS.Tables("Auftragspositionen").Clone
                         MengeRRows = 0
                         gesamtPreis = 0D
-                        drAuftraegeGrRaster = DV2.Select(StammFarbNr & " = '" & rowHead(StammFarbNr) & "' ")
+                        drAuftraegeGrRaster = DV2.Select(GetSelectFilter(StammFarbNr, rowHead(StammFarbNr)))
                         For Each ro As DataRow In drAuftraegeGrRaster
                             DV3.ImportRow(ro)
                         Next
@@ -466,7 +473,7 @@ Public Class ALDEFEN30ReportClass
                             tablezeile = ""
                             Dim FarbSum As Integer = 0
                             Dim PreisFarbSum As Decimal = 0D
-                            drAuftraegeGrRaster = DV3.Select(StammGroeNr & " = '" & rowSub(StammGroeNr) & "' ")
+                            drAuftraegeGrRaster = DV3.Select(GetSelectFilter(StammGroeNr, rowSub(StammGroeNr)))
                             For Each Rfarb As DataRow In drAuftraegeGrRaster
                                 DV4.ImportRow(Rfarb)
                                 FarbSum = CInt(FarbSum + Rfarb("TotalCount"))
@@ -537,11 +544,12 @@ Public Class ALDEFEN30ReportClass
             Next
 
         Catch exc As Exception
+            Throw
         End Try
 
         ' Ausgabedatei schliessen und fertigstellen
-        GeneratedPDFFile = Me.PDFFolder & "\Auftrag_" & Me.Customer & "_" & MyDS.Tables("Auftraege").Rows(0)("KundeName1").ToString & "_" & AuftragsID & ".pdf"
-        ' Runs even when the layout stopped early, so the file can be incomplete.
+        GeneratedPDFFile = Me.PDFFolder & "\Auftrag_" & Me.Customer & "_" & GetSafeFileNamePart(MyDS.Tables("Auftraege").Rows(0)("KundeName1").ToString) & "_" & AuftragsID & ".pdf"
+        ' Runs only after the layout has finished.
         pdfDoc.createPDF(GeneratedPDFFile)
     End Sub
 
@@ -568,8 +576,8 @@ Public Class ALDEFEN30ReportClass
                 Dim picWidth As Integer = _Logo.Size.Width
                 Dim picHeigth As Integer = _Logo.Size.Height
                 If picHeigth > seblen Then
-                    picHeigth = CInt(picHeigth * (seblen / picWidth))
-                    picWidth = CInt(picWidth * (seblen / picWidth))
+                    picWidth = CInt(picWidth * (seblen / picHeigth))
+                    picHeigth = CInt(picHeigth * (seblen / picHeigth))
                 End If
                 ' Caps the width at 155 points and keeps the aspect ratio. Example: 620 by 310
                 ' becomes 155 by 77.
@@ -832,6 +840,7 @@ Public Class ALDEFEN30ReportClass
         ' The white 800 by 368 bitmap is the canvas for both the text and the stroke data.
         MyImage = New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(MyImage)
+        Try
 
         Dim sig As String
         ' A missing or null Signatur column leaves sig empty, and only the text is kept.
@@ -841,7 +850,7 @@ Public Class ALDEFEN30ReportClass
             sig = ""
         End Try
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         ' Text ausgeben
         parseString(gphDraw, 0, -32, StrFooter)
@@ -900,10 +909,12 @@ Public Class ALDEFEN30ReportClass
             End If
         End If
 
+        Finally
         ' gphDraw is a field and is recreated on every call, so it is disposed here along with
         ' the bitmap.
         MyImage.Dispose()
         gphDraw.Dispose()
+        End Try
 
         footerY = footerY - 6
         uniRepDOCPage.drawLine(400, footerY, tblSPend, footerY, predefinedColor.csBLACK, 1)
@@ -1047,6 +1058,18 @@ Public Class ALDEFEN30ReportClass
 
         Return str
 
+    End Function
+
+    Private Function GetSelectFilter(column As String, value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then Return column & " IS NULL"
+        Return column & " = '" & value.ToString.Replace("'", "''") & "' "
+    End Function
+
+    Private Function GetSafeFileNamePart(text As String) As String
+        For Each c As Char In System.IO.Path.GetInvalidFileNameChars()
+            text = text.Replace(c, "_"c)
+        Next
+        Return text
     End Function
 
     Public TABLieferTermine As DataTable
