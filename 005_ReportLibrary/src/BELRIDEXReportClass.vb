@@ -56,7 +56,7 @@ Public Class BELRIDEXReportClass
             ' An empty currency falls back to EUR. EUR and USD are shown as symbols, and any
             ' other code is printed as-is. strWaehrungCode keeps the code for the totals line.
             KundeWaehrung = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-            If KundeWaehrung = "" Then
+            If KundeWaehrung.Trim = "" Then
                 KundeWaehrung = "EUR"
             End If
             KundeWaehrung = UCase(KundeWaehrung.Trim)
@@ -241,10 +241,9 @@ Public Class BELRIDEXReportClass
                     myPage.addText(LangArr(1012) + " " + CDec(MyDS.Tables("Auftragspositionen").Rows(for1).Item("VKPreis")).ToString("#,##0.00") + " " + KundeWaehrung, 50, iLastPosLine - 12, predefinedFont.pdfHelvetica, 8)
                 End If
 
-                ' The summary runs when no price split happened. After a split, it runs only
-                ' if sPreis still differs from sPreisBase. sPreis holds the price of the last
-                ' column read, including unlabeled or empty ones.
-                If bElozoMegvan = False Or (bElozoMegvan = True And sPreisBase <> sPreis) Then
+                ' The summary runs when no price split happened. After a split, it runs when
+                ' the last price group has pieces, so that group's count and totals are printed.
+                If bElozoMegvan = False Or (bElozoMegvan = True And iDarabPrice > 0) Then
                     sDarab = Format(Val(MyDS.Tables("Auftragspositionen").Rows(for1).Item("TotalCount")), "#")
                     iCntDarab = Val(MyDS.Tables("Auftragspositionen").Rows(for1).Item("TotalCount"))
                     testimg = " " & MyDS.Tables("Auftragspositionen").Rows(for1).Item("Einheit")
@@ -295,19 +294,22 @@ Public Class BELRIDEXReportClass
                 ' the row simply has no picture.
                 If System.IO.File.Exists(strBild) Then
                     Dim imgThumb As System.Drawing.Bitmap
-                    imgThumb = New System.Drawing.Bitmap(System.Drawing.Image.FromFile(strBild))
+                    Using imgFile As System.Drawing.Image = System.Drawing.Image.FromFile(strBild)
+                        imgThumb = New System.Drawing.Bitmap(imgFile)
+                    End Using
                     myPage.addImage(imgThumb, 400, iLastPosLine)
+                    imgThumb.Dispose()
                 End If
 
 
                 ' Customer article number and article remark come first, then the position
                 ' remark, all on one line above a red separator.
-                If Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Positionsbemerkung"))) > 0 Or Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Kundenartikel"))) > 0 Or Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Artikelbemerkung"))) > 0 Then
+                If Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Positionsbemerkung").ToString)) > 0 Or Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Kundenartikel").ToString)) > 0 Or Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Artikelbemerkung").ToString)) > 0 Then
                     Dim sKommentar As String
                     sKommentar = String.Empty
-                    If Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Kundenartikel"))) > 0 Then sKommentar = sKommentar & LangArr(150) + ": " & Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Kundenartikel")) & "   "
-                    If Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Artikelbemerkung"))) > 0 Then sKommentar = sKommentar & LangArr(148) + ": " & Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Artikelbemerkung")) & "   "
-                    sKommentar = sKommentar + MyDS.Tables("Auftragspositionen").Rows(for1).Item("Positionsbemerkung")
+                    If Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Kundenartikel").ToString)) > 0 Then sKommentar = sKommentar & LangArr(150) + ": " & Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Kundenartikel").ToString) & "   "
+                    If Len(Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Artikelbemerkung").ToString)) > 0 Then sKommentar = sKommentar & LangArr(148) + ": " & Trim(MyDS.Tables("Auftragspositionen").Rows(for1).Item("Artikelbemerkung").ToString) & "   "
+                    sKommentar = sKommentar + MyDS.Tables("Auftragspositionen").Rows(for1).Item("Positionsbemerkung").ToString
                     myPage.addText(sKommentar, 50, iLastPosLine - 27, predefinedFont.pdfHelveticaBold, 8, predefinedColor.pdfBlue)
                     myPage.drawLine(50, iLastPosLine - 33, 580, iLastPosLine - 33, predefinedColor.pdfRed)
                     ' A row with remarks ends 45 below its last quantity line, otherwise 40,
@@ -359,8 +361,8 @@ Public Class BELRIDEXReportClass
                 PageCounter += 1
             End If
 
-            myPage.addText(MyDS.Tables("Auftraege").Rows(0).Item("Bemerkung"), 50, iLastPos, predefinedFont.pdfHelveticaBold, 10, predefinedColor.pdfBlue)
-            myPage.addText(MyDS.Tables("Auftraege").Rows(0).Item("RechnungBemerkung"), 50, iLastPos - 20, predefinedFont.pdfHelveticaBold, 10, predefinedColor.pdfBlue)
+            myPage.addText(MyDS.Tables("Auftraege").Rows(0).Item("Bemerkung").ToString, 50, iLastPos, predefinedFont.pdfHelveticaBold, 10, predefinedColor.pdfBlue)
+            myPage.addText(MyDS.Tables("Auftraege").Rows(0).Item("RechnungBemerkung").ToString, 50, iLastPos - 20, predefinedFont.pdfHelveticaBold, 10, predefinedColor.pdfBlue)
             If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeUstID").Equals("") Then
                 myPage.addText(LangArr(309) & MyDS.Tables("Auftraege").Rows(0).Item("KundeUstID"), 50, iLastPos - 40, predefinedFont.pdfHelveticaBold, 10)
             End If
@@ -372,6 +374,7 @@ Public Class BELRIDEXReportClass
             Dim img As New Bitmap(800, 368)
 
             gphDraw = System.Drawing.Graphics.FromImage(img)
+            Try
 
             Dim strSign As String
             Try
@@ -381,7 +384,9 @@ Public Class BELRIDEXReportClass
             Catch
                 strSign = ""
             End Try
-            gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+            Using brWhite As New SolidBrush(Color.White)
+                gphDraw.FillRectangle(brWhite, 0, 0, 800, 368)
+            End Using
             ' The watermark text is drawn behind the signature: the total twice plus the
             ' customer number above centre, and the order date below it. Abs drops the sign,
             ' so a KundenID of -1 shows as 1.
@@ -432,8 +437,10 @@ Public Class BELRIDEXReportClass
                 End If
             End If
 
+            Finally
             img.Dispose()
             gphDraw.Dispose()
+            End Try
             myPage.drawLine(400, iLastPos - 60, 570, iLastPos - 60, predefinedColor.pdfRed)
 
             ' Page numbers are added only after all pages exist, so the total page count is
@@ -456,14 +463,15 @@ Public Class BELRIDEXReportClass
                 Dim pdfMerger As SplitMerge.pdfMergerHelper
                 pdfMerger = New SplitMerge.pdfMergerHelper
                 Dim inputPath As ArrayList = New ArrayList
-                inputPath.Add(PDFFolder & "\PDF\" & strAuftragIDKunde & ".pdf")
+                inputPath.Add(GeneratedPDFFile)
                 inputPath.Add(PDFFolder & "\agb" & Lang.ToLower & ".pdf")
-                pdfMerger.MergeFiles(PDFFolder & "\PDF\" & strAuftragIDKunde & "_tmp.pdf", inputPath)
-                System.IO.File.Delete(PDFFolder & "\PDF\" & strAuftragIDKunde & ".pdf")
-                System.IO.File.Move(PDFFolder & "\PDF\" & strAuftragIDKunde & "_tmp.pdf", PDFFolder & "\PDF\" & strAuftragIDKunde & ".pdf")
+                pdfMerger.MergeFiles(PDFFolder & "\Auftrag_" & AuftragsID.ToString & "_tmp.pdf", inputPath)
+                System.IO.File.Delete(GeneratedPDFFile)
+                System.IO.File.Move(PDFFolder & "\Auftrag_" & AuftragsID.ToString & "_tmp.pdf", GeneratedPDFFile)
             End If
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
