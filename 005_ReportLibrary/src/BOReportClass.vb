@@ -52,7 +52,7 @@ Public Class BOReportClass
         ' An empty currency falls back to EUR. EUR and USD are shown as symbols, and any other
         ' code is printed as it is. orgCurrName keeps the code for the totals label.
         Dim CurrencyName As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString()
-        If CurrencyName = "" Then CurrencyName = "EUR"
+        If CurrencyName.Trim = "" Then CurrencyName = "EUR"
         CurrencyName = UCase(CurrencyName.Trim)
 
         Dim orgCurrName As String = CurrencyName
@@ -265,7 +265,7 @@ Public Class BOReportClass
             End While
 
             '--- Print Total Menge & Total Preis
-            If bZus = False Or (bZus = True And Not lovingPreis = lovingPreisMPA) Then
+            If bZus = False Or (bZus = True And iTotMenge > 0) Then
                 ' The quantity shown here comes from the TotalCount column, not from the
                 ' summed slot quantities.
                 Dim Menge_t As String = Format((Val(MyDS.Tables("Auftragspositionen").Rows(ArticleCounter).Item("TotalCount"))), "#")
@@ -388,6 +388,7 @@ Public Class BOReportClass
         Dim bmp As New System.Drawing.Bitmap(800, 368)
         Dim sigcode As String
         gphDraw = System.Drawing.Graphics.FromImage(bmp)
+        Try
         ' A missing Signatur column or a failed read is treated as no signature. The white
         ' bitmap with the two parseString lines is still built.
         Try
@@ -395,7 +396,7 @@ Public Class BOReportClass
         Catch
             sigcode = ""
         End Try
-        gphDraw.FillRectangle(New Drawing.SolidBrush(Drawing.Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Drawing.Brushes.White, 0, 0, 800, 368)
 
         Me.parseString(gphDraw, 0, -32, decGesamtSumme.ToString + " eur " + decGesamtSumme.ToString + " p " + Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString())
         Me.parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
@@ -453,8 +454,10 @@ Public Class BOReportClass
             End If
         End If
 
+        Finally
         bmp.Dispose()
         gphDraw.Dispose()
+        End Try
 
         uniRepDOCPage.drawLine(400, y - 60, 570, y - 60, UniReport.PDF.Enumerators.predefinedColor.Black, 1)
 
@@ -484,8 +487,11 @@ Public Class BOReportClass
                 uniRepDOCPage.addText(MyDS.Tables("Auftragspositionen").Rows(i).Item("Artikelgruppe"), 50, y, UniReport.PDF.Enumerators.predefinedFont.Helvetica_Bold, 10)
 
                 If File.Exists(strPicture) Then
-                    Dim bmpPic As New System.Drawing.Bitmap(System.Drawing.Image.FromFile(strPicture))
-                    uniRepDOCPage.addImage(bmpPic, 200, y, 50, 70)
+                    Using imgPic As System.Drawing.Image = System.Drawing.Image.FromFile(strPicture)
+                        Using bmpPic As New System.Drawing.Bitmap(imgPic)
+                            uniRepDOCPage.addImage(bmpPic, 200, y, 50, 70)
+                        End Using
+                    End Using
                 Else
                     uniRepDOCPage.addText(LangArr(1008), 200, y, UniReport.PDF.Enumerators.predefinedFont.Helvetica_Bold, 10, UniReport.PDF.Enumerators.predefinedColor.Darkgray)
                 End If
@@ -524,7 +530,7 @@ Public Class BOReportClass
             Dim myAppend As New UniReport.PDF.SplitMerge.pdfMergerHelper
             Dim alFileNames As New ArrayList
             alFileNames.Add(PDFFolder + "\Auftrag_" + AuftragsID.ToString() + ".pdf")
-            alFileNames.Add(ImageFolder + "IMAGES\agb" + LangArr(1111).ToLower + ".pdf")
+            alFileNames.Add(ImageFolder + "\IMAGES\agb" + LangArr(1111).ToLower + ".pdf")
             myAppend.MergeFiles(PDFFolder + "\Auftrag_" + AuftragsID.ToString() + "_tmp.pdf", alFileNames)
             File.Delete(PDFFolder + "\Auftrag_" + AuftragsID.ToString() + ".pdf")
             File.Move(PDFFolder + "\Auftrag_" + AuftragsID.ToString() + "_tmp.pdf", PDFFolder + "\Auftrag_" + AuftragsID.ToString() + ".pdf")
