@@ -152,7 +152,7 @@ Public Class BRIMEFENReportClass
             MyPage.addText(MyDS.Tables("Auftragspositionen").Rows(iIndex)("GR15"), 350, vPos - 15, , 7, UniReport.PDF.Enumerators.predefinedColor.LightGrey)
             MyPage.addText(MyDS.Tables("Auftragspositionen").Rows(iIndex)("GR16"), 370, vPos - 15, , 7, UniReport.PDF.Enumerators.predefinedColor.LightGrey)
             MyPage.addText(MyDS.Tables("Auftragspositionen").Rows(iIndex)("GR17"), 390, vPos - 15, , 7, UniReport.PDF.Enumerators.predefinedColor.LightGrey)
-            MyPage.addText(MyDS.Tables("Auftragspositionen").Rows(iIndex)("GR18"), 419, vPos - 15, , 7, UniReport.PDF.Enumerators.predefinedColor.LightGrey)
+            MyPage.addText(MyDS.Tables("Auftragspositionen").Rows(iIndex)("GR18"), 410, vPos - 15, , 7, UniReport.PDF.Enumerators.predefinedColor.LightGrey)
 
             ' MENGEN
             MyPage.addText(Format(Val(MyDS.Tables("Auftragspositionen").Rows(iIndex)("ME01")), "#"), 70, vPos - 23, , 7, UniReport.PDF.Enumerators.predefinedColor.LightGrey)
@@ -290,6 +290,7 @@ Public Class BRIMEFENReportClass
         ' The bitmap is filled white before drawing, so unpainted areas do not stay transparent.
         Dim bmpWork As Bitmap = New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(bmpWork)
+        Try
 
         ' Aus der Datenbank abholen
         Dim Unterschrift As String
@@ -302,7 +303,7 @@ Public Class BRIMEFENReportClass
         End Try
 
         ' Empty
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         ' Text Kunde Nummer
         parseString(gphDraw, 0, -32, TotalWertEK.ToString & " eur " & TotalStk.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0)("KundenID")).ToString)
         parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0)("AuftragsDatum").ToString)
@@ -370,13 +371,16 @@ Public Class BRIMEFENReportClass
             End If
         End If
 
-        bmpWork.Dispose()
-        gphDraw.Dispose()
+        Finally
+            gphDraw.Dispose()
+            bmpWork.Dispose()
+        End Try
         MyPage.drawLine(400, vPos - 65, 570, vPos - 65)
 
 
         ' Footer/Subfooter
         For i As Integer = 1 To PDF.pdfPages.Count
+            MyPage = PDF.pdfPages(i - 1)
             MyPage.addText("BRIMEFEN GmbH & Co. KG", 55, 55, UniReport.PDF.Enumerators.predefinedFont.Helvetica, 8)
             MyPage.addText("Beispielstraße 1 · D-12345 Musterstadt · Germany", 55, 45, UniReport.PDF.Enumerators.predefinedFont.Helvetica, 8)
             MyPage.addText("Telefon: +49 (0) 1234-5678-0 · Telefax: +49 (0) 1234-5678-10 · Email: info@firma.example", 55, 35, UniReport.PDF.Enumerators.predefinedFont.Helvetica, 8)
