@@ -118,7 +118,7 @@ Public Class BRISATRAReportClass
             ' An empty currency falls back to EUR. The trimmed upper-case code is kept in
             ' currWhg for the subtotal line. Only EUR and USD become a symbol; any other code
             ' is printed as it stands.
-            If Waehrung = "" Then Waehrung = "EUR"
+            If Waehrung.Trim = "" Then Waehrung = "EUR"
 
             Waehrung = UCase(Waehrung.Trim)
             currWhg = Waehrung
@@ -370,11 +370,10 @@ Public Class BRISATRAReportClass
                 '''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
 
-                If (First = False) Or ((First = True) And (LastPreis <> Pr)) Then
+                If (First = False) Or (LastMengeSum > 0) Then
 
-                    ' After the loop Pr still holds the price of column 19. With no price
-                    ' change the last group is always written. After a change it is written
-                    ' only when that column 19 price differs from the open group's price.
+                    ' After the loop Pr still holds the price of column 19. The last group is
+                    ' always written, whether or not the price changed along the line.
                     PakCount = Format(Val(MyDS.Tables("Auftragspositionen").Rows(iCounter)("TotalCount")), "#")
                     LastPakCount = Val(MyDS.Tables("Auftragspositionen").Rows(iCounter)("TotalCount"))
 
@@ -423,7 +422,7 @@ Public Class BRISATRAReportClass
 
                         ' When the group quantity equals the line's total count only the total
                         ' is printed; otherwise both are printed side by side.
-                        If LastMengeSum = PakCount Then
+                        If Format(LastMengeSum, "#") = PakCount Then
                             uniRepDOCPage.addParagraph("     " & PakCount, 395, PriceLine, predefinedFont.Helvetica_Bold, 8, 70, 0, predefinedAlignment.Right, predefinedColor.Blue)
                         Else
                             uniRepDOCPage.addParagraph(LastMengeSum, 395, PriceLine, predefinedFont.Helvetica, 8, 70, 0, predefinedAlignment.Right, predefinedColor.Blue)
@@ -446,12 +445,17 @@ Public Class BRISATRAReportClass
                     Len(Trim(MyDS.Tables("Auftragspositionen").Rows(iCounter)("Kundenartikel"))) > 0 Or
                     Len(Trim(MyDS.Tables("Auftragspositionen").Rows(iCounter)("Artikelbemerkung"))) > 0 Then
 
-                    ' Position remark and article remark are each prefixed by their label. A
-                    ' row with remarks takes 7 points more room than one without.
+                    ' Position remark and article remark are each prefixed by their label, and
+                    ' the customer article number between them is printed bare. A row with
+                    ' remarks takes 7 points more room than one without.
                     PosBemerkung = String.Empty
 
                     If MyDS.Tables("Auftragspositionen").Rows(iCounter)("Positionsbemerkung").Equals("") = False Then
                         PosBemerkung += LangArr(150) + ": " + MyDS.Tables("Auftragspositionen").Rows(iCounter)("Positionsbemerkung") + "     "
+                    End If
+
+                    If MyDS.Tables("Auftragspositionen").Rows(iCounter)("Kundenartikel").Equals("") = False Then
+                        PosBemerkung += MyDS.Tables("Auftragspositionen").Rows(iCounter)("Kundenartikel").ToString.Trim + "     "
                     End If
 
                     If MyDS.Tables("Auftragspositionen").Rows(iCounter)("Artikelbemerkung").Equals("") = False Then
@@ -539,6 +543,7 @@ Public Class BRISATRAReportClass
 
             Dim imaSign As New Bitmap(800, 368)
             gphDraw = Graphics.FromImage(imaSign)
+            Try
 
             Dim SigText As String
 
@@ -551,7 +556,7 @@ Public Class BRISATRAReportClass
 
 
             ' A new Bitmap starts fully transparent, so it is filled white first.
-            gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+            gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
             parseString(gphDraw, 0.0, -32.0, Gesamtwert.ToString & " eur " & Gesamtwert.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
             parseString(gphDraw, 0.0, 32.0, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
@@ -618,8 +623,10 @@ Public Class BRISATRAReportClass
 
             End If
 
+            Finally
             imaSign.Dispose()
             gphDraw.Dispose()
+            End Try
 
             uniRepDOCPage.drawLine(400, y - 60, 570, y - 60, predefinedColor.SteelBlue, 1)
 
@@ -660,8 +667,11 @@ Public Class BRISATRAReportClass
 
 
                     If File.Exists(ImagePath) Then
-                        Dim bmImage As New Bitmap(Drawing.Image.FromFile(ImagePath))
-                        uniRepDOCPage.addImage(bmImage, 200, y, 50, 70)
+                        Using srcImage As Drawing.Image = Drawing.Image.FromFile(ImagePath)
+                            Using bmImage As New Bitmap(srcImage)
+                                uniRepDOCPage.addImage(bmImage, 200, y, 50, 70)
+                            End Using
+                        End Using
                     Else
                         uniRepDOCPage.addText(LangArr(1008), 200, y, predefinedFont.Helvetica_Bold, 10, predefinedColor.DarkBlue)
                     End If
@@ -725,7 +735,7 @@ Public Class BRISATRAReportClass
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
