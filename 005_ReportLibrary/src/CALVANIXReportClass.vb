@@ -227,7 +227,7 @@ Public Class CALVANIXReportClass
         ' An empty currency becomes Sfr only when KundenID is "-1" and the country code is CH.
         ' Otherwise it becomes EUR.
         Dim KWaehrung As String = MyDS.Tables("Auftraege").Rows(0)("KundeWaehrung").ToString
-        If KWaehrung = "" Then
+        If KWaehrung.Trim = "" Then
             If MyDS.Tables("Auftraege").Rows(0)("KundenID").ToString = "-1" And MyDS.Tables("Auftraege").Rows(0)("KundeLaendercode").ToString = "CH" Then
                 KWaehrung = "Sfr"
             Else
@@ -359,6 +359,12 @@ Public Class CALVANIXReportClass
         Next
         '------------------------
         yPos = yPos - 30
+        If yPos < 130 Then
+            uniRepDOCPage = doc.AddPage(842, 595)
+            uniRepPDFPage = doc2.AddPage(842, 595)
+            yPos = OrgPageHeight
+            iPageCounter += 1
+        End If
 
         ' GENERAL TOTAL AMOUNT
         uniRepDOCPage.addText("Gesamt Menge:", 350, yPos, predefinedFont.PDF_HELVETICA_BOLD)
@@ -392,10 +398,10 @@ Public Class CALVANIXReportClass
         ' -------------VAT  AMOUNT--------------
         Dim VAT As Decimal = 0
         Dim VATAmount As Decimal = 0
-        ' And evaluates both sides, so KundeLand is always read here. An empty KundeLand makes
-        ' Substring throw. VAT applies only when text 19 is set and the country starts with
+        ' And evaluates both sides, so KundeLand is always read here. An empty KundeLand skips
+        ' VAT. VAT applies only when text 19 is set and the country starts with
         ' "D".
-        If Not GetCurrentText(19).Equals(String.Empty) And MyDS.Tables("Auftraege").Rows(0)("KundeLand").ToString.Substring(0, 1) = "D" Then
+        If Not GetCurrentText(19).Equals(String.Empty) And MyDS.Tables("Auftraege").Rows(0)("KundeLand").ToString.StartsWith("D", StringComparison.Ordinal) Then
             ' Val reads the leading number with a dot as decimal separator, regardless of
             ' culture. Text "19" and a net of 1,000.00 give 190.00.
             VAT = Val(GetCurrentText(19))
@@ -411,22 +417,22 @@ Public Class CALVANIXReportClass
 
         End If
         ' -------------GROSS  AMOUNT--------------
-        If MyDS.Tables("Auftraege").Rows(0)("KundeLand").ToString.Substring(0, 1) = "D" Then
+        If MyDS.Tables("Auftraege").Rows(0)("KundeLand").ToString.StartsWith("D", StringComparison.Ordinal) Then
             Dim GrossAmount As Decimal = 0
             GrossAmount = gesPreis + VATAmount
             uniRepDOCPage.addText("Total inkl. MWSt", 350, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD)
-            uniRepDOCPage.addText("EU", 450, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD)
+            uniRepDOCPage.addText(MyDS.Tables("Auftraege").Rows(0)("KundeWaehrung").ToString, 450, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD)
             uniRepDOCPage.addParagraph(GrossAmount.ToString("#,##0.00"), 500, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD, , 70, 0, predefinedAlignment.PDF_ALIGN_CENTER)
 
             uniRepPDFPage.addText("Total inkl. MWSt", 350, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD)
-            uniRepPDFPage.addText("EU", 450, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD)
+            uniRepPDFPage.addText(MyDS.Tables("Auftraege").Rows(0)("KundeWaehrung").ToString, 450, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD)
             uniRepPDFPage.addParagraph(GrossAmount.ToString("#,##0.00"), 500, yPos - 24, predefinedFont.PDF_HELVETICA_BOLD, , 70, 0, predefinedAlignment.PDF_ALIGN_CENTER)
         End If
 
         uniRepDOCPage.addText(MyDS.Tables("Auftraege").Rows(0)("Bemerkung").ToString, 70, yPos - 12, , 8)
         uniRepPDFPage.addText(MyDS.Tables("Auftraege").Rows(0)("Bemerkung").ToString, 70, yPos - 12, , 8)
 
-        uniRepDOCPage.addText(MyDS.Tables("Auftraege").Rows(0)("AuftragsText02").ToString, 70, yPos - 24, , 8)
+        uniRepDOCPage.addText(MyDS.Tables("Auftraege").Rows(0)("AuftragsText02").ToString, 70, yPos - 48, , 8)
 
         'order data 1
         uniRepDOCPage.addText(GetCurrentText(20), 70, yPos - 24, , 8)
@@ -496,7 +502,8 @@ Public Class CALVANIXReportClass
             ' White 800x368 canvas for the strokes.
             bitmap = New Bitmap(800, 368)
             gphDraw = Graphics.FromImage(bitmap)
-            gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+            Try
+            gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
             parseString(gphDraw, 0, -32, gesPreis.ToString & " eur " & gesMenge.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0)("KundenID")).ToString)
             parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0)("AuftragsDatum").ToString)
@@ -538,9 +545,11 @@ Public Class CALVANIXReportClass
                 uniRepPDFPage.addImage(bitmap, 400, yPos - 80, 46, 100)
             End If
 
+            Finally
             ' Runs only when Sig is non-empty, the only path that creates these objects.
             bitmap.Dispose()
             gphDraw.Dispose()
+            End Try
             yPos = yPos - 90
 
         End If
@@ -605,11 +614,12 @@ Public Class CALVANIXReportClass
 
             r.Close()
         Catch ex As Exception
+            Throw
         Finally
             MyConnection.Close()
         End Try
 
-        ' If no row matched or the query failed, the empty string reaches this conversion,
+        ' If no row matched, the empty string reaches this conversion,
         ' which throws.
         Return CType(ProduktbereichID, Integer)
     End Function
