@@ -149,7 +149,7 @@ Public Class CYDENIAReportClass
         tempY -= 12
         MyPDFPage.addText(MyDS.Tables("Auftraege").Rows(0).Item("KundeLand"), Platz1X, tempY, InfoFont, InfoX)
 
-        ' The sales rep row supplies Email, Mobil and Telefon for the right-hand info block below.
+        ' The sales rep row supplies Email, Mobil, Telefon and Telefax for the right-hand info block below.
         VertreterDR = GetCurrentVertreter(Convert.ToInt32(MyDS.Tables("Auftraege").Rows(0).Item("VertreterID")))
         '***************************************************************
         ' Auftragsnummer
@@ -250,7 +250,7 @@ Public Class CYDENIAReportClass
         Versandart = "Telefax"
         MyPDFPage.addText(Versandart, Platz3Zeile2X, tempY, InfoFont, InfoX)
         Platz4Zeile2X = 465
-        Versandart = VertreterDR("Telefon").ToString.Trim
+        Versandart = VertreterDR("Telefax").ToString.Trim
         MyPDFPage.addText(Versandart, Platz4Zeile2X, tempY, InfoFont, InfoX)
 
         Platz3Zeile2X = 380
@@ -899,6 +899,7 @@ Public Class CYDENIAReportClass
         MyPDFPage.addText(Versandart, Platz3Zeile2X, tempY, InfoFont, InfoX, Enumerators.predefinedColor.green)
         bmpSig = New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(bmpSig)
+        Try
         ' A DBNull value or a missing Signatur column ends up here as an empty string, so no
         ' strokes are drawn and the bitmap is never placed on the page.
         Try
@@ -907,7 +908,7 @@ Public Class CYDENIAReportClass
         Catch ex As Exception
             SigBildCompleteData = ""
         End Try
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         ' The white fill must come before parseString and the strokes, or it would paint over
         ' them. Math.Abs makes a stored KundenID of -1234 appear as 1234 here, the same way the
         ' header shows it.
@@ -961,10 +962,12 @@ Public Class CYDENIAReportClass
 
             End If
         End If
+        Finally
         ' Disposal has to stay after addImage. Moving it earlier would hand a disposed bitmap to
         ' the page.
         bmpSig.Dispose()
         gphDraw.Dispose()
+        End Try
         MyPDFPage.drawLine(400, PosY - 70, 570, PosY - 70)
 
         ' The footer and page numbering run only after the last addPage, so "Seite n von m" shows
