@@ -301,14 +301,14 @@ Partial Public Class DataSetConfirmAuftraege
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Private Sub InitExpressions()
             Me.TotalCountColumn.Expression = "(ME01+ME02+ME03+ME04+ME05+ME06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+" & _ 
-                "ME16+ME17+ME18)*AnzahlSortimente"
+                "ME16+ME17+ME18+ME19)*AnzahlSortimente"
             Me.TotalEKWertColumn.Expression = "((ME01*PR01+ME02*PR02+ME03*PR03+ME04*PR04+ME05*PR05+ME06*PR06+ME07*PR07+ME08*PR0"& _ 
                 "8+ME09*PR09+ME10*PR10+ME11*PR11+ME12*PR12+ME13*PR13+ME14*PR14+ME15*PR15+ME16*PR"& _ 
                 "16+ME17*PR17+ME18*PR18+ME19*PR19)*AnzahlSortimente)+(((ME01+ME02+ME03+ME04+ME05"& _ 
-                "+ME06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+ME16+ME17+ME18)*AnzahlSortim"& _ 
+                "+ME06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+ME16+ME17+ME18+ME19)*AnzahlSortim"& _ 
                 "ente)*EKPreis)"
             Me.TotalVKWertColumn.Expression = "(ME01+ME02+ME03+ME04+ME05+ME06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+" & _ 
-                "ME16+ME17+ME18)*AnzahlSortimente*VKPreis"
+                "ME16+ME17+ME18+ME19)*AnzahlSortimente*VKPreis"
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
