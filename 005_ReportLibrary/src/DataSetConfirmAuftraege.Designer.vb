@@ -312,14 +312,14 @@ Partial Public Class DataSetConfirmAuftraege
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Private Sub InitExpressions()
         Me.Auftragspositionen.TotalCountColumn.Expression = "(ME01+ME02+ME03+ME04+ME05+ME06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+ME" & _
-            "16+ME17+ME18)*AnzahlSortimente"
+            "16+ME17+ME18+ME19)*AnzahlSortimente"
         Me.Auftragspositionen.TotalEKWertColumn.Expression = "((ME01*PR01+ME02*PR02+ME03*PR03+ME04*PR04+ME05*PR05+ME06*PR06+ME07*PR07+ME08*PR08+M" & _
             "E09*PR09+ME10*PR10+ME11*PR11+ME12*PR12+ME13*PR13+ME14*PR14+ME15*PR15+ME16*PR16+" & _
             "ME17*PR17+ME18*PR18+ME19*PR19)*AnzahlSortimente)+(((ME01+ME02+ME03+ME04+ME05+ME" & _
-            "06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+ME16+ME17+ME18)*AnzahlSortimen" & _
+            "06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+ME16+ME17+ME18+ME19)*AnzahlSortimen" & _
             "te)*EKPreis)"
         Me.Auftragspositionen.TotalVKWertColumn.Expression = "(ME01+ME02+ME03+ME04+ME05+ME06+ME07+ME08+ME09+ME10+ME11+ME12+ME13+ME14+ME15+ME16+ME" & _
-            "17+ME18)*AnzahlSortimente*VKPreis"
+            "17+ME18+ME19)*AnzahlSortimente*VKPreis"
     End Sub
     
     '''<summary>
