@@ -237,7 +237,7 @@ Public Class GARDANIAReportClass
         ' An empty currency defaults to EUR. EUR and USD become symbols, and any other code is
         ' printed as its trimmed upper-case text.
         strCurrency = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString()
-        If strCurrency = "" Then strCurrency = "EUR"
+        If strCurrency.Trim() = "" Then strCurrency = "EUR"
 
         strCurrency = UCase(strCurrency.Trim)
 
@@ -299,7 +299,7 @@ Public Class GARDANIAReportClass
             MyPDFPage.addText(CStr(MyDS.Tables("Auftragspositionen").Rows(t).Item("GR15")), 350, z - 12, Fonts.Helvetica, 7, Colors.Gray)
             MyPDFPage.addText(CStr(MyDS.Tables("Auftragspositionen").Rows(t).Item("GR16")), 370, z - 12, Fonts.Helvetica, 7, Colors.Gray)
             MyPDFPage.addText(CStr(MyDS.Tables("Auftragspositionen").Rows(t).Item("GR17")), 390, z - 12, Fonts.Helvetica, 7, Colors.Gray)
-            MyPDFPage.addText(CStr(MyDS.Tables("Auftragspositionen").Rows(t).Item("GR18")), 419, z - 12, Fonts.Helvetica, 7, Colors.Gray)
+            MyPDFPage.addText(CStr(MyDS.Tables("Auftragspositionen").Rows(t).Item("GR18")), 410, z - 12, Fonts.Helvetica, 7, Colors.Gray)
 
             ' Format with "#" renders zero as an empty string, so sizes with no quantity print
             ' blank under their size label.
@@ -496,6 +496,7 @@ Public Class GARDANIAReportClass
         MyPDFPage.addText(LangArr(417), 400, z - 150, Fonts.Helvetica, 10)
         bitpan = New Bitmap(800I, 368I)
         gphDraw = System.Drawing.Graphics.FromImage(bitpan)
+        Try
         ' Assigning a DBNull field to a String throws, so a missing signature falls back to an
         ' empty string and nothing is drawn.
         Try
@@ -503,7 +504,7 @@ Public Class GARDANIAReportClass
         Catch
             strTemp3 = ""
         End Try
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800I, 368I)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800I, 368I)
 
         ' At this point iSumNetto already has the order discount applied, and the customer number
         ' is passed without its sign.
@@ -550,8 +551,10 @@ Public Class GARDANIAReportClass
                 MyPDFPage.addImage(bitpan, 400, z - 135, 46, 100)
             End If
         End If
+        Finally
         bitpan.Dispose()
         gphDraw.Dispose()
+        End Try
         MyPDFPage.drawLine(400, z - 137, 570, z - 137, Colors.Black, 1)
 
 
