@@ -158,8 +158,7 @@ Public Class HUBERHOLDING40MetroReportClass
                 PDF_Logo = "syralin.jpg"
         End Select
 
-        ' Any exception from here on is swallowed. createPDF still writes whatever pages were
-        ' added up to that point.
+        ' Any exception from here on is passed on to the caller, and no file is written.
         Try
             ' These locals shadow the fields.
             Dim PDF_A4_Hoehe As Integer = Me.PDF_A4_Hoehe
@@ -196,8 +195,8 @@ Public Class HUBERHOLDING40MetroReportClass
             Dim Farbe As String = ""
             Dim KDArtikelnummer As String = ""
 
-            ' This reads position row 0, so an order without positions throws here. Only the first
-            ' page with header and empty table then gets written.
+            ' This reads position row 0, so an order without positions throws here and no file is
+            ' written.
             Dim EUPREIS As Decimal = Convert.ToDecimal(myDS.Tables("Auftragspositionen").Rows(i)("VKPreis"))
             ' EUPREIS is 0 from here on, so PreisGesamtEK stays 0.
             EUPREIS = 0
@@ -276,7 +275,7 @@ Public Class HUBERHOLDING40MetroReportClass
                             Dim SingleRowNew As DataRow = dtZumDrucken.NewRow
                             ' The time is cut to midnight so that positions on the same day sort
                             ' and group together.
-                            SingleRowNew("LfzAb") = GetGermanDateDDMMYYYYmmss(myDS.Tables("Auftragspositionen").Rows(i)("LfzAb"))
+                            SingleRowNew("LfzAb") = CDate(myDS.Tables("Auftragspositionen").Rows(i)("LfzAb")).Date
                             ' If no customer article row matched (myResult is empty) or it lacks
                             ' the size column, "---" is printed instead.
                             Try
@@ -308,8 +307,8 @@ Public Class HUBERHOLDING40MetroReportClass
 
             Dim KDArtikelnummerKunde As String = "-"
             Dim GrosseART1 As String = "-"
+            Dim PreisGesamtZeile As Decimal = 0.0
             For i = 0 To dtZumDrucken.Rows.Count - 1
-                Dim PreisGesamtZeile As Decimal = 0.0
                 thePage.addText(CStr(i + 1), tblSP1, Zeile, FONTbold, 8)
                 Dim LfzAb As Date = Convert.ToDateTime(dtZumDrucken.Rows(i)("LfzAb"))
                 Dim KundeLieferZeitNeu As String
@@ -393,17 +392,17 @@ Public Class HUBERHOLDING40MetroReportClass
                 PreisGesamt = PreisGesamt + PreisGes
                 PreisGesamtEK = PreisGesamtEK + EUPREIS
                 PreisGesamtZeile = PreisGesamtZeile + PreisGes
-                If Not (GrosseART1.Equals(dtZumDrucken.Rows(i)("Kundenartikelnummer").ToString)) Then
-                    If i > 0 Then
-                        Zeile = Zeile - 12
-                        thePage.addParagraph(PreisGesamtZeile.ToString("#,##0.00"), tblSP9 - 85, Zeile, FONTbold, 8, 145, 0, csRIGHT, BLACK)
-                        PreisGesamtZeile = 0
-                        Zeile = Zeile - 6
-                        thePage.drawLine(tblSP1 - 2, Zeile, tblSPend - 15, Zeile)
-                        Zeile = Zeile - 2
-                    End If
+                GrosseART1 = dtZumDrucken.Rows(i)("Kundenartikelnummer").ToString
+                ' The subtotal and rule of a customer article number follow its last row.
+                If i = dtZumDrucken.Rows.Count - 1 OrElse Not (GrosseART1.Equals(dtZumDrucken.Rows(i + 1)("Kundenartikelnummer").ToString)) Then
                     Zeile = Zeile - 12
+                    thePage.addParagraph(PreisGesamtZeile.ToString("#,##0.00"), tblSP9 - 85, Zeile, FONTbold, 8, 145, 0, csRIGHT, BLACK)
+                    PreisGesamtZeile = 0
+                    Zeile = Zeile - 6
+                    thePage.drawLine(tblSP1 - 2, Zeile, tblSPend - 15, Zeile)
+                    Zeile = Zeile - 2
                 End If
+                Zeile = Zeile - 12
 
                 ' A new page starts once a row falls below y = 95. The frame's side lines are
                 ' closed on the old page 14 points below the last row, and the continuation page
@@ -559,9 +558,8 @@ Public Class HUBERHOLDING40MetroReportClass
 
                 For i = 0 To dtGeordneteLiefertermine.Rows.Count - 1
                     Dim tmpVDatum As DateTime = CDate(dtGeordneteLiefertermine.Rows(i)("LfzAb")) 'Altes SuchDatum '
-                    ' This rebuilds each date as "d.M.yyyy 00:00:00" and parses it back. The round
-                    ' trip needs a culture that reads the day first.
-                    dtGeordneteLiefertermine.Rows(i)("LfzAb") = Convert.ToDateTime(tmpVDatum.Day & "." & tmpVDatum.Month & "." & tmpVDatum.Year & " 00:00:00") 'Neues SuchDatum '
+                    ' This cuts each date to midnight.
+                    dtGeordneteLiefertermine.Rows(i)("LfzAb") = tmpVDatum.Date 'Neues SuchDatum '
                 Next
 
                 ' This gives one row per distinct delivery day.
@@ -599,7 +597,7 @@ Public Class HUBERHOLDING40MetroReportClass
                     For Each dr As DataRow In dtAFNew.DefaultView.ToTable(True, zurFarbeFilter).Rows
 
                         Dim dtGroesseCopy As DataTable = myDS.Tables("Auftragspositionen").Clone
-                        Dim MySelect() As DataRow = dtAFNew.Select(zurFarbeFilter & " = '" & dr(zurFarbeFilter) & "' ")
+                        Dim MySelect() As DataRow = dtAFNew.Select(zurFarbeFilter & " = '" & dr(zurFarbeFilter).ToString.Replace("'", "''") & "' ")
                         For Each dat As DataRow In MySelect
                             dtGroesseCopy.ImportRow(dat)
                         Next
@@ -609,7 +607,7 @@ Public Class HUBERHOLDING40MetroReportClass
                             Dim dtMengeCopy As DataTable = myDS.Tables("Auftragspositionen").Clone
                             Dim GroesseMenge As Integer = 0
                             Dim GroesseWert As Decimal = 0
-                            Dim myMSelect() As DataRow = dtGroesseCopy.Select(zurGroesseFilter & " = '" & drGroesse(zurGroesseFilter) & "' ")
+                            Dim myMSelect() As DataRow = dtGroesseCopy.Select(zurGroesseFilter & " = '" & drGroesse(zurGroesseFilter).ToString.Replace("'", "''") & "' ")
                             For Each msel As DataRow In myMSelect
                                 dtMengeCopy.ImportRow(msel)
                             Next
@@ -625,7 +623,7 @@ Public Class HUBERHOLDING40MetroReportClass
                                 Dim dtMengeAnzeigeVerkauft As DataTable = myDS.Tables("Auftragspositionen").Clone
                                 Dim MSum As Integer = 0
                                 Dim WSum As Decimal = 0
-                                Dim mySummenSelect() As DataRow = dtMengeCopy.Select(zurMengeFilter & " = '" & drMenge(zurMengeFilter) & "' ")
+                                Dim mySummenSelect() As DataRow = dtMengeCopy.Select(zurMengeFilter & " = '" & drMenge(zurMengeFilter).ToString.Replace("'", "''") & "' ")
                                 For Each sumRow As DataRow In mySummenSelect
                                     dtMengeAnzeigeVerkauft.ImportRow(sumRow)
                                     ' TotalCount and TotalEKWert must not be null. Otherwise the
@@ -723,7 +721,7 @@ Public Class HUBERHOLDING40MetroReportClass
 
                 For i = 0 To dtGeordneteLiefertermine.Rows.Count - 1
                     Dim tmpVDatum As DateTime = CDate(dtGeordneteLiefertermine.Rows(i)("LfzAb")) 'Altes SuchDatum '
-                    dtGeordneteLiefertermine.Rows(i)("LfzAb") = Convert.ToDateTime(tmpVDatum.Day & "." & tmpVDatum.Month & "." & tmpVDatum.Year & " 00:00:00") 'Neues SuchDatum '
+                    dtGeordneteLiefertermine.Rows(i)("LfzAb") = tmpVDatum.Date 'Neues SuchDatum '
                 Next
 
                 Dim zurArtikelgruppeFilter As String = "LfzAb"
@@ -742,7 +740,7 @@ Public Class HUBERHOLDING40MetroReportClass
                 For Each dr As DataRow In dtAFNew.DefaultView.ToTable(True, zurFarbeFilter).Rows
 
                     Dim dtGroesseCopy As DataTable = myDS.Tables("Auftragspositionen").Clone
-                    Dim MySelect() As DataRow = dtAFNew.Select(zurFarbeFilter & " = '" & dr(zurFarbeFilter) & "' ")
+                    Dim MySelect() As DataRow = dtAFNew.Select(zurFarbeFilter & " = '" & dr(zurFarbeFilter).ToString.Replace("'", "''") & "' ")
                     For Each dat As DataRow In MySelect
                         dtGroesseCopy.ImportRow(dat)
                     Next
@@ -752,7 +750,7 @@ Public Class HUBERHOLDING40MetroReportClass
                         Dim dtMengeCopy As DataTable = myDS.Tables("Auftragspositionen").Clone
                         Dim GroesseMenge As Integer = 0
                         Dim GroesseWert As Decimal = 0
-                        Dim myMSelect() As DataRow = dtGroesseCopy.Select(zurGroesseFilter & " = '" & drGroesse(zurGroesseFilter) & "' ")
+                        Dim myMSelect() As DataRow = dtGroesseCopy.Select(zurGroesseFilter & " = '" & drGroesse(zurGroesseFilter).ToString.Replace("'", "''") & "' ")
                         For Each msel As DataRow In myMSelect
                             dtMengeCopy.ImportRow(msel)
                         Next
@@ -768,7 +766,7 @@ Public Class HUBERHOLDING40MetroReportClass
                             Dim dtMengeAnzeigeVerkauft As DataTable = myDS.Tables("Auftragspositionen").Clone
                             Dim MSum As Integer = 0
                             Dim WSum As Decimal = 0
-                            Dim mySummenSelect() As DataRow = dtMengeCopy.Select(zurMengeFilter & " = '" & drMenge(zurMengeFilter) & "' ")
+                            Dim mySummenSelect() As DataRow = dtMengeCopy.Select(zurMengeFilter & " = '" & drMenge(zurMengeFilter).ToString.Replace("'", "''") & "' ")
                             For Each sumRow As DataRow In mySummenSelect
                                 dtMengeAnzeigeVerkauft.ImportRow(sumRow)
                                 MSum = MSum + sumRow("TotalCount")
@@ -865,7 +863,7 @@ Public Class HUBERHOLDING40MetroReportClass
                     Dim dtAuftraegePos As DataTable = myDS.Tables("Auftragspositionen").Clone
                     ' The rows come from the unsorted dataset table and are sorted again just
                     ' below.
-                    Dim tmpSelect() As DataRow = myDS.Tables("Auftragspositionen").Select("AuftragspositionText01 = '" & drpsatz("AuftragspositionText01") & "' ")
+                    Dim tmpSelect() As DataRow = myDS.Tables("Auftragspositionen").Select("AuftragspositionText01 = '" & drpsatz("AuftragspositionText01").ToString.Replace("'", "''") & "' ")
 
                     For Each tmpdr As DataRow In tmpSelect
                         dtAuftraegePos.ImportRow(tmpdr)
@@ -902,6 +900,15 @@ Public Class HUBERHOLDING40MetroReportClass
                             anzahlMeZeile = anzahlMeZeile + oneRow("ME08")
                             anzahlMeZeile = anzahlMeZeile + oneRow("ME09")
                             anzahlMeZeile = anzahlMeZeile + oneRow("ME10")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME11")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME12")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME13")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME14")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME15")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME16")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME17")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME18")
+                            anzahlMeZeile = anzahlMeZeile + oneRow("ME19")
 
                             eheEK = eheEK + oneRow("TotalEKWert")
 
@@ -1038,12 +1045,16 @@ Public Class HUBERHOLDING40MetroReportClass
         Next
 
         Catch ex As Exception
+            Throw
         End Try
 
-        ' This runs after the Try, so the file is written even after a swallowed error. The name
+        ' This runs after the Try and is reached only when the layout completed. The name
         ' follows the pattern Auftrag_<Customer>_<KundeZahlungsbedingung3>_<KundeName1>.pdf in
         ' PDFFolder.
         ZahlungsbedingungDruck = CStr(myDS.Tables("Auftraege").Rows(0)("KundeZahlungsbedingung3") & "_" & myDS.Tables("Auftraege").Rows(0)("KundeName1").ToString)
+        For Each c As Char In System.IO.Path.GetInvalidFileNameChars()
+            ZahlungsbedingungDruck = ZahlungsbedingungDruck.Replace(c, "_"c)
+        Next
         GeneratedPDFFile = PDFFolder & "\Auftrag_" & Customer & "_" & ZahlungsbedingungDruck & ".pdf"
 
         'PDF erzeugen ...
@@ -1434,6 +1445,7 @@ Public Class HUBERHOLDING40MetroReportClass
         myImage = New Bitmap(800, 368)
         Dim gph As Graphics = Graphics.FromImage(myImage)
         gphDraw = gph
+        Try
 
         ' If there is no Signatur column, or its value is not a string, no signature is drawn.
         Try
@@ -1442,7 +1454,7 @@ Public Class HUBERHOLDING40MetroReportClass
             SigData = ""
         End Try
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         parseString(gphDraw, 0, -32, strGeneral1)
 
         parseString(gphDraw, 0, 32, strGeneral2)
@@ -1499,8 +1511,10 @@ Public Class HUBERHOLDING40MetroReportClass
             End If
 
         End If
+        Finally
         myImage.Dispose()
         gphDraw.Dispose()
+        End Try
 
         FussColHoehe = FussColHoehe - 12
 
