@@ -814,9 +814,9 @@ Public Class HUBERHOLDINGReportClass
                     For Each myrow_AP As DataRow In dtQRT.Rows
                         alimwoText01 = myrow_AP.Item("AuftragspositionText01")
 
-                        ' Group values are put between single quotes in the filter. A value that
-                        ' contains an apostrophe makes Select throw and ends the report.
-                        r_cols_AP = dtx.Select("AuftragspositionText01 = '" & myrow_AP.Item("AuftragspositionText01") & "' ")
+                        ' Group values are put between single quotes in the filter, with each
+                        ' apostrophe doubled so that Select reads it as part of the value.
+                        r_cols_AP = dtx.Select("AuftragspositionText01 = '" & myrow_AP.Item("AuftragspositionText01").ToString.Replace("'", "''") & "' ")
 
                         'tmp table für print limwo at position 2
                         dt_tmp_AP = MyDS.Tables("Auftragspositionen").Clone
@@ -831,7 +831,7 @@ Public Class HUBERHOLDINGReportClass
                         For Each myrow_Daten As DataRow In dtQRT_AP.Rows
                             alimwoText03 = myrow_Daten.Item("AuftragspositionText03")
 
-                            r_cols_Daten = dt_tmp_AP.Select("AuftragspositionText03 = '" & myrow_Daten.Item("AuftragspositionText03") & "' ")
+                            r_cols_Daten = dt_tmp_AP.Select("AuftragspositionText03 = '" & myrow_Daten.Item("AuftragspositionText03").ToString.Replace("'", "''") & "' ")
 
                             'tmp table für print limwo at position 4
                             dt_tmp_Daten = MyDS.Tables("Auftragspositionen").Clone
@@ -855,7 +855,7 @@ Public Class HUBERHOLDINGReportClass
 
                             For Each myrow_Datenb As DataRow In dtQRT_Daten.Rows
 
-                                r_cols_SerieC = dt_tmp_Daten.Select("AuftragspositionText05 = '" & myrow_Datenb.Item("AuftragspositionText05") & "' ")
+                                r_cols_SerieC = dt_tmp_Daten.Select("AuftragspositionText05 = '" & myrow_Datenb.Item("AuftragspositionText05").ToString.Replace("'", "''") & "' ")
 
                                 'tmp table für print limwo at position 4
                                 dt_tmp_SerieC = MyDS.Tables("Auftragspositionen").Clone
@@ -1042,7 +1042,7 @@ Public Class HUBERHOLDINGReportClass
 
                     rowmasternum2 = rowmasternum2 + 1
 
-                    cols1 = dt_tmp_main.Select("AuftragspositionText01 = '" & myrow.Item("AuftragspositionText01") & "' ")
+                    cols1 = dt_tmp_main.Select("AuftragspositionText01 = '" & myrow.Item("AuftragspositionText01").ToString.Replace("'", "''") & "' ")
 
                     'tmp table für print limwo at position 2
                     dt2_tmp = MyDS.Tables("Auftragspositionen").Clone
@@ -1072,7 +1072,7 @@ Public Class HUBERHOLDINGReportClass
                     For Each myrow_sub As DataRow In mydt2_tmp.Rows
 
                         'filtern, um subtotal zusammen zurechenen
-                        Dim rsum1() As DataRow = mydt2.Select("AuftragspositionText01 = '" & myrow_sub.Item("AuftragspositionText01") & "' ")
+                        Dim rsum1() As DataRow = mydt2.Select("AuftragspositionText01 = '" & myrow_sub.Item("AuftragspositionText01").ToString.Replace("'", "''") & "' ")
 
 
                         'tmp table für print limwo at position 
@@ -1082,7 +1082,7 @@ Public Class HUBERHOLDINGReportClass
                             dt4_tmp.ImportRow(d2_tmp)
                         Next d2_tmp
 
-                        Dim rsum2() As DataRow = dt4_tmp.Select("AuftragspositionText03 = '" & dt4_tmp.Rows(0).Item("AuftragspositionText03") & "' ")
+                        Dim rsum2() As DataRow = dt4_tmp.Select("AuftragspositionText03 = '" & dt4_tmp.Rows(0).Item("AuftragspositionText03").ToString.Replace("'", "''") & "' ")
 
 
                         'tmp table für print limwo at position 
@@ -1141,11 +1141,11 @@ Public Class HUBERHOLDINGReportClass
                                     rowmasternum = summeme
                                     mypage.addParagraph(rowmasternum, PosX, YY, FONT, 10, d1, 0, csRIGHT)
 
-                                    rowmasternum = summe2
+                                    rowmasternum = summe2.ToString("#,##0.00")
                                     mypage.addParagraph(rowmasternum, PosX, YY, FONT, 10, d2, 0, csRIGHT)
 
                                     'Haendisch
-                                    VKpreisgesamt = (summe2 / UeFehler) * 100
+                                    If UeFehler <> 0 Then VKpreisgesamt = (summe2 / UeFehler) * 100
 
                                     VKpreisManuelgesamt = VKpreisManuelgesamt + summe2
                                     VKsumme = VKsumme + summeme
@@ -1184,7 +1184,7 @@ Public Class HUBERHOLDINGReportClass
                         mypage.addParagraph(rowmasternum, PosX, YY, FONT, 10, d2, 0, csRIGHT)
 
                         'Haendisch
-                        VKpreisgesamt = (summe2 / UeFehler) * 100
+                        If UeFehler <> 0 Then VKpreisgesamt = (summe2 / UeFehler) * 100
 
                         VKpreisManuelgesamt = VKpreisManuelgesamt + summe2
                         VKsumme = VKsumme + summeme
@@ -1305,7 +1305,7 @@ Public Class HUBERHOLDINGReportClass
                                         1,
                                         Enumerators.predefinedLineStyle.solid)
 
-                    mypage.addParagraph(LangArr(1563).ToString, 0, 530, Enumerators.predefinedFont.HELVETICAbold, 10, 841, 0, Enumerators.predefinedAlignment.FlatCenter)
+                    mypage.addParagraph(LangArr(1563).ToString, 0, 530, Enumerators.predefinedFont.HELVETICAbold, 10, 595, 0, Enumerators.predefinedAlignment.FlatCenter)
                     YY = 490
 
 
@@ -1343,7 +1343,7 @@ Public Class HUBERHOLDINGReportClass
 
                     rowmasternumx = myrow.Item("AuftragspositionText01")
 
-                    cols_L1 = dtOrderText3.Select("AuftragspositionText01 = '" & myrow.Item("AuftragspositionText01") & "' ")
+                    cols_L1 = dtOrderText3.Select("AuftragspositionText01 = '" & myrow.Item("AuftragspositionText01").ToString.Replace("'", "''") & "' ")
 
                     dt2_L1 = MyDS.Tables("Auftragspositionen").Clone
 
@@ -1397,9 +1397,9 @@ Public Class HUBERHOLDINGReportClass
 
                                 ' This is the group's share of the order value. For example,
                                 ' 250.00 of an order total of 1,000.00 prints 25.00 %.
-                                ' RausVKPreise1 is the order total. When it is 0, the Decimal
-                                ' division throws and the Catch in MakePDF stops the report here.
-                                rausp2 = (rausp / RausVKPreise1) * 100
+                                ' RausVKPreise1 is the order total. When it is 0, the share
+                                ' stays 0.
+                                If RausVKPreise1 <> 0 Then rausp2 = (rausp / RausVKPreise1) * 100
                                 rowmasternumx = rausp2.ToString("#,##0.00") & " %"
                                 mypage.addParagraph(rowmasternumx, PosXx, YY, FONT, 10, d33x, 0, csRIGHT)
 
@@ -1437,7 +1437,7 @@ Public Class HUBERHOLDINGReportClass
                     rowmasternumx = rausp.ToString("#,##0.00")
                     mypage.addParagraph(rowmasternumx, PosXx, YY, FONT, 10, d22x, 0, csRIGHT)
 
-                    rausp2 = (rausp / RausVKPreise1) * 100
+                    If RausVKPreise1 <> 0 Then rausp2 = (rausp / RausVKPreise1) * 100
                     rowmasternumx = rausp2.ToString("#,##0.00") & " %"
                     mypage.addParagraph(rowmasternumx, PosXx, YY, FONT, 10, d33x, 0, csRIGHT)
 
@@ -1462,7 +1462,7 @@ Public Class HUBERHOLDINGReportClass
 
                 End If
 
-                mypage.drawLine(PosXx + 625, YY, tblSPend, YY)
+                mypage.drawLine(PosXx, YY, tblSPend, YY)
                 YY = YY - (Yhg - 5)
 
                 ' These are the grand totals of the third block: pieces, value, and the sum of all
@@ -2239,6 +2239,7 @@ YP2,
         img = New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(img)
 
+        Try
         Dim s As String
         Try
             ' Reading Signatur as a String throws when the column is DBNull or missing. The Catch
@@ -2249,7 +2250,9 @@ YP2,
         End Try
 
         ' A new Bitmap starts transparent, so it is filled white before anything is drawn on it.
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        Using whiteBrush As New SolidBrush(Color.White)
+            gphDraw.FillRectangle(whiteBrush, 0, 0, 800, 368)
+        End Using
 
         parseString(gphDraw, 0, -32, anzseiten_tmp2)
         parseString(gphDraw, 0, 32, reihenfolge_tmp)
@@ -2321,8 +2324,10 @@ YP2,
             End If
         End If
 
-        img.Dispose()
-        gphDraw.Dispose()
+        Finally
+            img.Dispose()
+            gphDraw.Dispose()
+        End Try
 
         FUSZ = FUSZ - 12
         uniRepDOCPage.drawLine(400, FUSZ, tblSPend, FUSZ, Enumerators.predefinedColor.black, 1)
