@@ -58,7 +58,7 @@ Public Class JALROZOReportClass
             ' An empty currency defaults to EUR. Only EUR and USD get a symbol; other codes print
             ' as they are. strCurrency keeps the code for the total row.
             Dim Currency As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-            If (Currency = "") Then Currency = "EUR"
+            If (Currency.Trim = "") Then Currency = "EUR"
             Currency = UCase(Currency.Trim)
             Dim strCurrency As String = Currency
             If Currency = "EUR" Then Currency = "€"
@@ -308,7 +308,7 @@ Public Class JALROZOReportClass
 
                 '@@ Add last artikel line
 
-                If Not IsFirstItem Or (IsFirstItem And Not NewPrice = CurPrice) Then
+                If Not IsFirstItem Or currItemMenge > 0 Then
 
                     tmpString = Format(Val(MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("TotalCount")), "#")
                     tmpTotal = CInt(Val(MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("TotalCount")))
@@ -343,7 +343,7 @@ Public Class JALROZOReportClass
 
                         currItemTotal = (currLineTotal - ((currLineTotal * sumRabatt) / 100))
 
-                        If currItemMenge = tmpString Then
+                        If Format(currItemMenge, "#") = tmpString Then
                             pdfPage.addParagraph("     " & tmpString, 415, ItemLinePos, predefinedFont.HelveticaBold, 8, 70, 0, predefinedAlignment.Right, predefinedColor.DarkGray)
                         Else
                             pdfPage.addParagraph(CStr(currItemMenge), 400, ItemLinePos, predefinedFont.Helvetica, 8, 70, 0, predefinedAlignment.Right, predefinedColor.DarkGray)
@@ -360,6 +360,7 @@ Public Class JALROZOReportClass
                 If Len(Trim(CStr(MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Positionsbemerkung")))) > 0 Or Len(Trim(CStr(MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Kundenartikel")))) > 0 Or Len(Trim(CStr(MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Artikelbemerkung")))) > 0 Then ' If any comment or kundenartikel then show it
                     Dim stringOutput As String = String.Empty
                     If Not MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Positionsbemerkung").Equals("") Then stringOutput += (LangArr(150) & ": ") + MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Positionsbemerkung") + "     "
+                    If Not MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Kundenartikel").Equals("") Then stringOutput += MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Kundenartikel").ToString.Trim & "     "
                     If Not MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Artikelbemerkung").Equals("") Then stringOutput += (LangArr(148) & ": ") + MyDS.Tables("Auftragspositionen").Rows(ITableRows).Item("Artikelbemerkung")
                     pdfPage.addText(stringOutput, 50, ItemLinePos - 15, predefinedFont.HelveticaBold, 8, predefinedColor.Blue)
                     pdfPage.drawLine(50, ItemLinePos - 21, 580, ItemLinePos - 21, predefinedColor.Black, 1)
@@ -432,6 +433,7 @@ Public Class JALROZOReportClass
             Dim gphBitmap As System.Drawing.Bitmap
             gphBitmap = New Bitmap(800, 368)
             gphDraw = Graphics.FromImage(gphBitmap)
+            Try
 
             Dim strSig As String
             ' A null or missing Signatur fails the conversion to String, so it is treated as no
@@ -444,7 +446,7 @@ Public Class JALROZOReportClass
 
             ' The bitmap is cleared to white before the parseString calls draw on it. Both the
             ' text and the strokes reach the page only when a signature exists.
-            gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+            gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
             ' Customer IDs are stored negative for some customers, so the absolute value is used.
             parseString(gphDraw, 0, -32, GrandTotal.ToString & " eur " & GrandTotal.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
@@ -513,8 +515,10 @@ Public Class JALROZOReportClass
 
             End If
 
+            Finally
             gphBitmap.Dispose()
             gphDraw.Dispose()
+            End Try
             pdfPage.drawLine(400, LinesOnPage - 60, 570, LinesOnPage - 60, predefinedColor.Black, 1)
 
 
@@ -544,8 +548,9 @@ Public Class JALROZOReportClass
                     pdfPage.addText(MyDS.Tables("Auftragspositionen").Rows(ItemLoop).Item("Artikelgruppe"), 50, LinesOnPage, predefinedFont.HelveticaBold, 10)
 
                     If System.IO.File.Exists(thisPicture) Then
-                        Dim thisBild As New Bitmap(Image.FromFile(thisPicture))
-                        pdfPage.addImage(thisBild, 200, LinesOnPage, 50, 70)
+                        Using srcBild As Image = Image.FromFile(thisPicture), thisBild As New Bitmap(srcBild)
+                            pdfPage.addImage(thisBild, 200, LinesOnPage, 50, 70)
+                        End Using
                     Else
                         pdfPage.addText(LangArr(1008), 200, LinesOnPage, predefinedFont.HelveticaBold, 10, predefinedColor.Blue)
                     End If
@@ -609,6 +614,7 @@ Public Class JALROZOReportClass
             End If
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
