@@ -270,7 +270,7 @@ Public Class LANVOTEC2ReportClass
         ' An empty currency defaults to EUR. Only EUR and USD become symbols; any other code
         ' is printed as is.
         Dim Waehrung As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-        If Waehrung = "" Then
+        If Waehrung.Trim() = "" Then
             Waehrung = "EUR"
         End If
         Waehrung = UCase(Waehrung.Trim())
@@ -303,10 +303,11 @@ Public Class LANVOTEC2ReportClass
         Dim dtLfzBis As Date
         Dim LfzRow As Integer
         Dim LfzVar As Byte
+        Dim GroupLfzVar As Byte
         Dim MyLfz As String = ""
 
         For LfzRow = 0 To MyDS.Tables("Auftragspositionen").Rows.Count - 1
-            If MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzText") Is Nothing Then
+            If IsDBNull(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzText")) Then
                 MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzText") = LangArr(750)
             End If
         Next
@@ -341,11 +342,11 @@ Public Class LANVOTEC2ReportClass
                         ' The closing subtotal belongs to the previous group, so its label is
                         ' taken from row LfzRow - 1. That row always exists here, because
                         ' zsGruppe is no longer "--".
-                        If LfzVar = 1 Then
+                        If GroupLfzVar = 1 Then
                             myPage.addText(zsGruppe + " - " + MyDS.Tables("Auftragspositionen").Rows(LfzRow - 1).Item("LfzText").ToString().Trim(), 70 + xFactor, iY - 5, predefinedFont.neueHelveticaBold, 10)
                         End If
 
-                        If LfzVar = 2 Then
+                        If GroupLfzVar = 2 Then
                             myPage.addText(zsGruppe, 70 + xFactor, iY - 5, predefinedFont.neueHelveticaBold, 10)
                         End If
 
@@ -365,7 +366,7 @@ Public Class LANVOTEC2ReportClass
                             If zsGruppe <> MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("ProduktbereichText") And zsGruppe <> "--" Then
                                 myPage.drawLine(299, iY, 570, iY)
                                 iY -= 12
-                                myPage.addParagraph(LangArr(422) + "     " + zsGruppeOld.ToString + ":      " + RepPosCountGes.ToString + "           " + OrderWertGes.ToString("#,##0.00") & " " & Waehrung, 299, iY, predefinedFont.neueHelveticaBold, 10, 271, 0, predefinedAlignment.Right)
+                                myPage.addParagraph(LangArr(422) + "     " + zsGruppe.ToString + ":      " + RepPosCountGes.ToString + "           " + OrderWertGes.ToString("#,##0.00") & " " & Waehrung, 299, iY, predefinedFont.neueHelveticaBold, 10, 271, 0, predefinedAlignment.Right)
                                 iY -= 10
                                 myPage.drawLine(299, iY, 570, iY)
                                 OrderWertGes = 0 ' decimal.Zero
@@ -377,10 +378,15 @@ Public Class LANVOTEC2ReportClass
                         RepWertGes = 0 ' decimal.Zero
                         ' Leaves a 30-point gap before the next group's first row.
                         iY -= 30
+                        If iY < 170 Then
+                            myPage = pdf.addPage(842, 595)
+                            iY = 740
+                        End If
                     End If
                     zsGruppe = CStr(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("ProduktbereichText"))
+                    GroupLfzVar = LfzVar
                     If LfzVar = 1 Then
-                        LfzBezAb = MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzText").ToString()
+                        LfzBezAb = MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzText").ToString().Trim()
                     Else
                         LfzBezAb = System.Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzAb")).ToShortDateString() & " - " & System.Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzBis")).ToShortDateString()
                     End If
@@ -392,7 +398,9 @@ Public Class LANVOTEC2ReportClass
                 ' after the first are drawn 4 points lower.
                 If LfzRow > 0 Then
                     If LfzVar = 1 Then
-                        LfzBezAbOld = CStr(MyDS.Tables("Auftragspositionen").Rows((LfzRow - 1)).Item("LfzText"))
+                        LfzBezAbOld = CStr(MyDS.Tables("Auftragspositionen").Rows((LfzRow - 1)).Item("LfzText")).Trim()
+                    ElseIf IsDBNull(MyDS.Tables("Auftragspositionen").Rows((LfzRow - 1)).Item("LfzAb")) Then
+                        LfzBezAbOld = ""
                     Else
                         LfzBezAbOld = System.Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows((LfzRow - 1)).Item("LfzAb")).ToShortDateString() & " - " & System.Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows((LfzRow - 1)).Item("LfzBis")).ToShortDateString()
                     End If
@@ -429,11 +437,13 @@ Public Class LANVOTEC2ReportClass
             Dim strPosBez1 As String = CStr(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("Bezeichnung1"))
             Dim dcEKPreis As Decimal = CDec(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("EKPreis"))
             Dim dcVKPreis As Decimal = CDec(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("VKPreis"))
-            dtLfzAb = CDate(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzAb"))
-            dtLfzBis = CDate(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzBis"))
+            If LfzVar = 2 Then
+                dtLfzAb = CDate(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzAb"))
+                dtLfzBis = CDate(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzBis"))
+            End If
 
             ' When a calendar week is set, the dates are replaced from TAB_Liefertermine. If
-            ' no row matches, the position's own dates stay.
+            ' no row matches, the position's own dates stay (read only for LfzVar 2 rows).
             If MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzKw").ToString.Length > 0 Then
                 GetTabLiefertermine(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("LfzKw").ToString, dtLfzAb, dtLfzBis)
             End If
@@ -631,6 +641,8 @@ Public Class LANVOTEC2ReportClass
             SumBemerkung += Val(MyDS.Tables("Auftragspositionen").Rows(LfzRow).Item("TotalCount"))
         Next
 
+        ' Only the country code "D" or "DE" counts as Germany; an empty code does not.
+        Dim KundeLC As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim
         ' Closes the last group after the loop. Its label uses MyLfz, the last LfzText taken
         ' for a LfzVar 1 row.
         If PrintZwischenSumme = True Then
@@ -657,32 +669,35 @@ Public Class LANVOTEC2ReportClass
                     iY -= 18
                     myPage.drawLine(299, iY, 570, iY)
                     iY -= 12
-                    myPage.addParagraph(LangArr(422) & "     " & zsGruppeOld & ":      " & RepPosCountGes.ToString & "           " & OrderWertGes.ToString("#,##0.00") & " " & Waehrung, 299, iY, predefinedFont.neueHelveticaBold, 10, 271, 0, predefinedAlignment.Right)
+                    myPage.addParagraph(LangArr(422) & "     " & zsGruppe & ":      " & RepPosCountGes.ToString & "           " & OrderWertGes.ToString("#,##0.00") & " " & Waehrung, 299, iY, predefinedFont.neueHelveticaBold, 10, 271, 0, predefinedAlignment.Right)
                     iY -= 10
                     myPage.drawLine(299, iY, 570, iY)
                 Catch ex As Exception
 
                 End Try
 
-                ' KundeLaendercode must be non-empty after trimming, or Substring(0, 1)
-                ' throws. Its first letter "D" selects one of the two totals layouts used
+                ' Whether KundeLC is "D" or "DE" selects one of the two totals layouts used
                 ' below.
-                If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+                If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
                     myPage.addParagraph(SumBemerkung.ToString, 460, iY - 30, predefinedFont.neueHelveticaBold, 10, 35, 0, predefinedAlignment.Right)
                 End If
 
-                If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+                If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
                     iY -= 35
                 Else
                     iY -= 25
                 End If
                 myPage.drawLine(70, iY, 570, iY)
-                If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+                If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
                     iY -= 10
                 End If
             End If
             RepWertGes = 0 'decimal.Zero
             CPSKT = 0
+        End If
+        If iY < 210 Then
+            myPage = pdf.addPage(842, 595)
+            iY = 740
         End If
         Dim strAuftragsRabatt As String = ""
         If IsNumeric(MyDS.Tables("Auftraege").Rows(0).Item("Rabatt")) Then
@@ -751,12 +766,12 @@ Public Class LANVOTEC2ReportClass
         End Try
 
 
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             myPage.addParagraph(LangArr(465), 242, iY - 3, predefinedFont.neueHelveticaBold, 10, 110, 0, predefinedAlignment.Right)
             myPage.addParagraph(LangArr(460), 339, iY - 3, predefinedFont.neueHelveticaBold, 10, 110, 0, predefinedAlignment.Right)
         End If
         Dim UstText As String = ""
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             myPage.addParagraph(LangArr(461), 505, iY - 3, predefinedFont.neueHelveticaBold, 10, 70, 0, predefinedAlignment.Right)
         Else
             If Not Lang = "GE" Then
@@ -774,18 +789,18 @@ Public Class LANVOTEC2ReportClass
 
         Dim strWertGes As String
         strWertGes = GesWertOhneRabatt.ToString("#,##0.00")
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             myPage.addParagraph(strWertGes & " " & Waehrung, 237, iY - 3, predefinedFont.neueHelveticaBold, 10, 110, 0, predefinedAlignment.Right)
         End If
 
 
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             ' In the non-"D" layout the tax column always shows 0.00.
             Dim MWST As Decimal = 0
             myPage.addParagraph(MWST.ToString("#,##0.00") & " " & Waehrung, 334, iY - 3, predefinedFont.neueHelveticaBold, 10, 110, 0, predefinedAlignment.Right)
         End If
 
-        If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If KundeLC = "D" OrElse KundeLC = "DE" Then
             myPage.addParagraph(SumBemerkung.ToString, 280, iY - 3, predefinedFont.neueHelveticaBold, 10, 70, 0, predefinedAlignment.Right)
         End If
         myPage.addParagraph(strWertGes & " " & Waehrung, 500, iY - 3, predefinedFont.neueHelveticaBold, 10, 70, 0, predefinedAlignment.Right)
@@ -805,6 +820,7 @@ Public Class LANVOTEC2ReportClass
         ' and customer number before the signature strokes go on top.
         Dim SigBitmap As New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(SigBitmap)
+        Try
 
         Dim strSignatur As String
         Try
@@ -813,7 +829,7 @@ Public Class LANVOTEC2ReportClass
             strSignatur = ""
         End Try
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         ' Math.Abs keeps the stamp free of a minus sign for negative customer IDs.
         parseString(gphDraw, 0.0, -32, OrderWertOhneRabatt.ToString & " eur " & iPosAnz.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
@@ -875,10 +891,12 @@ Public Class LANVOTEC2ReportClass
                 myPage.addImage(SigBitmap, 400, iY - 64, 46, 100)
             End If
         End If
+        Finally
         ' Disposed only after addImage; disposing earlier would hand a disposed bitmap to the
         ' page.
         SigBitmap.Dispose()
         gphDraw.Dispose()
+        End Try
 
         myPage.drawLine(400, iY - 65, 570, iY - 65, predefinedColor.Black, 1)
 
@@ -1035,7 +1053,7 @@ Public Class LANVOTEC2ReportClass
         Dim OH2p As Point = New Point(ox + 2 * a - 4 * b, oy + 2 * b + 4 * a)
 
         Dim OH3 As Point = New Point(ox + 3 * a - 4 * b, oy + 3 * b + 4 * a)
-        Dim OH2n As Point = New Point(ox + 2 * a - 6 * b, oy + 3 * b + 6 * a)
+        Dim OH2n As Point = New Point(ox + 2 * a - 6 * b, oy + 2 * b + 6 * a)
         Dim OH3n As Point = New Point(ox + 3 * a - 6 * b, oy + 3 * b + 6 * a)
 
         Select Case c
