@@ -226,8 +226,9 @@ Public Class LANVOTECReportClass
                 DateOrderA = MyDS.Tables("Auftraege").Rows(0).Item("Auftragsdatum")
                 DateOrderA = DateAdd(DateInterval.Day, Valuta, DateOrderA)
 
-                myPage.addText(LangArr(322), 380, 606, predefinedFont.Arial, 10)
-                myPage.addParagraph(Valuta.ToString & " " & LangArr(327), 370, 606, predefinedFont.Arial, 10, 200, 1, predefinedAlignment.justifyRight)
+                i -= 12
+                myPage.addText(LangArr(322), 380, i, predefinedFont.Arial, 10)
+                myPage.addParagraph(Valuta.ToString & " " & LangArr(327), 370, i, predefinedFont.Arial, 10, 200, 1, predefinedAlignment.justifyRight)
             End If
 
 
@@ -282,10 +283,11 @@ Public Class LANVOTECReportClass
             Dim TotalPositionCounter As Integer = 0
 
             Dim LfzTEXTART As Byte
+            Dim GroupLfzTEXTART As Byte
             Kurs = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
             ' An empty currency defaults to EUR. EUR and USD print as symbols, and any other code
             ' prints as its trimmed upper-case text.
-            If Kurs = "" Then
+            If Kurs.Trim = "" Then
                 Kurs = "EUR"
             End If
             Kurs = UCase(Kurs.Trim)
@@ -326,12 +328,12 @@ Public Class LANVOTECReportClass
                             End If
 
                             Dim CurrentBestaetigung1 As String = TotalAmountEUR.ToString("#,##0.00")
-                            If LfzTEXTART = 1 Then
+                            If GroupLfzTEXTART = 1 Then
                                 ' The label uses the previous row's LfzText because this subtotal
                                 ' belongs to the group that just ended.
                                 myPage.addText(ZusammengesetzterGenre & " - " & MyDS.Tables("Auftragspositionen").Rows(i - 1).Item("LfzText").ToString.Trim, 70 + OldPA, LineHeight - 5, predefinedFont.ArialBold, 10)
                             End If
-                            If LfzTEXTART = 2 Then
+                            If GroupLfzTEXTART = 2 Then
                                 myPage.addText(ZusammengesetzterGenre, 70 + OldPA, LineHeight - 5, predefinedFont.ArialBold, 10)
                             End If
 
@@ -343,8 +345,9 @@ Public Class LANVOTECReportClass
                         End If
 
                         ZusammengesetzterGenre = MyDS.Tables("Auftragspositionen").Rows(i).Item("ProduktbereichText")
+                        GroupLfzTEXTART = LfzTEXTART
                         If LfzTEXTART = 1 Then
-                            ZusammengesetzterText = MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzText").ToString
+                            ZusammengesetzterText = MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzText").ToString.Trim
                         Else
                             ZusammengesetzterText = Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzAb")).ToShortDateString & " - " & Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzBis")).ToShortDateString
                         End If
@@ -358,7 +361,9 @@ Public Class LANVOTECReportClass
                     ' AnzahlVorProduktbereich at 0.
                     If i > 0 Then
                         If LfzTEXTART = 1 Then
-                            LfztextSum = MyDS.Tables("Auftragspositionen").Rows(i - 1).Item("LfzText")
+                            LfztextSum = MyDS.Tables("Auftragspositionen").Rows(i - 1).Item("LfzText").ToString.Trim
+                        ElseIf IsDBNull(MyDS.Tables("Auftragspositionen").Rows(i - 1).Item("LfzAb")) Then
+                            LfztextSum = ""
                         Else
                             LfztextSum = Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(i - 1).Item("LfzAb")).ToShortDateString & " - " & Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(i - 1).Item("LfzBis")).ToShortDateString
                         End If
@@ -405,8 +410,10 @@ Public Class LANVOTECReportClass
 
                 pr_EK = MyDS.Tables("Auftragspositionen").Rows(i).Item("EKPreis")
                 pr_VK = MyDS.Tables("Auftragspositionen").Rows(i).Item("VKPreis")
-                DateOrder = MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzAb")
-                DateOrder2 = MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzBis")
+                If LfzTEXTART = 2 Then
+                    DateOrder = MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzAb")
+                    DateOrder2 = MyDS.Tables("Auftragspositionen").Rows(i).Item("LfzBis")
+                End If
 
                 Dim pr_gV As Decimal
                 pr_gV = MyDS.Tables("Auftragspositionen").Rows(i).Item("TotalEKWert")
@@ -548,10 +555,12 @@ Public Class LANVOTECReportClass
                 TotalPositionCounter += Val(MyDS.Tables("Auftragspositionen").Rows(i).Item("TotalCount"))
             Next i
 
+            ' Only the country code "D" or "DE" counts as Germany; an empty code does not.
+            Dim KundeLC As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim
             If Splitter = True Then
                 ' The last group is never closed by a key change inside the loop, so its subtotal
                 ' is drawn here. In this block the count is printed and extra space is left only
-                ' for countries not starting with "D".
+                ' for countries other than "D" and "DE".
                 If ZusammengesetzterGenre <> "--" Then
 
                     If LineHeight < 170 Then
@@ -571,11 +580,11 @@ Public Class LANVOTECReportClass
                     myPage.addParagraph(TotalAmountEUR.ToString("#,##0.00") & " " & Kurs, 500, LineHeight - 5, predefinedFont.ArialBold, 9, 70, , predefinedAlignment.justifyRight)
                     myPage.drawLine(70, LineHeight - 15, 570, LineHeight - 15)
                     'kicsi hack a sorvég kezelésére 2.13!!!
-                    If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) <> "D" Then
+                    If KundeLC <> "D" AndAlso KundeLC <> "DE" Then
                         myPage.addParagraph(TotalPositionCounter.ToString, 460, LineHeight - 30, predefinedFont.ArialBold, 14, 35, , predefinedAlignment.justifyRight)
                     End If
                     'kicsi hack a sorvég kezelésére 2.12!!!
-                    If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) <> "D" Then
+                    If KundeLC <> "D" AndAlso KundeLC <> "DE" Then
                         LineHeight = LineHeight - 35
                     Else
                         LineHeight = LineHeight - 25
@@ -583,7 +592,7 @@ Public Class LANVOTECReportClass
                     myPage.drawLine(70, LineHeight, 570, LineHeight)
 
                     'kicsi hack a sorvég kezelésére 2.11!!!
-                    If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) <> "D" Then
+                    If KundeLC <> "D" AndAlso KundeLC <> "DE" Then
                         LineHeight = LineHeight - 10
                     End If
                 End If
@@ -592,6 +601,11 @@ Public Class LANVOTECReportClass
             End If
 
             Dim SendKundeBody As String = ""
+
+            If LineHeight < 210 Then
+                myPage = myDocument.addPage(842, 595)
+                LineHeight = 740
+            End If
 
             myPage.drawLine(70, LineHeight, 570, LineHeight)
             LineHeight = LineHeight - 8
@@ -634,7 +648,7 @@ Public Class LANVOTECReportClass
             Catch ex As Exception
             End Try
 
-            If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) <> "D" Then
+            If KundeLC <> "D" AndAlso KundeLC <> "DE" Then
                 myPage.addParagraph(LangArr(465), 242, LineHeight - 3, predefinedFont.ArialBold, 10, 110, , predefinedAlignment.justifyRight)
                 myPage.addParagraph(LangArr(460), 339, LineHeight - 3, predefinedFont.ArialBold, 10, 110, , predefinedAlignment.justifyRight)
             End If
@@ -642,7 +656,7 @@ Public Class LANVOTECReportClass
 
             Dim sRePrice As String = ""
 
-            If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) <> "D" Then
+            If KundeLC <> "D" AndAlso KundeLC <> "DE" Then
                 myPage.addParagraph(LangArr(461), 505, LineHeight - 3, predefinedFont.ArialBold, 10, 70, , predefinedAlignment.justifyRight)
             Else
                 If Lang <> "GE" Then
@@ -667,15 +681,15 @@ Public Class LANVOTECReportClass
             ' The grand total is the sum of TotalEKWert over all positions.
             Dim TempTotalAmountExEUR As String = TotalAmountVK.ToString("#,##0.00")
 
-            If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) <> "D" Then
+            If KundeLC <> "D" AndAlso KundeLC <> "DE" Then
                 myPage.addParagraph(TempTotalAmountExEUR & " " & Kurs, 237, LineHeight - 3, predefinedFont.ArialBold, 10, 110, , predefinedAlignment.justifyRight)
             End If
 
-            If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) <> "D" Then
+            If KundeLC <> "D" AndAlso KundeLC <> "DE" Then
                 Dim RePreis As Decimal = 0.0
                 myPage.addParagraph(RePreis.ToString("#,##0.00") & " " & Kurs, 334, LineHeight - 3, predefinedFont.ArialBold, 10, 110, , predefinedAlignment.justifyRight)
             End If
-            If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+            If KundeLC = "D" OrElse KundeLC = "DE" Then
                 myPage.addParagraph(TotalPositionCounter.ToString, 280, LineHeight - 3, predefinedFont.ArialBold, 10, 70, , predefinedAlignment.justifyRight)
             End If
 
@@ -716,7 +730,8 @@ Public Class LANVOTECReportClass
                 Sign = ""
             End Try
 
-            gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+            Try
+            gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
             parseString(gphDraw, 0, -32, TotalAmount.ToString() & " eur " & TotalKGCount.ToString() & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
             parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
             If Sign <> "" Then
@@ -760,6 +775,12 @@ Public Class LANVOTECReportClass
                     myPage.addImage(SigBitmap, 400, LineHeight - 64, 46, 100)
                 End If
             End If
+
+            Catch
+                SigBitmap.Dispose()
+                gphDraw.Dispose()
+                Throw
+            End Try
 
             ' The bitmap is already handed to addImage, so the page must not need it after this
             ' point.
@@ -891,7 +912,7 @@ Public Class LANVOTECReportClass
         ' -
 
         Dim w1 As New Point(CType(ox + 2 * cx - 6 * cy, Integer), _
-            CType(oy + 3 * cy + 6 * cx, Integer))
+            CType(oy + 2 * cy + 6 * cx, Integer))
         Dim w2 As New Point(CType(ox + 3 * cx - 6 * cy, Integer), _
             CType(oy + 3 * cy + 6 * cx, Integer))
 
