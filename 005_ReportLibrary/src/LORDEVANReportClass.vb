@@ -397,7 +397,7 @@ Public Class LORDEVANReportClass
         ' its trimmed upper-case text. This string follows every amount and is also used inside
         ' format patterns below.
         Waehrung = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-        If Waehrung = "" Then Waehrung = "EUR"
+        If Waehrung.Trim = "" Then Waehrung = "EUR"
         Waehrung = UCase(Waehrung.Trim)
 
         If Waehrung = "EUR" Then Waehrung = "€"
@@ -1052,7 +1052,6 @@ Public Class LORDEVANReportClass
             sgLordevan.Pos.Y = intTest - 10
             sgLordevan.Pos.X = 120
             sgLordevan.AddText("abznglich Kundenrabatt: ")
-            xpage.addText(LangArr(627), tmpX1 + 10, intTest, Enumerators.predefinedFont.Helvetica_Bold, 8)
             sgLordevan.AddText(MyDS.Tables("Auftraege").Rows(0).Item("KundeRabatt").ToString & "% = " & TTTT.ToString("#,##0.00") & " " & Waehrung)
             xpage.addText(LangArr(627) & MyDS.Tables("Auftraege").Rows(0).Item("KundeRabatt").ToString & "% = " & TTTT.ToString("#,##0.00") & " " & Waehrung, tmpX1 + 10, intTest, Enumerators.predefinedFont.Helvetica_Bold, 8)
             sgLordevan.Rect.Position(690, intTest - 20)
@@ -1069,7 +1068,7 @@ Public Class LORDEVANReportClass
             sgLordevan.Pos.Y = intTest - 10
             sgLordevan.Pos.X = 60 + PrinterOffset
             sgLordevan.AddText(LangArr(424))
-            xpage.addText(LangArr(424), tmpX1 + 10, intTest - 10, Enumerators.predefinedFont.Helvetica_Bold, 8)
+            xpage.addText(LangArr(424), tmpX1 + 10, intTest - 20, Enumerators.predefinedFont.Helvetica_Bold, 8)
         End If
 
 
@@ -1133,6 +1132,7 @@ Public Class LORDEVANReportClass
         Dim myImage As New Bitmap(800, 368)
         Dim tmpSigData As String
         gphDraw = Graphics.FromImage(myImage)
+        Try
         ' Any error while reading Signatur, such as a missing column or a DBNull value, leaves
         ' tmpSigData empty. The bitmap, including the parseString text, is then not placed in
         ' either document.
@@ -1141,7 +1141,7 @@ Public Class LORDEVANReportClass
         Catch
             tmpSigData = ""
         End Try
-        gphDraw.FillRectangle(New SolidBrush(Drawing.Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         parseString(gphDraw, 0, -32, XEKSumme.ToString & " eur " & XAuftragsSumme.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
         parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
         'Jetzt die Zeichnung ausgeben
@@ -1204,9 +1204,11 @@ Public Class LORDEVANReportClass
                 xpage.addImage(myImage, 630, intTest - 60, 46, 100)
             End If
         End If
-        ' The image is disposed only after both documents have been given it.
-        myImage.Dispose()
-        gphDraw.Dispose()
+        Finally
+            ' The image is disposed only after both documents have been given it.
+            myImage.Dispose()
+            gphDraw.Dispose()
+        End Try
 
 
         ' The signature rule runs from X 600 to 780, just above the bottom edge of the signature
@@ -1379,6 +1381,7 @@ Public Class LORDEVANReportClass
         ' Footer lines and the page counter are written once for each page of sgLordevan, and
         ' PageCount gives the total shown.
         For tmpInt = 1 To sgLordevan.PageCount
+            xpage = xpdf.pdfPages(tmpInt - 1)
 
             sgLordevan.Font = sgLordevan.AddFont("Helvetica")
             sgLordevan.Rect.String = "30 52 812 64"
@@ -1410,6 +1413,7 @@ Public Class LORDEVANReportClass
                 MyAusgabe = Math.Abs(CInt(MyDS.Tables("Auftraege").Rows(0).Item("KundenID"))).ToString
             End If
             For tmpInt = 2 To sgLordevan.PageCount
+                xpage = xpdf.pdfPages(tmpInt - 1)
                 sgLordevan.PageNumber = tmpInt
 
                 sgLordevan.TextStyle.Justification = 2
@@ -1431,6 +1435,7 @@ Public Class LORDEVANReportClass
         ' the same path.
         GeneratedPDFFile = PDFFolder & "\Auftrag_" & AuftragsID.ToString & ".pdf"
         xpdf.createPDF(GeneratedPDFFile)
+        sgLordevan.Clear()
 
     End Sub
 
