@@ -18,6 +18,7 @@ Public Class LORLALORReportClass
 
         Dim DrawPen As New System.Drawing.Pen(System.Drawing.Color.DarkBlue, 4)
         Dim ThinPen As New System.Drawing.Pen(System.Drawing.Color.DimGray, 2)
+        Try
 
         Dim myPDF As New pdfDocument("LORLALOR .pdf layout", "SOLROLIO GmbH.")
         Dim pdfPg As pdfPage = myPDF.addPage(595, 842)
@@ -30,7 +31,7 @@ Public Class LORLALORReportClass
         ' and USD are shown as symbols and any other code is printed as it is. UnitPrice keeps the
         ' code from before that swap.
         Dim Waehrung As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-        If Waehrung = "" Then Waehrung = "EUR"
+        If Waehrung.Trim() = "" Then Waehrung = "EUR"
         Waehrung = UCase(Waehrung.Trim)
         UnitPrice = Waehrung
         If Waehrung = "EUR" Then Waehrung = "€"
@@ -145,6 +146,7 @@ Public Class LORLALORReportClass
                             Groesse = 248
                             If GRWert.Equals("1") Then Groesse = collGZ20(GRWert)
                             If MEWert > 0 Then ' Menge ungleich 0 
+                                lastPrice = PRWert
                                 pdfPg.addParagraph(MEWert.ToString, Groesse, VerticalPosition, predefinedFont.Helvetica, 7, spaltenDelta, 0, predefinedAlignment.Right)
                             End If
                             spaltenDelta = 20
@@ -509,6 +511,7 @@ Public Class LORLALORReportClass
 
         Dim MyBitmap As New System.Drawing.Bitmap(800, 368)
         Dim MyGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(MyBitmap)
+        Try
         Dim signArr As String
 
         Try
@@ -517,7 +520,9 @@ Public Class LORLALORReportClass
             signArr = ""
         End Try
 
-        MyGraphics.FillRectangle(New System.Drawing.SolidBrush(System.Drawing.Color.White), 0, 0, 800, 368)
+        Using WhiteBrush As New System.Drawing.SolidBrush(System.Drawing.Color.White)
+            MyGraphics.FillRectangle(WhiteBrush, 0, 0, 800, 368)
+        End Using
 
         parseString(MyGraphics, 0, -32, TotalEKWert.ToString & " eur " & TotalEKWert.ToString & " p " & Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
         parseString(MyGraphics, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
@@ -560,8 +565,10 @@ Public Class LORLALORReportClass
                 If MyBitmap.HorizontalResolution > 0 Then MyBitmap.SetResolution(MyBitmap.HorizontalResolution / 4, MyBitmap.VerticalResolution / 4)
             End If
         End If
-        MyBitmap.Dispose()
-        MyGraphics.Dispose()
+        Finally
+            MyGraphics.Dispose()
+            MyBitmap.Dispose()
+        End Try
         pdfPg.drawLine(620, VerticalPosition - 75, 810, VerticalPosition - 75)
 
         'MyPDF-Dokument schreiben
@@ -574,6 +581,10 @@ Public Class LORLALORReportClass
         ' Auftrag_4711.pdf.
         GeneratedPDFFile = PDFFolder & "\" & "Auftrag_" & AuftragsID.ToString & ".pdf"
         myPDF.createPDF(GeneratedPDFFile)
+        Finally
+            DrawPen.Dispose()
+            ThinPen.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -870,7 +881,7 @@ Public Class LORLALORReportClass
                 Groessencoll.Add(575, "52", , )
                 Groessencoll.Add(575, "105", , )
 
-                Groessencoll.Add(575, "54/110", , )
+                Groessencoll.Add(605, "54/110", , )
                 Groessencoll.Add(605, "54", , )
                 Groessencoll.Add(605, "110", , )
 
