@@ -78,6 +78,7 @@ Public Class LORRINORReportClass
         Dim VK_Netto_Gesamtpreis As Decimal
         Dim TotalVK As Decimal
         Dim AuftragArtID As Byte
+        Dim GroupAuftragArtID As Byte
 
         Dim BenennungColor As String
         Dim SubAufTable As String
@@ -330,7 +331,7 @@ Public Class LORRINORReportClass
         ' An empty currency counts as EUR. EUR and USD become their symbols, and any other code is
         ' printed as it stands.
         Dim WaehrungBIS As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-        If WaehrungBIS = "" Then
+        If WaehrungBIS.Trim = "" Then
             WaehrungBIS = "EUR"     ' Standard Waehrung
         End If
         WaehrungBIS = UCase(WaehrungBIS.Trim)
@@ -367,7 +368,7 @@ Public Class LORRINORReportClass
         ' Positionen
         For IDX = 0 To MyDS.Tables("Auftragspositionen").Rows.Count - 1
 
-            If MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzText") Is Nothing Then
+            If IsDBNull(MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzText")) Then
                 MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzText") = LangArr(750)
             End If
         Next
@@ -408,11 +409,11 @@ Public Class LORRINORReportClass
                         End If
                         Dim erga As String = EKValue.ToString("#,##0.00")
 
-                        ' The label form follows the AuftragArtID just set for the current row.
-                        If AuftragArtID = 1 Then
+                        ' The label form follows the AuftragArtID of the group that just ended.
+                        If GroupAuftragArtID = 1 Then
                             uniRepDOCPage.addText(ProduktbereichExt & " - " & MyDS.Tables("Auftragspositionen").Rows(IDX - 1).Item("LfzText").ToString.Trim, 70 + IdentString3, idxD - 5, predefinedFont.ArialBold, 10)
                         End If
-                        If AuftragArtID = 2 Then
+                        If GroupAuftragArtID = 2 Then
                             uniRepDOCPage.addText(ProduktbereichExt, 70 + IdentString3, idxD - 5, predefinedFont.ArialBold, 10)
                         End If
 
@@ -460,6 +461,7 @@ Public Class LORRINORReportClass
                     End If
 
                     ProduktbereichExt = MyDS.Tables("Auftragspositionen").Rows(IDX).Item("ProduktbereichText")
+                    GroupAuftragArtID = AuftragArtID
 
                     If AuftragArtID = 1 Then
                         LftString = MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzText").ToString.Trim
@@ -476,7 +478,9 @@ Public Class LORRINORReportClass
                 ' row. Rows after the first are drawn 4 points lower.
                 If IDX > 0 Then
                     If AuftragArtID = 1 Then
-                        LftString2 = MyDS.Tables("Auftragspositionen").Rows(IDX - 1).Item("LfzText")
+                        LftString2 = MyDS.Tables("Auftragspositionen").Rows(IDX - 1).Item("LfzText").ToString.Trim
+                    ElseIf IsDBNull(MyDS.Tables("Auftragspositionen").Rows(IDX - 1).Item("LfzAb")) Then
+                        LftString2 = ""
                     Else
                         LftString2 = Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(IDX - 1).Item("LfzAb")).ToShortDateString & " - " & Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(IDX - 1).Item("LfzBis")).ToShortDateString
                     End If
@@ -512,7 +516,9 @@ Public Class LORRINORReportClass
                 ' if image exist import into pdf_doc
                 If System.IO.File.Exists(BildFile) Then
                     ' create a standard .NET bitmap from file
-                    Dim NetBitmap As New System.Drawing.Bitmap(System.Drawing.Image.FromFile(BildFile))
+                    Dim SrcImage As System.Drawing.Image = System.Drawing.Image.FromFile(BildFile)
+                    Dim NetBitmap As New System.Drawing.Bitmap(SrcImage)
+                    SrcImage.Dispose()
                     Dim fewidth As Integer = NetBitmap.Width
                     Dim feheight As Integer = NetBitmap.Height
 
@@ -527,6 +533,8 @@ Public Class LORRINORReportClass
                     End Using
                     ' add .NET bitmap to pdf_doc
                     uniRepDOCPage.addImage(NetBitmap, 30, idxD - 37, 45, MyWidth)
+                    NetBitmap.Dispose()
+                    bmp.Dispose()
                 End If
 
             End If
@@ -555,8 +563,10 @@ Public Class LORRINORReportClass
             End If
             strBezeichnung = MyDS.Tables("Auftragspositionen").Rows(IDX).Item("Bezeichnung1")
 
-            LfzAb = MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzAb")
-            LfzBis = MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzBis")
+            If AuftragArtID = 2 Then
+                LfzAb = MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzAb")
+                LfzBis = MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzBis")
+            End If
 
 
             If MyDS.Tables("Auftragspositionen").Rows(IDX).Item("LfzKw").ToString.Length > 0 Then
@@ -808,6 +818,8 @@ Public Class LORRINORReportClass
 
         Next
 
+        ' Only the country code "D" or "DE" counts as Germany; an empty code does not.
+        Dim KundeLC As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim
         If UseLfzAb = True Then
 
             If Not ProduktbereichExt = "--" Then
@@ -833,7 +845,7 @@ Public Class LORRINORReportClass
                     idxD = idxD - 18
                     uniRepDOCPage.drawLine(299, idxD, 570, idxD)
                     idxD = idxD - 12
-                    uniRepDOCPage.addParagraph(LangArr(422) & "     " & ProduktbereichExt2 & ":      " & mengensumme.ToString & "           " & gesamtMengenWERT.ToString("#,##0.00") & " " & WaehrungBIS, 299, idxD, predefinedFont.ArialBold, 10, 271, 0, predefinedAlignment.Right)
+                    uniRepDOCPage.addParagraph(LangArr(422) & "     " & ProduktbereichExt & ":      " & mengensumme.ToString & "           " & gesamtMengenWERT.ToString("#,##0.00") & " " & WaehrungBIS, 299, idxD, predefinedFont.ArialBold, 10, 271, 0, predefinedAlignment.Right)
                     uniRepDOCPage.addParagraph("(" & LangArr(422) & " VK : " & TotalVkGesmt.ToString("#,##0.00") & " " & WaehrungBIS & ")", 299, idxD - 12, predefinedFont.Arial, 10, 271, 0, predefinedAlignment.Right)
                     idxD = idxD - 15
                     uniRepDOCPage.drawLine(299, idxD, 570, idxD)
@@ -842,21 +854,20 @@ Public Class LORRINORReportClass
 
                 End Try
 
-                ' The summary layout depends on the first letter of KundeLaendercode. "D" gets the
-                ' total quantity and the net label, any other code gets three value columns. An
-                ' empty code makes Substring throw, so at least one character is required.
-                If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+                ' The summary layout depends on KundeLC. "D" or "DE" gets the total quantity and
+                ' the net label, any other code gets three value columns.
+                If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
                     uniRepDOCPage.addParagraph(TotalCount.ToString, 460, idxD - 30, predefinedFont.ArialBold, 10, 35, 0, predefinedAlignment.Right)
                 End If
 
 
-                If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+                If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
                     idxD = idxD - 35
                 Else
                     idxD = idxD - 25
                 End If
                 uniRepDOCPage.drawLine(25, idxD, 570, idxD)
-                If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+                If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
                     idxD = idxD - 10
                 End If
             End If
@@ -864,6 +875,10 @@ Public Class LORRINORReportClass
             IdentCountExt = 0
         End If
 
+        If idxD < 210 Then
+            uniRepDOCPage = uniRepDOC.addPage(PageSize.A4.Height, PageSize.A4.Width)
+            idxD = 740
+        End If
         Dim AuftragsRabatt As String = ""
         If IsNumeric(MyDS.Tables("Auftraege").Rows(0).Item("Rabatt")) Then
 
@@ -933,7 +948,7 @@ Public Class LORRINORReportClass
         ' ''Summen
         ' ' ''''''''''''''''''''''''''''''''''''''
 
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             uniRepDOCPage.addParagraph(LangArr(465), 242, idxD - 3, predefinedFont.ArialBold, 10, 110, 0, predefinedAlignment.Right)
             uniRepDOCPage.addParagraph(LangArr(460), 339, idxD - 3, predefinedFont.ArialBold, 10, 110, 0, predefinedAlignment.Right)
         End If
@@ -942,7 +957,7 @@ Public Class LORRINORReportClass
         ' ''''''''''''''
 
         Dim A4VK_Netto_Gesamtpreis As String = ""
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             uniRepDOCPage.addParagraph(LangArr(461), 505, idxD - 3, predefinedFont.ArialBold, 10, 70, 0, predefinedAlignment.Right)
         Else
 
@@ -967,17 +982,17 @@ Public Class LORRINORReportClass
         uniRepDOCPage.addText(LangArr(422) & ":", 70, idxD - 3, predefinedFont.ArialBold, 10)
         strKundenzeichen = VK_Netto_Gesamtpreis.ToString("#,##0.00")
 
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             uniRepDOCPage.addParagraph(strKundenzeichen & " " & WaehrungBIS, 237, idxD - 3, predefinedFont.ArialBold, 10, 110, 0, predefinedAlignment.Right)
         End If
 
-        If Not MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If Not (KundeLC = "D" OrElse KundeLC = "DE") Then
             Dim OtherPrice As Decimal = 0.0
 
             uniRepDOCPage.addParagraph(OtherPrice.ToString("#,##0.00") & " " & WaehrungBIS, 334, idxD - 3, predefinedFont.ArialBold, 10, 110, 0, predefinedAlignment.Right)
         End If
 
-        If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        If KundeLC = "D" OrElse KundeLC = "DE" Then
             uniRepDOCPage.addParagraph(TotalCount.ToString, 280, idxD - 3, predefinedFont.ArialBold, 10, 70, 0, predefinedAlignment.Right)
         End If
 
@@ -1005,7 +1020,8 @@ Public Class LORRINORReportClass
 
             Dim bmpPR2 As New System.Drawing.Bitmap(800, 368)
             gphDraw = System.Drawing.Graphics.FromImage(bmpPR2)
-            gphDraw.FillRectangle(New System.Drawing.SolidBrush(System.Drawing.Color.White), 0, 0, 800, 368)
+            Try
+            gphDraw.FillRectangle(System.Drawing.Brushes.White, 0, 0, 800, 368)
 
             ' These texts go onto the white bitmap before the strokes, so the strokes are drawn
             ' over them. The customer number passes through Math.Abs, so a KundenID of -1 shows as
@@ -1063,8 +1079,10 @@ Public Class LORRINORReportClass
                 End If
             End If
 
+            Finally
             bmpPR2.Dispose()
             gphDraw.Dispose()
+            End Try
 
             uniRepDOCPage.drawLine(400, idxD - 65, 570, idxD - 65, predefinedColor.Black, 1)
 
