@@ -96,7 +96,7 @@ Public Class OBDATIAReportClass
         Currency = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
         ' An empty currency defaults to EUR. iCurrency keeps the code for the totals line. Only
         ' EUR and USD become symbols; any other code is printed as is.
-        If Currency = "" Then
+        If Currency.Trim = "" Then
             Currency = "EUR"
         End If
         Currency = UCase(Currency.Trim)
@@ -303,7 +303,6 @@ Public Class OBDATIAReportClass
             Next
             ' Prints the last open price group and the position total. The position total is the
             ' only amount that flows into Gesamtsumme.
-            If HasOtherValues = False Or (HasOtherValues = True And Preis <> EinzelEK) Then
 
                 ReihenanzahlText = Format(Val(MyDS.Tables("Auftragspositionen").Rows(X).Item("TotalCount")), "#")
                 Gesamtanzahl = CInt(Val(MyDS.Tables("Auftragspositionen").Rows(X).Item("TotalCount")))
@@ -337,7 +336,6 @@ Public Class OBDATIAReportClass
                 ' Menge und Einzelpreis linken seite
                 PdfPage.addParagraph(ReihenanzahlText, 415, Zeilenanzahl - 15, 2, 8, 55, 0, predefinedAlignment.Right, 14)
                 Zeilenanzahl = Zeilenanzahl - 15
-            End If
 
             'Ha van peldaul ra, akor kiirja
             If MyDS.Tables("Auftragspositionen").Rows(X).Item("VK01") > 0 Or TotalRabatt <> 0 Then
@@ -431,6 +429,7 @@ Public Class OBDATIAReportClass
         'Bitmap 
         br = New Bitmap(800, 368)
         Me.gphDraw = System.Drawing.Graphics.FromImage(br)
+        Try
         Dim erez As String
         ' A missing Signatur column, or a DBNull that cannot become a String, leaves the signature
         ' empty, so only the drawn order data stays on the bitmap.
@@ -439,7 +438,7 @@ Public Class OBDATIAReportClass
         Catch
             erez = ""
         End Try
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         Me.parseString(gphDraw, 0, -32, GesamtNetto.ToString & " eur " & (GesamtNetto).ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
         Me.parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
         If Not (erez = "") Then
@@ -487,10 +486,11 @@ Public Class OBDATIAReportClass
                 PdfPage.addImage(br, 400, Y - 70, 46, 100)
             End If
         End If
-        ' The Graphics and Bitmap are released only here. An exception while parsing the signature
-        ' leaves them undisposed.
-        br.Dispose()
-        gphDraw.Dispose()
+        ' The Graphics and Bitmap are released here, also when parsing the signature throws.
+        Finally
+            br.Dispose()
+            gphDraw.Dispose()
+        End Try
         PdfPage.drawLine(400, Y - 60, 570, Y - 60, 1, 1)
 
         'metines pavyzdziu puslapiu spausdinimas
@@ -517,8 +517,9 @@ Public Class OBDATIAReportClass
                 Y = Y - 50
                 PdfPage.addText(MyDS.Tables("Auftragspositionen").Rows(X).Item("Artikelgruppe"), 50, Y, 2, 10)
                 If File.Exists(GrafikPath) = True Then
-                    Dim bm As New Bitmap(Image.FromFile(GrafikPath))
-                    PdfPage.addImage(bm, 200, Y, 50, 70)
+                    Using img As Image = Image.FromFile(GrafikPath), bm As New Bitmap(img)
+                        PdfPage.addImage(bm, 200, Y, 50, 70)
+                    End Using
                 Else
                     PdfPage.addText(LangArr(1008), 200, Y, 2, 10, 3)
                 End If
@@ -560,7 +561,7 @@ Public Class OBDATIAReportClass
                 alJobFilenames2 = New ArrayList
 
                 alJobFilenames2.Add(PDFFolder & "\Auftrag_" & AuftragsID.ToString & ".pdf")
-                alJobFilenames2.Add(ImageFolder & "IMAGES\agb" & LangArr(1111).ToLower & ".pdf")
+                alJobFilenames2.Add(ImageFolder & "\IMAGES\agb" & LangArr(1111).ToLower & ".pdf")
 
                 zeilencraft.MergeFiles(PDFFolder & "\Auftrag_" & AuftragsID.ToString & "_tmp.pdf", alJobFilenames2)
                 File.Delete(PDFFolder & "\Auftrag_" & AuftragsID.ToString & ".pdf")
