@@ -216,7 +216,7 @@ Public Class OBROZAReportClass
         tmpText = "Email"
         FirstPage.addText(tmpText, myx, myy, mysmallerFont, fontsize)
         myx = 465
-        ' tmpVertreter needs Email, Mobil and Telefon columns; ToString turns a null value into
+        ' tmpVertreter needs Email, Mobil, Telefon and Telefax columns; ToString turns a null value into
         ' empty text.
         tmpText = tmpVertreter.Item("Email").ToString.Trim
         FirstPage.addText(tmpText, myx, myy, mysmallerFont, fontsize)
@@ -246,7 +246,7 @@ Public Class OBROZAReportClass
         tmpText = "Telefax"
         FirstPage.addText(tmpText, myx, myy, mysmallerFont, fontsize)
         myx = 465
-        tmpText = tmpVertreter.Item("Telefon").ToString.Trim
+        tmpText = tmpVertreter.Item("Telefax").ToString.Trim
         FirstPage.addText(tmpText, myx, myy, mysmallerFont, fontsize)
 
         myx = 380
@@ -856,6 +856,7 @@ Public Class OBROZAReportClass
         ''Signa-Code
         Dim myImage As New Bitmap(800, 368)
         gphDraw = System.Drawing.Graphics.FromImage(myImage)
+        Try
 
         Dim tmpSignatur As String
         ' A missing Signatur column and a null value both end in the Catch, so the order prints
@@ -868,7 +869,7 @@ Public Class OBROZAReportClass
 
         ' A new Bitmap starts transparent; filling it white first gives the strokes a solid
         ' background.
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         ''show Total - Preis - Einheiten
         parseString(gphDraw, 0, -32, dblTotalEKWert.ToString & " eur " & intTotalCount.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
@@ -926,9 +927,11 @@ Public Class OBROZAReportClass
                 FirstPage.addImage(myImage, 400, RowCounter - 70, 46, 100)
             End If
         End If
-        'Set the data for cleanup
-        myImage.Dispose()
-        gphDraw.Dispose()
+        Finally
+            'Set the data for cleanup
+            myImage.Dispose()
+            gphDraw.Dispose()
+        End Try
         FirstPage.drawLine(400, RowCounter - 70, 570, RowCounter - 70)
 
         Dim p As Integer
