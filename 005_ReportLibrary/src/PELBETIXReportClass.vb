@@ -59,7 +59,7 @@ Public Class PELBETIXReportClass
         Dim Waehrung As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString()
         ' An empty currency falls back to EUR. The code stays in Currency for the total line. Only
         ' EUR and USD become symbols for the amounts, and other codes are printed as they are.
-        If Waehrung = "" Then Waehrung = "EUR"
+        If Waehrung.Trim = "" Then Waehrung = "EUR"
         Waehrung = UCase(Waehrung.Trim)
         Dim Currency As String = Waehrung
 
@@ -147,15 +147,15 @@ Public Class PELBETIXReportClass
             If myDS.Tables("Auftraege").Rows(0).Item("AuftragsartID") = 2 Then
                 Dim myDATE As Date = Convert.ToDateTime(myDS.Tables("Auftragspositionen").Rows(iLoop).Item("LfzAb"))
                 Dim ende As Integer = myDATE.Day
-                Dim myDate2 As Date = myDATE.AddMonths(myDATE.Day - 1)
+                Dim myDate2 As Date = myDATE.AddDays(14)
 
                 Dim tagVon As String = " "
                 Dim tagBis As String = " "
 
 
                 ' For this order type, a delivery day of 14 or less is read as a month span rather
-                ' than a date. The end month is the start month plus (day − 1), so day 4 of month
-                ' 3 prints months 3 to 6. Later days print the full date.
+                ' than a date. The span ends 14 days after the delivery date, so day 4 of month 3
+                ' prints month 3 to month 3. Later days print the full date.
                 If myDATE.Day <= 14 Then
                     ' Month names come from LangArr entries 1062 to 1073, picked by month number.
                     Select Case myDate.Month - 1
@@ -351,8 +351,9 @@ Public Class PELBETIXReportClass
             Next
 
 
-            ' With no price change in the row, its single group is printed here.
-            If Not blnZwischensumme Or (blnZwischensumme And ApPreisRabatt <> ApPreis) Then
+            ' The loop prints only the groups it closes, so the last group (or the single group
+            ' of a row with no price change) is printed here.
+            If Not blnZwischensumme Or (blnZwischensumme And intPosAVGCounter > 0) Then
 
                 ' A TotalCount of zero formats to an empty string.
                 SortBez1 = Format(Val(myDS.Tables("Auftragspositionen").Rows(iLoop).Item("TotalCount")), "#")
@@ -475,7 +476,7 @@ Public Class PELBETIXReportClass
             ' GET ADDITIONAL DISCOUNT (IF EXISTS) BECAUSE OF AUSNAHMEWS
             If Convert.ToDecimal(myDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung2")) > 0 Then
                 y = y - 18
-                decZahlungsbedingung2 = Convert.ToDecimal(myDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung2")) / 100
+                decZahlungsbedingung2 = Convert.ToDecimal(myDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung2"))
 
                 If dblRabattPerPosition <> 0 Then
                     decZahlungsbedingung2Price = decNettoPreis * (decZahlungsbedingung2 / 100)
@@ -525,6 +526,7 @@ Public Class PELBETIXReportClass
 
         Dim strSignatur As String
         Try
+        Try
             strSignatur = myDS.Tables("Auftraege").Rows(0).Item("Signatur")
         Catch
             strSignatur = ""
@@ -532,7 +534,7 @@ Public Class PELBETIXReportClass
 
         ' A new Bitmap starts transparent; the white fill gives the signature image an opaque
         ' background.
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         parseString(gphDraw, 0, -32, dblGesamtPreisRabatt.ToString & " eur " & dblGesamtPreisRabatt.ToString & " p " & Math.Abs(myDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
         parseString(gphDraw, 0, 32, myDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
@@ -588,8 +590,10 @@ Public Class PELBETIXReportClass
 
         End If
 
+        Finally
         bm.Dispose()
         gphDraw.Dispose()
+        End Try
 
         MyPage.drawLine(400, y - 60, 570, y - 60, UniReport.PDF.Enumerators.predefinedColor.Black, 1)
 
@@ -613,7 +617,7 @@ Public Class PELBETIXReportClass
 
         strSignatur = ""
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         parseString(gphDraw, 0, -32, dblGesamtPreisRabatt.ToString & " eur " & dblGesamtPreisRabatt.ToString & " p " & Math.Abs(myDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
         parseString(gphDraw, 0, 32, myDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
@@ -698,7 +702,10 @@ Public Class PELBETIXReportClass
 
                 MyPage.addText(myDS.Tables("Auftragspositionen").Rows(iLoop).Item("Artikelgruppe"), 50, y, UniReport.PDF.Enumerators.predefinedFont.HelveticaBold, 10)
                 If IO.File.Exists(strImage) Then
-                    Dim myBmp As Bitmap = New Bitmap(Image.FromFile(strImage))
+                    Dim myBmp As Bitmap
+                    Using srcImg As Image = Image.FromFile(strImage)
+                        myBmp = New Bitmap(srcImg)
+                    End Using
                     MyPage.addImage(myBmp, 200, y, 50, 70)
                 Else
                     MyPage.addText(LangArr(1008), 200, y, UniReport.PDF.Enumerators.predefinedFont.HelveticaBold, 10, UniReport.PDF.Enumerators.predefinedColor.DarkGray)
