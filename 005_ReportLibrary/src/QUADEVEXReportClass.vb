@@ -173,7 +173,7 @@ Public Class QUADEVEXReportClass
         Dim sKundenWaehrung As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
         ' A missing currency becomes "Sfr" only for KundenID -1 with country code CH. After UCase
         ' below it prints as "SFR".
-        If sKundenWaehrung = "" Then
+        If sKundenWaehrung.Trim = "" Then
             If MyDS.Tables("Auftraege").Rows(0).Item("KundenID").ToString = "-1" And MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString = "CH" Then sKundenWaehrung = "Sfr"
         End If
         sKundenWaehrung = UCase(sKundenWaehrung.Trim)
@@ -218,7 +218,7 @@ Public Class QUADEVEXReportClass
 
                         MyPage.addText(sLast_P_Bezeichnung & " " & LangArr(422), 70 + iGroupSignShift, iY, predefinedFont.HelveticaBold, 10)
                         MyPage.addText("     " & dGroupSign, 450, iY, predefinedFont.HelveticaBold, 10)
-                        MyPage.addText(dLast_TotalEK.ToString("#,##0.00") & " " & sKundenWaehrung & "", 510, iY - 10, predefinedFont.HelveticaBold, 10)
+                        MyPage.addText(dLast_TotalEK.ToString("#,##0.00") & " " & sKundenWaehrung & "", 510, iY, predefinedFont.HelveticaBold, 10)
                         MyPage.drawLine(70, iY - 8, 570, iY - 8)
                         iY -= 18
                     End If
@@ -539,6 +539,7 @@ Public Class QUADEVEXReportClass
 
         Dim bmDraw As New Bitmap(800, 368)
         gphDraw = System.Drawing.Graphics.FromImage(bmDraw)
+        Try
 
         Dim strSignatur As String
         ' A DBNull or non-string Signatur fails the cast, and the signature is then treated as
@@ -549,7 +550,9 @@ Public Class QUADEVEXReportClass
             strSignatur = ""
         End Try
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        Using brWhite As New SolidBrush(Color.White)
+            gphDraw.FillRectangle(brWhite, 0, 0, 800, 368)
+        End Using
 
         ' These texts go onto the same bitmap as the signature. The bitmap is only added to the
         ' page when a signature exists, so without one they never appear.
@@ -603,8 +606,10 @@ Public Class QUADEVEXReportClass
 
         End If
 
+        Finally
         bmDraw.Dispose()
         gphDraw.Dispose()
+        End Try
 
         ' The signature line is drawn whether or not a signature exists.
         MyPage.drawLine(400, iY - 63, 570, iY - 63)
