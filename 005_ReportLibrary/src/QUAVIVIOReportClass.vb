@@ -66,7 +66,7 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
         ' An empty currency defaults to EUR. EUR and USD are shown as symbols on amounts, while
         ' baseWaehrung keeps the code for the totals row.
         Dim currWaehrung As String = MyDS.Tables("Auftraege").Rows(0)("KundeWaehrung").ToString
-        If currWaehrung = "" Then currWaehrung = "EUR"
+        If currWaehrung.Trim = "" Then currWaehrung = "EUR"
         currWaehrung = UCase(currWaehrung.Trim)
         Dim baseWaehrung As String = currWaehrung
         If currWaehrung = "EUR" Then
@@ -165,9 +165,9 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
                 Dim startDate As Date = System.Convert.ToDateTime(MyDS.Tables("Auftragspositionen").Rows(i)("LfzAb"))
 
                 intLetzterTag = startDate.Day
-                ' stopDate is startDate moved forward by (day - 1) months. For example, a start on
-                ' the 3rd gives a stop two months later.
-                Dim stopDate As Date = startDate.AddMonths((startDate.Day - 1))
+                ' stopDate is 14 days after startDate. For example, a start on the 3rd gives a stop
+                ' on the 17th of the same month.
+                Dim stopDate As Date = startDate.AddDays(14)
 
                 tempSTChar = " "
                 tempENDChar = " "
@@ -359,9 +359,9 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
                 End If
 
             Next
-            ' After the loop, PR2 holds the price of size 19, not the price of the last printed
-            ' size.
-            If isPriceChanged = False Or (isPriceChanged = True And originalPreis <> PR2) Then ' erster Fall: kein Preiswechsel 2: es gab gleich von anfang an nur 1 preis 3 es gab mehr als 1 also gerade vorher was geaendert
+            ' The loop prints only the price blocks it closes, so the last block is still open
+            ' here and is printed in every case.
+            If isPriceChanged = False Or (isPriceChanged = True And mengX > 0) Then ' erster Fall: kein Preiswechsel 2: es gab gleich von anfang an nur 1 preis 3 es gab mehr als 1 also gerade vorher was geaendert
                 GesamtGroesseStr = Format(CDbl(Val(MyDS.Tables("Auftragspositionen").Rows(i).Item("TotalCount"))), "#")
                 Gesamtgroesse = Val(MyDS.Tables("Auftragspositionen").Rows(i).Item("TotalCount"))
                 Dim ZusatzMenge As String = " " & MyDS.Tables("Auftragspositionen").Rows(i).Item("Einheit")
@@ -465,7 +465,7 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
         Try
             If (System.Convert.ToDecimal(MyDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung2")) > 0) Then
                 j -= 18
-                MwStPercent = System.Convert.ToDecimal(MyDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung2")) / 100
+                MwStPercent = System.Convert.ToDecimal(MyDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung2"))
                 If rabattValue <> 0 Then
                     MwstValue = totalWithoutRabatt * (MwStPercent / 100)
                     totalWithoutRabatt = totalWithoutRabatt - MwstValue
@@ -504,12 +504,13 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
 
         gphDraw = Graphics.FromImage(sign)
         Try
+        Try
             Sig = MyDS.Tables("Auftraege").Rows(0).Item("Signatur")
         Catch
             Sig = ""
         End Try
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         parseString(gphDraw, 0, -(32), _
             total.ToString & " eur " & total.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
         parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
@@ -562,8 +563,10 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
             End If
         End If
 
+        Finally
         sign.Dispose()
         gphDraw.Dispose()
+        End Try
 
         pdfPage.DrawLine(400, j - 60, 570, j - 60, , 1)
         j -= 75
@@ -581,7 +584,7 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
 
         Sig = ""
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         parseString(gphDraw, 0, -(32), _
             total.ToString & " eur " & total.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
@@ -656,8 +659,11 @@ Public Class QUAVIVIOReportClass : Inherits ReportBaseClass
                 j -= 50
                 pdfPage.AddText(MyDS.Tables("Auftragspositionen").Rows(i).Item("Artikelgruppe"), 50, j, 2, 10)
                 If File.Exists(ImageFileName) Then
-                    Dim LogoImg As Bitmap = New Bitmap(System.Drawing.Image.FromFile(ImageFileName))
+                    Dim SrcImg As System.Drawing.Image = System.Drawing.Image.FromFile(ImageFileName)
+                    Dim LogoImg As Bitmap = New Bitmap(SrcImg)
+                    SrcImg.Dispose()
                     pdfPage.addImage(LogoImg, 200, j, 50, 70)
+                    LogoImg.Dispose()
                 Else
                     pdfPage.AddText(LangArr(1008), 200, j, 2, 10, 3)
                 End If
