@@ -277,7 +277,7 @@ Public Class RENVETIAReportClass
         Valuta = MyDS.Tables("Auftraege").Rows(0)("KundeWaehrung").ToString
         ' A blank currency defaults to EUR. EUR and USD print as symbols; other codes print as
         ' their trimmed upper-case text.
-        If Valuta = "" Then
+        If Valuta.Trim = "" Then
             Valuta = "EUR"
         End If
 
@@ -311,7 +311,7 @@ Public Class RENVETIAReportClass
                         TotalEKPreis = BishalerWert.ToString("#,##0.00")
                         newPage.addText(BishProduktbereich & " " & LangArr(422), 70 + AddColIdx, actual_row, predefinedFont.csHelveticaBold, 10)
                         newPage.addText("     " & BishalerMenge, 70 + 380 + AddColIdx, actual_row, predefinedFont.csHelveticaBold, 10)
-                        newPage.addText(BishalerWert.ToString("#,##0.00") & " €", 70 + 440 + AddColIdx, actual_row, predefinedFont.csHelveticaBold, 10)
+                        newPage.addText(BishalerWert.ToString("#,##0.00") & " " & Valuta, 70 + 440 + AddColIdx, actual_row, predefinedFont.csHelveticaBold, 10)
                         newPage.drawLine(hol01, actual_row - 5, ACTable_X_End, actual_row - 5)
                         actual_row = actual_row - 35 + 17
                     End If
@@ -452,7 +452,7 @@ Public Class RENVETIAReportClass
             newPage.addText(GR15, 350, actual_row - 12, predefinedFont.csHelvetica, 7, predefinedColor.htmlNavy)
             newPage.addText(GR16, 370, actual_row - 12, predefinedFont.csHelvetica, 7, predefinedColor.htmlNavy)
             newPage.addText(GR17, 390, actual_row - 12, predefinedFont.csHelvetica, 7, predefinedColor.htmlNavy)
-            newPage.addText(GR18, 419, actual_row - 12, predefinedFont.csHelvetica, 7, predefinedColor.htmlNavy)
+            newPage.addText(GR18, 410, actual_row - 12, predefinedFont.csHelvetica, 7, predefinedColor.htmlNavy)
             ' Format with "#" prints 0 as an empty string, so unused sizes stay blank in the grid.
             newPage.addText(Format(ME01, "#"), 70, actual_row - 20, predefinedFont.csHelvetica, 7, predefinedColor.htmlNavy)
             newPage.addText(Format(ME02, "#"), 90, actual_row - 20, predefinedFont.csHelvetica, 7, predefinedColor.htmlNavy)
@@ -662,7 +662,7 @@ Public Class RENVETIAReportClass
                 newPage.addText(BishProduktbereich & " " & LangArr(422), hol01 + AddColIdx, actual_row, predefinedFont.csHelveticaBold, 10)
 
                 newPage.addText("     " & BishalerMenge, 70 + 380, actual_row, predefinedFont.csHelveticaBold, 10)
-                newPage.addText(BishalerWert.ToString("#,##0.00") & " €", 70 + 440, actual_row, predefinedFont.csHelveticaBold, 10)
+                newPage.addText(BishalerWert.ToString("#,##0.00") & " " & Valuta, 70 + 440, actual_row, predefinedFont.csHelveticaBold, 10)
                 newPage.drawLine(hol01, actual_row - 7, ACTable_X_End, actual_row - 7)
                 actual_row = actual_row - 35 + 17
             End If
@@ -756,6 +756,7 @@ Public Class RENVETIAReportClass
 
         'Create an object of the Graphics class on which you are going to draw
         gphDraw = Graphics.FromImage(sigBitmap)
+        Try
         Dim strOnlineSigCodeHex As String
 
         ' A missing Signatur column or a DBNull value lands in the Catch. The string stays empty,
@@ -769,7 +770,7 @@ Public Class RENVETIAReportClass
 
         ' The white fill comes first so the text and strokes drawn afterwards sit on an opaque
         ' background.
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         ' Math.Abs turns a negative customer id into its positive number for this text.
         parseString(gphDraw, 0, -32, BishBruttoWert.ToString & " eur " & TotalArtTotal.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0)("KundenID")).ToString())
         parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0)("AuftragsDatum").ToString())
@@ -823,8 +824,10 @@ Public Class RENVETIAReportClass
             End If
 
         End If
+        Finally
         sigBitmap.Dispose()
         gphDraw.Dispose()
+        End Try
 
         ' Druck eines Anhanges
         ' === Index mehrere Anhanges
@@ -850,7 +853,9 @@ Public Class RENVETIAReportClass
             Dim aimage_WIDTH, aimage_HEIGHT, WIDTH_OUT, HEIGHT_OUT As Integer
             Dim page_Y, page_X As Integer
             Dim pdfVerticalLines As Integer
+            If System.IO.File.Exists(strAnhangImagePath) Then
             anhangImage = System.Drawing.Image.FromFile(strAnhangImagePath)
+            Try
 
 
             aimage_WIDTH = anhangImage.Size.Width
@@ -865,15 +870,14 @@ Public Class RENVETIAReportClass
 
             pdfVerticalLines = 595
 
-            If System.IO.File.Exists(strImagePath) Then
 
                 If aimage_WIDTH > HEIGHT_OUT Then
                     aimage_HEIGHT = aimage_HEIGHT * (HEIGHT_OUT / aimage_WIDTH)
                     aimage_WIDTH = aimage_WIDTH * (HEIGHT_OUT / aimage_WIDTH)
                 End If
                 If aimage_HEIGHT > WIDTH_OUT Then
-                    aimage_HEIGHT = aimage_HEIGHT * (WIDTH_OUT / aimage_WIDTH)
-                    aimage_WIDTH = aimage_WIDTH * (WIDTH_OUT / aimage_WIDTH)
+                    aimage_WIDTH = aimage_WIDTH * (WIDTH_OUT / aimage_HEIGHT)
+                    aimage_HEIGHT = aimage_HEIGHT * (WIDTH_OUT / aimage_HEIGHT)
                 End If
 
                 ' Centres the picture on the 595 point width: 595 - w - (297.5 - w/2) = 297.5 -
@@ -887,7 +891,9 @@ Public Class RENVETIAReportClass
                 Next
 
 
+            Finally
                 anhangImage.Dispose()
+            End Try
             End If
         End If
 
@@ -1025,8 +1031,9 @@ Public Class RENVETIAReportClass
             myReader.Close()
 
         Catch ex As Exception
+            Log.Error("GetSortiments " & Lot, ex)
         Finally
-            ' This runs after success or after a swallowed error. ME slots assigned before a
+            ' This runs after success or after a logged error. ME slots assigned before a
             ' failing line keep their new values; later slots keep their old ones.
             testConnection.Close()
         End Try
