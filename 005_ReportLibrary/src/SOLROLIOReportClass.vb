@@ -315,9 +315,9 @@ Public Class SOLROLIOReportClass
                 TotalValue += MyDS.Tables("Auftragspositionen").Rows(i)("TotalVKWert")
 
 
-                ' This check runs after a row is placed, so a new row starts at 70 or higher and
+                ' This check runs after a row is placed, so a new row starts at 100 or higher and
                 ' its lowest text stays above the page number at 50.
-                If (y < 70) Then
+                If (y < 100) Then
                     y = 550
                     ' New pages must keep the size used for the first page.
                     myPage = PdfDoc.addPage(595, 842)
@@ -346,6 +346,7 @@ Public Class SOLROLIOReportClass
             ' All three must change together.
             Dim newBitMap As New Bitmap(800, 368)
             gphDraw = Graphics.FromImage(newBitMap)
+            Try
 
             ' A missing or null Signatur leaves the string empty, and then no signature image is
             ' added.
@@ -357,7 +358,7 @@ Public Class SOLROLIOReportClass
 
             ' The white fill and the amount and date stamps are drawn on every call, but the
             ' bitmap reaches the page only when a signature exists.
-            gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+            gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
             ' New customers carry a negative KundenID, so Abs stamps the number without its sign.
             parseString(gphDraw, 0, -32, TotalAmount.ToString & " eur " & TotalCount.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0)("KundenID")).ToString)
             parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0)("AuftragsDatum").ToString)
@@ -414,8 +415,10 @@ Public Class SOLROLIOReportClass
                     myPage.addImage(newBitMap, 400, y - 80, 46, 100)
                 End If
             End If
+            Finally
             newBitMap.Dispose()
             gphDraw.Dispose()
+            End Try
 
             myPage.drawLine(620, y - 75, 810, y - 75, predefinedColor.Black, 2)
 
@@ -435,17 +438,18 @@ Public Class SOLROLIOReportClass
             If System.IO.File.Exists(PDFFolder & "\agb" & Lang.ToLower & ".pdf") Then
                 Dim mergerHelper As New PDF.SplitMerge.pdfMergerHelper
                 Dim list As New ArrayList
-                list.Add(PDFFolder & "\PDF\" & strAuftragIDKunde & ".pdf")
+                list.Add(GeneratedPDFFile)
                 list.Add(PDFFolder & "\agb" & Lang.ToLower & ".pdf")
                 ' The merge writes to a _tmp file. The original is deleted and the temporary file
                 ' takes its name only after the merge has finished.
-                mergerHelper.MergeFiles(PDFFolder & "\PDF\" & strAuftragIDKunde & "_tmp.pdf", list)
+                mergerHelper.MergeFiles(PDFFolder & "\Auftrag_" & AuftragsID.ToString & "_tmp.pdf", list)
                 'az eredeti AgNR.pdf-et kitoroljuk  és a helyébe az átnevezett AgNR_tmp.pdf
 
-                System.IO.File.Delete(PDFFolder & "\PDF\" & strAuftragIDKunde & ".pdf")
-                System.IO.File.Move(PDFFolder & "\PDF\" & strAuftragIDKunde & "_tmp.pdf", PDFFolder & "\PDF\" & strAuftragIDKunde & ".pdf")
+                System.IO.File.Delete(GeneratedPDFFile)
+                System.IO.File.Move(PDFFolder & "\Auftrag_" & AuftragsID.ToString & "_tmp.pdf", GeneratedPDFFile)
             End If
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
