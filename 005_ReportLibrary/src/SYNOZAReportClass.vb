@@ -335,7 +335,7 @@ Public Class SYNOZAReportClass
         ' An empty currency counts as EUR. EUR and USD are shown as symbols, and any other code is
         ' printed as the upper-cased code.
         Dim Kundenwährung As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-        If Kundenwährung = "" Then Kundenwährung = "EUR"
+        If Kundenwährung.Trim = "" Then Kundenwährung = "EUR"
         Kundenwährung = UCase(Kundenwährung.Trim)
         If Kundenwährung = "EUR" Then Kundenwährung = "€"
         If Kundenwährung = "USD" Then Kundenwährung = "$"
@@ -376,7 +376,7 @@ Public Class SYNOZAReportClass
 
                         pdfpage.addText(GZCOMP & " " & LangArr(422), hpos + gzoffs, vpos - 5, helvetica_bold, 10)
                         pdfpage.addText("  " & GzSumCount, 480, vpos - 5, helvetica_bold, 9)
-                        pdfpage.addParagraph(GzSumPrice.ToString("#,##0.00") & " €", 500, vpos - 5, helvetica_bold, 9, 70, 0, predefinedAlignment.RightAligned)
+                        pdfpage.addParagraph(GzSumPrice.ToString("#,##0.00") & " " & Kundenwährung, 500, vpos - 5, helvetica_bold, 9, 70, 0, predefinedAlignment.RightAligned)
                         pdfpage.drawLine(hpos, vpos - 9, 570, vpos - 9)
 
                         vpos = vpos - 18
@@ -559,8 +559,11 @@ Public Class SYNOZAReportClass
             ImagePathName = ImageFolder & "\TN_" & MyDS.Tables("Auftragspositionen").Rows(counter).Item("Bild").ToString.Trim & ".jpg"
 
             If System.IO.File.Exists(ImagePathName) Then
-                Dim smallpic As Bitmap = New Bitmap(Image.FromFile(ImagePathName))
-                pdfpage.addImage(smallpic, 400, vpos - 20)
+                Using srcpic As Image = Image.FromFile(ImagePathName)
+                    Using smallpic As Bitmap = New Bitmap(srcpic)
+                        pdfpage.addImage(smallpic, 400, vpos - 20)
+                    End Using
+                End Using
             End If
             '############################################################
             'Positionsbemerkungen
@@ -621,7 +624,7 @@ Public Class SYNOZAReportClass
 
                 pdfpage.addText(GZCOMP & " " & LangArr(422), hpos + gzoffs, vpos - 5, helvetica_bold, 10)
                 pdfpage.addText("  " & GzSumCount, 480, vpos - 5, helvetica_bold, 10)
-                pdfpage.addParagraph(GzSumPrice.ToString("#,##0.00") & " €", 500, vpos - 5, helvetica_bold, 9, 70, 0, predefinedAlignment.RightAligned)
+                pdfpage.addParagraph(GzSumPrice.ToString("#,##0.00") & " " & Kundenwährung, 500, vpos - 5, helvetica_bold, 9, 70, 0, predefinedAlignment.RightAligned)
                 pdfpage.drawLine(hpos, vpos - 9, 570, vpos - 9)
 
                 vpos = vpos - 18
@@ -667,9 +670,9 @@ Public Class SYNOZAReportClass
         'DE:
         Dim IsDeMwST As Decimal = 0
 
-        ' Only a country code starting with "D" gets 19 % VAT. The code must hold at least one
-        ' non-blank character, or Substring throws.
-        If MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim.Substring(0, 1) = "D" Then
+        ' Only the country code "D" or "DE" gets 19 % VAT.
+        Dim KundeLC As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeLaendercode").ToString.Trim
+        If KundeLC = "D" OrElse KundeLC = "DE" Then
 
             IsDemwst = 19
 
@@ -707,6 +710,7 @@ Public Class SYNOZAReportClass
         'Paint Signatur
         Dim ActBmp As New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(ActBmp)
+        Try
         Dim SigText As String
 
         ' A DBNull or missing Signatur value ends up as an empty string, so the signature image is
@@ -719,7 +723,7 @@ Public Class SYNOZAReportClass
 
 
         'Cleanup:
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         ' The net total, total piece count and customer number are written into the signature
         ' bitmap before the strokes. Math.Abs turns the "no customer number" value -1 into 1.
@@ -791,8 +795,10 @@ Public Class SYNOZAReportClass
             End If
         End If
 
+        Finally
         ActBmp.Dispose()
         gphDraw.Dispose()
+        End Try
         Dim pagiocount As Integer
         ' Footers are added only after all pages exist, so "page x of n" uses the final page
         ' count. The loop is 1-based for display and indexes with pagiocount - 1.
