@@ -57,9 +57,9 @@ Public Class SYVANORReportClass
 
         ' An empty currency defaults to EUR. The code is trimmed and uppercased, then EUR and
         ' USD are shown as symbols and any other code as is. WaehrungCode1 keeps the code for
-        ' the totals line. A value of only spaces passes the empty check and ends up blank.
+        ' the totals line. A value of only spaces counts as empty, too.
         Dim WaehrungCode As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-        If WaehrungCode = "" Then WaehrungCode = "EUR"
+        If WaehrungCode.Trim() = "" Then WaehrungCode = "EUR"
         WaehrungCode = UCase(WaehrungCode.Trim)
         Dim WaehrungCode1 As String = WaehrungCode
         If WaehrungCode = "EUR" Then WaehrungCode = "€"
@@ -392,6 +392,7 @@ Public Class SYVANORReportClass
         'signatur bild:
         Dim bm As Bitmap = New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(bm)
+        Try
         Dim tmpSigDatas As String
         ' A missing Signatur column or a DBNull value, which cannot be assigned to a String,
         ' lands here and means no signature image.
@@ -404,7 +405,7 @@ Public Class SYVANORReportClass
         ' A new Bitmap starts transparent, so filling it white gives the signature an opaque
         ' background. The two parseString calls draw onto it before the strokes, so the
         ' strokes overlay that text.
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         parseString(gphDraw, 0, -32, (SumPrice.ToString + " eur " + SumPrice.ToString + " p " + Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString))
         parseString(gphDraw, 0, 32, (MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString))
@@ -460,9 +461,11 @@ Public Class SYVANORReportClass
             End If
         End If
 
+        Finally
         ' Disposal must stay after addImage, which uses bm.
         bm.Dispose()
         gphDraw.Dispose()
+        End Try
         uniRepDOCPage.drawLine(400, AktualPosY - 60, 570, AktualPosY - 60, predefinedColor.LightGray, 1)
 
         ' Only the exact string "Ja" turns on the picture pages. Each article uses 75 points,
@@ -492,9 +495,12 @@ Public Class SYVANORReportClass
                 AktualPosY = AktualPosY - 50
                 uniRepDOCPage.addText(CStr(MyDS.Tables("Auftragspositionen").Rows(i).Item("Artikelgruppe")), 50, AktualPosY, predefinedFont.HelveticaBold, 10)
                 If System.IO.File.Exists(artikelImages) Then
-                    Dim Bild1 As Bitmap = New Bitmap(Image.FromFile(artikelImages))
+                    Using srcImg As Image = Image.FromFile(artikelImages)
+                        Dim Bild1 As Bitmap = New Bitmap(srcImg)
 
-                    uniRepDOCPage.addImage(Bild1, 200, AktualPosY, 50, 70)
+                        uniRepDOCPage.addImage(Bild1, 200, AktualPosY, 50, 70)
+                        Bild1.Dispose()
+                    End Using
                 Else
                     uniRepDOCPage.addText(LangArr(1008), 200, AktualPosY, predefinedFont.HelveticaBold, 10, predefinedColor.Gray)
                 End If
@@ -540,7 +546,7 @@ Public Class SYVANORReportClass
                 Dim tmpDocList As New ArrayList
 
                 tmpDocList.Add(PDFFolder & "\Auftrag_" & AuftragsID.ToString & ".pdf")
-                tmpDocList.Add(ImageFolder & "IMAGES\agb" & LangArr(1111).ToLower & ".pdf")
+                tmpDocList.Add(ImageFolder & "\IMAGES\agb" & LangArr(1111).ToLower & ".pdf")
                 tmpMerge.MergeFiles(PDFFolder & "\Auftrag_" & AuftragsID.ToString & "_tmp.pdf", tmpDocList)
                 File.Delete(PDFFolder & "\Auftrag_" & AuftragsID.ToString & ".pdf")
                 File.Move(PDFFolder & "\Auftrag_" & AuftragsID.ToString & "_tmp.pdf", PDFFolder & "\Auftrag_" & AuftragsID.ToString & ".pdf")
