@@ -65,7 +65,7 @@ Public Class SYVEZAReportClass
 
         ' An empty currency defaults to EUR. EUR and USD are shown as symbols, and other codes
         ' print as given. WaehrungsName keeps the code for the totals line.
-        If WaehrungsSymbol = "" Then WaehrungsSymbol = "EUR"
+        If WaehrungsSymbol.Trim() = "" Then WaehrungsSymbol = "EUR"
         WaehrungsSymbol = UCase(WaehrungsSymbol.Trim)
         WaehrungsName = WaehrungsSymbol
         If WaehrungsSymbol = "EUR" Then WaehrungsSymbol = "€"
@@ -222,8 +222,8 @@ Public Class SYVEZAReportClass
             Next
 
             ' Writes the last open sub-row. This happens when no price change split the position,
-            ' or when the last size looked at had a price different from the running one.
-            If bHadSort = False Or (bHadSort = True And RowPreisGr <> Preis1) Then
+            ' or when a price change left a group of sizes that has not been written yet.
+            If bHadSort = False Or (bHadSort = True And RowMengeGr > 0) Then
                 Dim Menge As String = Format(Val(MyDS.Tables("Auftragspositionen").Rows(i)("TotalCount")), "#")
                 Dim Menge1 As Integer = Val(MyDS.Tables("Auftragspositionen").Rows(i)("TotalCount"))
                 Dim Einheit As String
@@ -265,8 +265,11 @@ Public Class SYVEZAReportClass
 
 
             If System.IO.File.Exists(ImageFileName) Then
-                TempImage = New Bitmap(System.Drawing.Image.FromFile(ImageFileName))
+                Using SrcImage As System.Drawing.Image = System.Drawing.Image.FromFile(ImageFileName)
+                    TempImage = New Bitmap(SrcImage)
+                End Using
                 uniRepDOCPage.addImage(TempImage, 400, k)
+                TempImage.Dispose()
             End If
 
             uniRepDOCPage.drawLine(50, k - 20, 580, k - 20)
@@ -330,7 +333,10 @@ Public Class SYVEZAReportClass
             Dim TempSigImage As Bitmap
             TempSigImage = New Bitmap(800, 368)
             Me.gphDraw = System.Drawing.Graphics.FromImage(TempSigImage)
-            gphDraw.FillRectangle(New System.Drawing.SolidBrush(Color.White), 0, 0, 800, 368)
+            Try
+            Using WhiteBrush As New System.Drawing.SolidBrush(Color.White)
+                gphDraw.FillRectangle(WhiteBrush, 0, 0, 800, 368)
+            End Using
             parseString(gphDraw, 0, -32, SumPreis.ToString() + " eur " + SumMenge.ToString() + " p " + System.Math.Abs(MyDS.Tables("Auftraege").Rows(0)("KundenID")).ToString())
             parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0)("AuftragsDatum").ToString())
             Me.SigData = Sign
@@ -371,8 +377,10 @@ Public Class SYVEZAReportClass
                 If TempSigImage.HorizontalResolution > 0 Then TempSigImage.SetResolution(TempSigImage.HorizontalResolution / 4, TempSigImage.VerticalResolution / 4)
                 uniRepDOCPage.addImage(TempSigImage, 400, j - 80, 46, 100)
             End If
+            Finally
             TempSigImage.Dispose()
             gphDraw.Dispose()
+            End Try
 
             j = j - 90
         End If
