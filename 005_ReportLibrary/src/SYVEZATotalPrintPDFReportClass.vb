@@ -203,10 +203,9 @@ Public Class SYVEZATotalPrintPDFReportClass
                     rowpos -= 80
                     CategoryCounter += 1
 
-                    ' CategoryCounter runs across all top nodes but is compared with the child
-                    ' count of the first top node only. Once it reaches that count, no new page is
-                    ' started even if rowpos is below 170.
-                    If rowpos < 170 And CategoryCounter < TotalTree.Nodes(0).Nodes.Count Then
+                    ' No new page is started after the last category of the last top node, even
+                    ' if rowpos is below 170.
+                    If rowpos < 170 And (Kategorie.Index < gKategorie.Nodes.Count - 1 Or gKategorie.Index < TotalTree.Nodes.Count - 1) Then
                         acPage = originaDoc.addPage(pdfDocument.A4LandScape.Width, pdfDocument.A4LandScape.Height)
                         ' Header kiírása
                         CreateTotalHeader(AuftragsID, acPage, AuftragsDataSet)
@@ -235,9 +234,9 @@ Public Class SYVEZATotalPrintPDFReportClass
             ' The order row must exist, or TmpRow is Nothing and the indexer throws, so the method
             ' returns False and no file is written.
             Dim TmpRow As DataRow = AuftragsDataSet.Tables("Auftraege").Rows.Find(AuftragsID)
-            ' Only spaces are replaced. With KundeName1 "Van Dam" and AuftragsID 1234 the name is
-            ' "Van_Dam_1234.pdf".
-            FileNameFromKunde = TmpRow("KundeName1").ToString.Replace(" ", "_") & "_" & AuftragsID.ToString & ".pdf"
+            ' Spaces and characters not allowed in a file name become "_". With KundeName1
+            ' "Van Dam" and AuftragsID 1234 the name is "Van_Dam_1234.pdf".
+            FileNameFromKunde = String.Join("_", TmpRow("KundeName1").ToString.Replace(" ", "_").Split(System.IO.Path.GetInvalidFileNameChars())) & "_" & AuftragsID.ToString & ".pdf"
             ' GeneratedPDFFile is set before createPDF, so it already holds the new path when
             ' createPDF fails and False is returned.
             Me.GeneratedPDFFile = Me.PDFFolder & "\" & FileNameFromKunde
@@ -331,7 +330,7 @@ Public Class SYVEZATotalPrintPDFReportClass
 
 
             Dim TmpRow As DataRow = AuftragsDataSet.Tables("Auftraege").Rows.Find(AuftragsID)
-            FileNameFromKunde = TmpRow("KundeName1").ToString.Replace(" ", "_") & "_" & AuftragsID.ToString & ".pdf"
+            FileNameFromKunde = String.Join("_", TmpRow("KundeName1").ToString.Replace(" ", "_").Split(System.IO.Path.GetInvalidFileNameChars())) & "_" & AuftragsID.ToString & ".pdf"
             Me.GeneratedPDFFile = Me.PDFFolder & "\" & FileNameFromKunde
             originaDoc.createPDF(Me.GeneratedPDFFile)
 
@@ -452,7 +451,7 @@ Public Class SYVEZATotalPrintPDFReportClass
                 rowpos -= 95
                 CategoryCounter += 1
 
-                If rowpos < 170 And CategoryCounter < TotalTree.Nodes(0).Nodes.Count Then
+                If rowpos < 170 And CategoryCounter < TotalTree.Nodes.Count Then
                     acPage = originaDoc.addPage(pdfDocument.A4LandScape.Width, pdfDocument.A4LandScape.Height)
                     ' Header kiírása
                     CreateTotalHeader(AuftragsID, acPage, AuftragsDataSet)
@@ -471,7 +470,7 @@ Public Class SYVEZATotalPrintPDFReportClass
 
 
             Dim TmpRow As DataRow = AuftragsDataSet.Tables("Auftraege").Rows.Find(AuftragsID)
-            FileNameFromKunde = TmpRow("KundeName1").ToString.Replace(" ", "_") & "_" & AuftragsID.ToString & ".pdf"
+            FileNameFromKunde = String.Join("_", TmpRow("KundeName1").ToString.Replace(" ", "_").Split(System.IO.Path.GetInvalidFileNameChars())) & "_" & AuftragsID.ToString & ".pdf"
             Me.GeneratedPDFFile = Me.PDFFolder & "\" & FileNameFromKunde
             originaDoc.createPDF(Me.GeneratedPDFFile)
 
@@ -532,7 +531,7 @@ Public Class SYVEZATotalPrintPDFReportClass
                 ' and order as TmpSizeRangeAL.
                 PosHeaderStartPos = 100
                 For I = 0 To TmpSizeRangeAL.Count - 1
-                    acPage.addParagraph(TmpSizeRangeAL.Item(I).ToString, PosHeaderStartPos, rowpos - 20, pdfPage.A4Fontface.normal, 8, 70, 0, enumerators.predefinedAlignment.right, enumerators.predefinedColor.white)
+                    acPage.addParagraph(TmpSizeRangeAL.Item(I).ToString, PosHeaderStartPos, rowpos - 20, pdfPage.A4Fontface.normal, 8, 70, 0, enumerators.predefinedAlignment.right, enumerators.predefinedColor.gray)
                     PosHeaderStartPos += 15
                 Next
 
@@ -615,7 +614,7 @@ Public Class SYVEZATotalPrintPDFReportClass
                 rowpos -= 60
                 CategoryCounter += 1
 
-                If rowpos < 170 And CategoryCounter < TotalTree.Nodes(0).Nodes.Count Then
+                If rowpos < 170 And CategoryCounter < TotalTree.Nodes.Count Then
                     acPage = originaDoc.addPage(pdfDocument.A4LandScape.Width, pdfDocument.A4LandScape.Height)
                     ' Header kiírása
                     CreateTotalHeader(AuftragsID, acPage, AuftragsDataSet)
@@ -635,7 +634,7 @@ Public Class SYVEZATotalPrintPDFReportClass
 
 
             Dim TmpRow As DataRow = AuftragsDataSet.Tables("Auftraege").Rows.Find(AuftragsID)
-            FileNameFromKunde = TmpRow("KundeName1").ToString.Replace(" ", "_") & "_" & AuftragsID.ToString & ".pdf"
+            FileNameFromKunde = String.Join("_", TmpRow("KundeName1").ToString.Replace(" ", "_").Split(System.IO.Path.GetInvalidFileNameChars())) & "_" & AuftragsID.ToString & ".pdf"
             Me.GeneratedPDFFile = Me.PDFFolder & "\" & FileNameFromKunde
             originaDoc.createPDF(Me.GeneratedPDFFile)
 
