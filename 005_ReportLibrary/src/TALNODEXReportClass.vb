@@ -206,9 +206,6 @@ Public Class TALNODEXReportClass
         ' The first item row sits 50 below the column-title line: 535 to 485, or 565 to 515.
         Dim Sapce As Integer = 485
 
-        Dim bHeader As Boolean
-        bHeader = True
-
         If Not bLieferadresse Then Sapce = 515 ' Move table a bit up
 
         Dim Waehrung As String
@@ -216,7 +213,7 @@ Public Class TALNODEXReportClass
 
         ' An empty currency means EUR. EUR and USD print as symbols; any other code prints as
         ' given.
-        If Waehrung = "" Then Waehrung = "EUR"
+        If Waehrung.Trim() = "" Then Waehrung = "EUR"
         Waehrung = UCase(Waehrung.Trim())
 
         If Waehrung = "EUR" Then Waehrung = "€"
@@ -242,7 +239,6 @@ Public Class TALNODEXReportClass
             ' the full header.
             If CurrentY < 180 Then
                 CreateFooter(uniRepDOCPage)
-                bHeader = False
                 uniRepDOCPage = uniRepDOC.addPage(842, 595)
                 CreateHeader(MyDS, uniRepDOCPage, True)
                 CurrentY = Sapce
@@ -379,7 +375,6 @@ Public Class TALNODEXReportClass
 
         If CurrentY < 180 Then
             CreateFooter(uniRepDOCPage)
-            bHeader = False
             uniRepDOCPage = uniRepDOC.addPage(842, 595)
             CreateHeader(MyDS, uniRepDOCPage, False)
             CurrentY = Sapce
@@ -389,7 +384,7 @@ Public Class TALNODEXReportClass
         uniRepDOCPage.addText("Gesamt Menge:", 350, CurrentY, Enumerators.predefinedFont.Helvetica_Bold, 10)
         uniRepDOCPage.addParagraph(Format(GesamtMenge, "#"), 500, CurrentY, Enumerators.predefinedFont.Helvetica_Bold, 10, 70, 0, Enumerators.predefinedAlignment.Center)
         uniRepDOCPage.addText("Gesamt Warenwert:", 350, CurrentY - 12, Enumerators.predefinedFont.Helvetica_Bold, 10)
-        uniRepDOCPage.addText("EU", 450, CurrentY - 12, Enumerators.predefinedFont.Helvetica_Bold, 10)
+        uniRepDOCPage.addText(Waehrung, 450, CurrentY - 12, Enumerators.predefinedFont.Helvetica_Bold, 10)
         uniRepDOCPage.addParagraph(GesamtWarenwert.ToString("#,##0.00"), 500, CurrentY - 12, Enumerators.predefinedFont.Helvetica_Bold, 10, 70, 0, Enumerators.predefinedAlignment.Center)
 
 
@@ -397,7 +392,7 @@ Public Class TALNODEXReportClass
 
 
         uniRepDOCPage.addText("Total", 350, CurrentY, Enumerators.predefinedFont.Helvetica_Bold, 10)
-        uniRepDOCPage.addText("EU", 450, CurrentY, Enumerators.predefinedFont.Helvetica_Bold, 10)
+        uniRepDOCPage.addText(Waehrung, 450, CurrentY, Enumerators.predefinedFont.Helvetica_Bold, 10)
 
         uniRepDOCPage.addParagraph(GesamtWarenwert.ToString("#,##0.00"), 500, CurrentY, Enumerators.predefinedFont.Helvetica_Bold, 10, 70, 0, Enumerators.predefinedAlignment.Center)
 
@@ -413,14 +408,14 @@ Public Class TALNODEXReportClass
                 MWSt = Val(GetCurrentText(19))
                 MWStTotal = (GesamtWarenwert * MWSt) / 100
                 uniRepDOCPage.addText(MWSt.ToString & "% MWSt", 350, CurrentY - 12, Enumerators.predefinedFont.Helvetica, 10)
-                uniRepDOCPage.addText("EU", 450, CurrentY - 12, Enumerators.predefinedFont.Helvetica, 10)
+                uniRepDOCPage.addText(Waehrung, 450, CurrentY - 12, Enumerators.predefinedFont.Helvetica, 10)
                 uniRepDOCPage.addParagraph(MWStTotal.ToString("#,##0.00"), 500, CurrentY - 12, Enumerators.predefinedFont.Helvetica, 10, 70, 0, Enumerators.predefinedAlignment.Center)
             End If
             Dim GesamtWarenwertMWStTotal As Decimal
             GesamtWarenwertMWStTotal = GesamtWarenwert + MWStTotal
 
             uniRepDOCPage.addText("Total inkl. MWSt", 350, CurrentY - 24, Enumerators.predefinedFont.Helvetica_Bold, 10)
-            uniRepDOCPage.addText("EU", 450, CurrentY - 24, Enumerators.predefinedFont.Helvetica_Bold, 10)
+            uniRepDOCPage.addText(Waehrung, 450, CurrentY - 24, Enumerators.predefinedFont.Helvetica_Bold, 10)
             uniRepDOCPage.addParagraph(GesamtWarenwertMWStTotal.ToString("#,##0.00"), 500, CurrentY - 24, Enumerators.predefinedFont.Helvetica_Bold, 10, 70, 0, Enumerators.predefinedAlignment.Center)
         End If
 
@@ -438,7 +433,6 @@ Public Class TALNODEXReportClass
         ' 50-point mark against the footer limit.
         If (CurrentY - 50) < 180 Then
             CreateFooter(uniRepDOCPage)
-            bHeader = False
 
             uniRepDOCPage = uniRepDOC.addPage(842, 595)
             CreateHeader(MyDS, uniRepDOCPage, False)
@@ -471,11 +465,10 @@ Public Class TALNODEXReportClass
         End Try
 
         If strSig <> "" Then
-            ' The signature label and image reach 90 below CurrentY. Under 130, they would run
+            ' The signature label and image reach 90 below CurrentY. At 190 or below, they would run
             ' into the footer area at y 100 and below, so a new page is started.
-            If CurrentY < 130 Then
+            If (CurrentY - 90) <= 100 Then
                 CreateFooter(uniRepDOCPage)
-                bHeader = False
                 uniRepDOCPage = uniRepDOC.addPage(842, 595)
                 CreateHeader(MyDS, uniRepDOCPage, False)
                 CurrentY = Sapce
@@ -488,7 +481,10 @@ Public Class TALNODEXReportClass
             ' image.
             bmpSig = New Bitmap(800, 368)
             gphDraw = Graphics.FromImage(bmpSig)
-            gphDraw.FillRectangle(New System.Drawing.SolidBrush(System.Drawing.Color.White), 0, 0, 800, 368)
+            Try
+            Using brushWeiss As New System.Drawing.SolidBrush(System.Drawing.Color.White)
+                gphDraw.FillRectangle(brushWeiss, 0, 0, 800, 368)
+            End Using
             ' The bitmap first gets the order total, total quantity and absolute customer
             ' number, then the order date, before the strokes are drawn over them.
             Me.parseString(gphDraw, 0, -32, GesamtWarenwert.ToString & " eur " & GesamtMenge.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
@@ -536,13 +532,15 @@ Public Class TALNODEXReportClass
                 If bmpSig.HorizontalResolution > 0 Then bmpSig.SetResolution(bmpSig.HorizontalResolution / 4, bmpSig.VerticalResolution / 4)
                 uniRepDOCPage.addImage(bmpSig, 400, CurrentY - 80, 46, 100)
             End If
+            Finally
             bmpSig.Dispose()
             gphDraw.Dispose()
+            End Try
 
             CurrentY = CurrentY - 90
         End If
 
-        If bHeader Then CreateFooter(uniRepDOCPage)
+        CreateFooter(uniRepDOCPage)
 
         ' Page numbers are added last, once every page exists, so each page can show the final
         ' page count.
