@@ -330,7 +330,7 @@ Public Class TELVAZOReportClass
         ' An empty currency means EUR. EUR and USD are shown as their symbols; any other code
         ' prints as its trimmed, upper-cased text.
         CurrencyStr = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString
-        If CurrencyStr = "" Then
+        If CurrencyStr.Trim = "" Then
             CurrencyStr = "EUR"
         End If
 
@@ -359,6 +359,12 @@ Public Class TELVAZOReportClass
                 KundeSentBody = KundeSentBody & MyDS.Tables("Auftragspositionen").Rows(p).Item("Artikelgruppe").ToString & "  " & MyDS.Tables("Auftragspositionen").Rows(p).Item("Artikelbemerkung").ToString & Chr(13) & Chr(10)
             End If
 
+            ' Neue Seite ausgeben, wenn der ganze Positionsblock (bis 123 Punkte hoch) nicht mehr über 160 passt
+            If iYPos - 123 < 160 Then
+                uniRepDOCPage = uniRepDOC.addPage(842, 595)
+                iYPos = 780
+            End If
+
             iYPos -= 12
 
             '=======================================================
@@ -369,7 +375,7 @@ Public Class TELVAZOReportClass
 
             bz = MyDS.Tables("Auftragspositionen").Rows(p).Item("Bezeichnung1") & " " & MyDS.Tables("Auftragspositionen").Rows(p).Item("Bezeichnung2") & " " & System.Convert.ToString(MyDS.Tables("Auftragspositionen").Rows(p).Item("Farbe"))
 
-            If bz.Length > 300 Then
+            If bz.Length > 30 Then
                 bz = Left(bz, 30) & "..."
             End If
             uniRepDOCPage.addText(bz, PosY, iYPos, uniRepFontARIAL, fontSize) ' Artikelnummer
@@ -551,8 +557,11 @@ Public Class TELVAZOReportClass
                 ' land below the picture.
                 iYPos -= 50
                 If IO.File.Exists(ArtikelBildFile) Then
-                    BigPicture = New Bitmap(Image.FromFile(ArtikelBildFile))
+                    Using ArtikelBild As Image = Image.FromFile(ArtikelBildFile)
+                        BigPicture = New Bitmap(ArtikelBild)
+                    End Using
                     uniRepDOCPage.addImage(BigPicture, STSTKBX, iYPos, 50, 70)
+                    BigPicture.Dispose()
                 End If
             End If
 
@@ -707,16 +716,13 @@ Public Class TELVAZOReportClass
         iYPos -= 12 ' NEXTLINe
 
 
-        'Total Value summ of all the articles inside the order.
-        totalstr2 = total.ToString("#,##0.00")
-
         ' Auftragsrabatt berücksichtigen
         If IsNumeric(MyDS.Tables("Auftraege").Rows(0).Item("Rabatt")) Then
             totalGröße = totalGröße * (1 - Convert.ToDouble(MyDS.Tables("Auftraege").Rows(0).Item("Rabatt")) / 100)
         End If
 
         'Total sum of all the Positions
-        totalGröße = CDec(totalstr2)
+        totalstr2 = totalGröße.ToString("#,##0.00")
         uniRepDOCPage.addParagraph(totalstr2, MEX, iYPos, uniRepFontARIALBOLD, fontSize, 95, 0, uniRepALIGHNMENTRIGHT)
 
         ' MwSt. berechnen
@@ -753,12 +759,13 @@ Public Class TELVAZOReportClass
         bmp = New Bitmap(800, 368)
         gphDraw = System.Drawing.Graphics.FromImage(bmp)
         Try
+        Try
             Signatur = MyDS.Tables("Auftraege").Rows(0).Item("Signatur")
         Catch
             Signatur = ""
         End Try
         ' A new Bitmap starts fully transparent, so it is filled white first.
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         ' Drawn before the strokes, so the signature lines lie over this text. Math.Abs makes a
         ' negative customer ID print without its sign.
@@ -806,8 +813,10 @@ Public Class TELVAZOReportClass
                 uniRepDOCPage.addImage(bmp, 400, iYPos - 70, 46, 100)
             End If
         End If
+        Finally
         bmp.Dispose()
         gphDraw.Dispose()
+        End Try
 
         ' Zeichenfläche, END
         '=======================================================
