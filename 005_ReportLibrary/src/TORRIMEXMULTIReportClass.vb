@@ -67,7 +67,7 @@ Public Class TORRIMEXMULTIReportClass
 	Private Land As String = "DE"
 	Private LieferAdresse_Oben As Boolean = True
 	Private LieferAdresse_Unten As Boolean = False
-	Private KundenAdresse_Oben As Boolean = True
+	Private KundenAdresse_Oben As Boolean = False
 	Private KundenAdresse_Unten As Boolean = False
 	Private PDF_Logo As String = "CONVERSELOGO.JPG"
 	Private PDF_Absender_Adresse As String = "Sample Brands GmbH, Musterstraße 1, 10115 Musterstadt"
@@ -561,11 +561,9 @@ Public Class TORRIMEXMULTIReportClass
 
 		CreateHeader(MyDS, myPDFPage, True, 170, 700)
 
-		' The blank check runs before Trim, so a currency of spaces only ends up empty instead of
-		' EUR.
-		Warenwert = MyDS.Tables("Auftraege").Rows(0)("KundeWaehrung").ToString()
+		' The blank check runs after Trim, so a currency of spaces only ends up as EUR.
+		Warenwert = UCase(MyDS.Tables("Auftraege").Rows(0)("KundeWaehrung").ToString().Trim())
 		If Warenwert = "" Then Warenwert = "EUR"
-		Warenwert = UCase(Warenwert.Trim())
 
 		' sWarenwert keeps the code, such as EUR, for the total line. Warenwert becomes the symbol
 		' used after each amount.
@@ -663,8 +661,11 @@ Public Class TORRIMEXMULTIReportClass
 					If File.Exists(Bild_Datei) Then
 						' Image Height & Width 50/70
 						Y_Auftrag_Pos -= 50
-						Dim bmpArtikel As Bitmap = New Bitmap(System.Drawing.Image.FromFile(Bild_Datei))
+						Dim imgArtikel As System.Drawing.Image = System.Drawing.Image.FromFile(Bild_Datei)
+						Dim bmpArtikel As Bitmap = New Bitmap(imgArtikel)
+						imgArtikel.Dispose()
 						myPDFPage.addImage(bmpArtikel, 50, Y_Auftrag_Pos, 50, 70)
+						bmpArtikel.Dispose()
 						Y_Auftrag_Pos -= 15
 					Else
 						' Kein Kopfbild vorhanden
@@ -697,9 +698,9 @@ Public Class TORRIMEXMULTIReportClass
 					iTag = LfzAbDatum.Day
 
 					' Maximal +-14 Tage:
-					Dim LfzAbDatumPlus14 As DateTime = LfzAbDatum.AddMonths(LfzAbDatum.Day - 1)
-					' AddMonths adds Day - 1 months, not days. A delivery day of 1 keeps the same
-					' month, and a day of 10 gives a range ending nine months later.
+					Dim LfzAbDatumPlus14 As DateTime = LfzAbDatum.AddDays(14)
+					' The range ends 14 days after the delivery date, so a delivery day of 10
+					' gives a range ending on day 24 of the same month.
 					Dim sLfzAbDatum As String = " "
 					Dim sLfzAbDatumPlus14 As String = " "
 
@@ -968,12 +969,11 @@ Public Class TORRIMEXMULTIReportClass
 			Next
 
 			' Letzte Preisgruppe der Größe plus Einzelpreisgruppe
-			If (bFurtherSize = False) Or ((bFurtherSize = True) And (dPreisGroup <> ZWS)) Then
+			If (bFurtherSize = False) Or (bFurtherSize = True) Then
 
 				' ZWS here holds the PR value of column 19, the last one read, whether or not that
 				' column has a size. This block prints the final price group and the position
-				' total only when no group change happened, or when the current group price
-				' differs from that value.
+				' total in every case, since the loop above prints only the groups it closes.
 				Dim sFBEZ As String = Format(Val(MyDS.Tables("Auftragspositionen").Rows(iLauf)("TotalCount")), "#")
 				Dim iFBEZ As Int32 = CInt(Val(MyDS.Tables("Auftragspositionen").Rows(iLauf)("TotalCount")))
 				Dim EinheitText As String = " " & MyDS.Tables("Auftragspositionen").Rows(iLauf)("Einheit")
@@ -1167,6 +1167,7 @@ Public Class TORRIMEXMULTIReportClass
 			' create a 800 x 368 bitmap to draw Signatures.
 			myBMP = New Bitmap(800, 368)
 			gphDraw = Graphics.FromImage(myBMP)
+			Try
 
 			Try
 				' A missing column or a DBNull value throws on assignment and is treated as no
@@ -1177,7 +1178,7 @@ Public Class TORRIMEXMULTIReportClass
 				strSignature = ""
 			End Try
 
-			gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+			gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
 			' sEKPrice and strAuftragsdatum are filled only inside the order-discount block above.
 			' Without an order discount both are empty strings here.
@@ -1243,8 +1244,10 @@ Public Class TORRIMEXMULTIReportClass
 				End If
 			End If
 
+			Finally
 			myBMP.Dispose()
 			gphDraw.Dispose()
+			End Try
 
 			myPDFPage.drawLine(400, Y_Auftrag_Pos - 80, 570, Y_Auftrag_Pos - 80, predefinedColor.Black, 1)
 			myPDFPage.addText(LangArr(417), 400, Y_Auftrag_Pos - 95, predefinedFont.basefontHelvetica, 10)
@@ -1284,8 +1287,11 @@ Public Class TORRIMEXMULTIReportClass
 					' *******************************************************************************************************************************
 
 					If File.Exists(Bild_Datei) Then
-						Dim bmpBild As Bitmap = New Bitmap(System.Drawing.Image.FromFile(Bild_Datei))
+						Dim imgBild As System.Drawing.Image = System.Drawing.Image.FromFile(Bild_Datei)
+						Dim bmpBild As Bitmap = New Bitmap(imgBild)
+						imgBild.Dispose()
 						myPDFPage.addImage(bmpBild, PDF_X_Pos_3 - 50, Y_Auftrag_Pos, 50, 70)
+						bmpBild.Dispose()
 					Else
 						myPDFPage.addText(LangArr(1008), PDF_X_Pos_3 - 50, Y_Auftrag_Pos, predefinedFont.basefontHelveticaBold, 10, predefinedColor.Gray)
 					End If
