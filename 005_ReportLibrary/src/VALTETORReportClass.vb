@@ -188,7 +188,7 @@ Public Class VALTETORReportClass
             newPage.addText(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("GR15"), 350, curPagePosY - 15, , 8, predefinedColor.DarkGray)
             newPage.addText(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("GR16"), 370, curPagePosY - 15, , 8, predefinedColor.DarkGray)
             newPage.addText(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("GR17"), 390, curPagePosY - 15, , 8, predefinedColor.DarkGray)
-            newPage.addText(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("GR18"), 419, curPagePosY - 15, , 8, predefinedColor.DarkGray)
+            newPage.addText(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("GR18"), 410, curPagePosY - 15, , 8, predefinedColor.DarkGray)
             newPage.addText(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("Sortiment"), 440, curPagePosY - 15, , 10)
 
             iSum = MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("AnzahlSortimente")
@@ -222,7 +222,7 @@ Public Class VALTETORReportClass
 
             newPage.addText(sLFZAb & " - " & sLFZBis, 70, curPagePosY - 33, , 8)
 
-            newPage.addText(Format(iSum * Val(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("TotalCount")), "#"), 485, curPagePosY - 33, predefinedFont.HelveticaBold, 10, predefinedColor.DarkGray)
+            newPage.addText(Format(Val(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("TotalCount")), "#"), 485, curPagePosY - 33, predefinedFont.HelveticaBold, 10, predefinedColor.DarkGray)
             ' The line price is PR01 times TotalCount.
             bPrice = MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("PR01") * Val(MyDS.Tables("Auftragspositionen").Rows(iLoop).Item("TotalCount"))
             newPage.addText(Replace(bPrice.ToString("#,##0.00") & " €", ",", ","), 535, curPagePosY - 33, predefinedFont.HelveticaBold, 10, predefinedColor.DarkGray)
@@ -255,7 +255,7 @@ Public Class VALTETORReportClass
             ' Each item takes 52 points of height, or 64 when it has a remark line. Starting at
             ' 540 with only plain items, eight items bring the position to 124, and the ninth
             ' starts on a new page at 780.
-            If curPagePosY < 130 Then
+            If curPagePosY - 64 < 100 Then
                 curPagePosY = 780 : newPage = newDoc.addPage(842, 595) : iPageNr += 1
             End If
         Next
@@ -282,6 +282,7 @@ Public Class VALTETORReportClass
         Dim bm As Bitmap = New Bitmap(400 * 2, 184 * 2)
 
         gphDraw = System.Drawing.Graphics.FromImage(bm)
+        Try
 
         ' A DBNull or missing Signatur column raises an error here, which leaves an empty string
         ' so no signature is drawn.
@@ -293,7 +294,7 @@ Public Class VALTETORReportClass
 
         ' A new Bitmap starts transparent, so it is filled white before any text or strokes are
         ' drawn on it.
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 400 * 2, 184 * 2)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 400 * 2, 184 * 2)
         parseString(gphDraw, 0, -32, lEKTotalPrice.ToString & " eur " & iTmpInteger1.ToString & " p " & Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
 
         parseString(gphDraw, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
@@ -343,11 +344,13 @@ Public Class VALTETORReportClass
             End If
         End If
 
+        Finally
         ' The bitmap and its Graphics are freed for every order, whether or not a signature was
         ' drawn.
         bm.Dispose()
 
         gphDraw.Dispose()
+        End Try
 
         newPage.drawLine(400, curPagePosY - 60, 570, curPagePosY - 60, predefinedColor.Black, 1)
         ' Signature handling - Ende
