@@ -456,7 +456,7 @@ Public Class ZALSAVO30ReportClass
             uniRepDOCPage.addText("abzüglich Kundenrabatt: " & MyDS.Tables("Auftraege").Rows(0).Item("KundeRabatt").ToString & "% = " & KundeRabatt.ToString("#,##0.00") & " €", 120, intRowPosition - 30, predefinedFont.poHelveticaB, 8)
             uniRepDOCPage.addText(decAPreis.ToString("#,##0.00") & " €", 280, intRowPosition - 30, predefinedFont.poHelveticaB, 8)
             uniRepDOCPage.addText(LangArr(424), 60, intRowPosition - 30, predefinedFont.poHelveticaB, 8)
-
+            intRowPosition = intRowPosition - 30
         End If
 
         ' The signature and address blocks extend up to 90 points below the current position, so
@@ -479,12 +479,15 @@ Public Class ZALSAVO30ReportClass
         Dim imgSignature As Bitmap = New Bitmap(800, (368))
         gphDraw = Graphics.FromImage(imgSignature)
         Try
+        Try
             ' A missing column or null value leaves the signature empty, and drawing is skipped.
             strSignature = MyDS.Tables("Auftraege").Rows(0).Item("Signatur")
         Catch
             strSignature = ""
         End Try
-        gphDraw.FillRectangle(New SolidBrush(System.Drawing.Color.White), 0, 0, 800, 368)
+        Using brushWhite As New SolidBrush(System.Drawing.Color.White)
+            gphDraw.FillRectangle(brushWhite, 0, 0, 800, 368)
+        End Using
 
         ' Math.Abs is used so that new customers, stored with a negative ID, also print a positive
         ' number here.
@@ -533,8 +536,10 @@ Public Class ZALSAVO30ReportClass
 
             End If
         End If
+        Finally
         imgSignature.Dispose()
         gphDraw.Dispose()
+        End Try
         uniRepDOCPage.drawLine(620, intRowPosition - 75, 810, intRowPosition - 75, predefinedColor.poBlack, 2)
 
         If MyDS.Tables("Auftraege").Rows(0).Item("KundenID") < 0 Then
@@ -588,8 +593,8 @@ Public Class ZALSAVO30ReportClass
         sqlConnectionBuilder.DataSource = System.IO.Path.Combine(System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "winCOMELEO\\winCOMELEO"), Customer + ".mdb")
         sqlConnection.ConnectionString = sqlConnectionBuilder.ConnectionString
 
-        ' Fill opens and closes the connection itself. Any read error is swallowed, and
-        ' WriteOrderTotals then receives a DataSet with no Settings table.
+        ' Fill opens and closes the connection itself. Any read error is passed on to the
+        ' caller.
         Try
 
             dataAdapter.SelectCommand = New OleDb.OleDbCommand
@@ -597,7 +602,7 @@ Public Class ZALSAVO30ReportClass
             dataAdapter.SelectCommand.CommandText = "Select SettingName, SettingValue, SettingHeader from Settings"
             dataAdapter.Fill(dsPositions, "Settings")
         Catch ex As Exception
-
+            Throw
         End Try
 
         ' The summary page is appended after all item pages. Page numbering must follow it so that
