@@ -93,6 +93,7 @@ Public Class ZALSAVOReportClass
 
 		'Hier wird nun das Dokument erzeugt
 		Dim theDoc As WebSupergoo.ABCpdf5.Doc = Nothing
+		Dim bitmap As Bitmap = Nothing
 
 		Try
 			'Variablen deklarieren
@@ -104,8 +105,6 @@ Public Class ZALSAVOReportClass
 			Dim shtLastY As Short
 			Dim shtMoveX As Short
 			Dim shtMoveY As Short
-
-			Dim bitmap As Bitmap
 
 			theDoc = New WebSupergoo.ABCpdf5.Doc
 			' 842x595 points is A4 in landscape. Every "full page" Rect reset later in this file
@@ -258,7 +257,9 @@ Public Class ZALSAVOReportClass
 			theDoc.AddText(LangArr(469) & ":")		'Bestellart
 			theDoc.Pos.X = 700
 			theDoc.Pos.Y = 466
-			theDoc.AddText(MyDS.Tables("Auftragspositionen").Rows(0).Item("LfzText"))
+			If MyDS.Tables("Auftragspositionen").Rows.Count > 0 Then
+				theDoc.AddText(MyDS.Tables("Auftragspositionen").Rows(0).Item("LfzText"))
+			End If
 
 			theDoc.Font = theDoc.AddFont("Helvetica-Bold")
 			theDoc.Pos.X = 600
@@ -636,7 +637,7 @@ Public Class ZALSAVOReportClass
 				theDoc.Pos.Y = YPos
 				theDoc.Pos.X = 290
 				Dim ArticleTotal As String = PB_TotalArtikel.ToString("#,##0.00")
-				theDoc.Rect.Position(300 + 12, YPos - 10)
+				theDoc.Rect.Position(300 + 22, YPos - 10)
 				theDoc.Rect.Width = 50
 				theDoc.Rect.Height = 10
 				theDoc.HPos = 1
@@ -735,7 +736,7 @@ Public Class ZALSAVOReportClass
 				SigComp = ""
 			End Try
 
-			gphDraw.FillRectangle(New System.Drawing.SolidBrush(System.Drawing.Color.White), 0, 0, 200, 92)
+			gphDraw.FillRectangle(Brushes.White, 0, 0, 200, 92)
 
 			If SigComp <> "" Then
 				SigData = SigComp
@@ -771,7 +772,9 @@ Public Class ZALSAVOReportClass
 							shtLastX = shtMoveX
 							shtLastY = shtMoveY - SIGMASK
 						Else
-							gphDraw.DrawLine(New System.Drawing.Pen(Color.DarkBlue), CType(shtLastX, Integer), CType(shtLastY, Integer), CType(shtMoveX, Integer), CType(shtMoveY, Integer))
+							Using sigPen As New System.Drawing.Pen(Color.DarkBlue)
+								gphDraw.DrawLine(sigPen, CType(shtLastX, Integer), CType(shtLastY, Integer), CType(shtMoveX, Integer), CType(shtMoveY, Integer))
+							End Using
 							shtLastX = shtMoveX
 							shtLastY = shtMoveY
 						End If
@@ -935,11 +938,11 @@ Public Class ZALSAVOReportClass
 				adapter.SelectCommand = New System.Data.OleDb.OleDbCommand
 				adapter.SelectCommand.Connection = objConn
 				adapter.SelectCommand.CommandText = "Select SettingName, SettingValue, SettingHeader from Settings"
-				' Fill opens and closes the connection itself. If it fails, the error is swallowed
-				' and aSettingsDS has no Settings table. GetSettingValue then throws, and the
-				' outer Catch makes MakePDF return False.
+				' Fill opens and closes the connection itself. If it fails, the error is passed
+				' on, and the outer Catch shows its message and makes MakePDF return False.
 				adapter.Fill(aSettingsDS, "Settings")
 			Catch icE As Exception
+				Throw
 			End Try
 
 			' This must run before the page-number loop, because it adds the totals pages that
@@ -970,11 +973,14 @@ Public Class ZALSAVOReportClass
 			' This file name always points to the same output for an order ID, so creating the PDF
 			' again for the same order targets the same file.
 			theDoc.Save(GeneratedPDFFile)
-			theDoc.Clear()
 			Return True
 		Catch ex As Exception
 			MakePDF = False
 			MsgBox(ex.Message)
+		Finally
+			If bitmap IsNot Nothing Then bitmap.Dispose()
+			If gphDraw IsNot Nothing Then gphDraw.Dispose()
+			If theDoc IsNot Nothing Then theDoc.Clear()
 		End Try
 	End Function
 
@@ -1107,14 +1113,14 @@ Public Class ZALSAVOReportClass
 
 		theDoc.Rect.Height = 10
 		theDoc.Rect.Width = 100
-		theDoc.Rect.Position(405 + 65, YPos)
+		theDoc.Rect.Position(405 + 65, YPos - 10)
 		theDoc.HPos = 1
 		theDoc.AddText(Piece)
 
 		Values = Values & " " & Curr
 		theDoc.Rect.Height = 10
 		theDoc.Rect.Width = 100
-		theDoc.Rect.Position(605 + 65, YPos)
+		theDoc.Rect.Position(605 + 65, YPos - 10)
 		theDoc.HPos = 1
 		theDoc.AddText(Values)
 	End Sub
