@@ -61,7 +61,7 @@ Public Class ZENVORIOReportClass
         Dim HeaderCurrency As String = MyDS.Tables("Auftraege").Rows(0).Item("KundeWaehrung").ToString()
         ' With no currency set, EUR is used. The value is trimmed and upper-cased, so " eur " also
         ' becomes the € sign. Any other code is printed as it stands.
-        If HeaderCurrency = "" Then
+        If HeaderCurrency.Trim() = "" Then
             HeaderCurrency = "EUR" ' falls es im Datensatz nicht steht, nehmen wir "EUR"
         End If
         HeaderCurrency = UCase(HeaderCurrency.Trim())
@@ -214,9 +214,9 @@ Public Class ZENVORIOReportClass
             Next
             uniRepDOCPage.addText(LangArr(1012) + " " + Convert.ToDecimal(MyDS.Tables("Auftragspositionen").Rows(x).Item("VKPreis")).ToString("#,##0.00") + " " + HeaderCurrency, 50, PreisY - 12, font1, 8)
 
-            ' PreisReal here holds the price read from the last size column (19), whichever sizes
-            ' were printed.
-            If (Not NeedSum) Or (NeedSum And (PreisNormal <> PreisReal)) Then
+            ' The loop prints only the price groups it closes, so the last group is still open
+            ' here and is printed in every case.
+            If (Not NeedSum) Or (NeedSum And (MengeSumme > 0)) Then
                 ' Echte Zeile einfuegen
                 Dim TotalAnzahl As String = Format(Val(MyDS.Tables("Auftragspositionen").Rows(x).Item("TotalCount")), "#")
                 Dim TotalAnzahlInt As Integer = CInt(Val(MyDS.Tables("Auftragspositionen").Rows(x).Item("TotalCount")))
@@ -256,8 +256,11 @@ Public Class ZENVORIOReportClass
 
             ' Bild einfuegen, falls Bild gefunden wurde
             If System.IO.File.Exists(jpgFile) Then
-                Dim bmpImage As New System.Drawing.Bitmap(System.Drawing.Image.FromFile(jpgFile))
-                uniRepDOCPage.addImage(bmpImage, 400, PreisY)
+                Using srcImage As System.Drawing.Image = System.Drawing.Image.FromFile(jpgFile)
+                    Using bmpImage As New System.Drawing.Bitmap(srcImage)
+                        uniRepDOCPage.addImage(bmpImage, 400, PreisY)
+                    End Using
+                End Using
             End If
 
             ' Bemerkungen anspringen, falls auch vorhanden
@@ -342,6 +345,7 @@ Public Class ZENVORIOReportClass
         Dim bmp As New Bitmap(600 * 4 \ 3, 276 * 4 \ 3)
         Dim sigtext As String
         gphDraw = Graphics.FromImage(bmp)
+        Try
         ' If the Signatur value is missing or cannot be read as text, this counts as no signature.
         ' Only the stamped texts are drawn then, and no image is added.
         Try
@@ -349,7 +353,7 @@ Public Class ZENVORIOReportClass
         Catch
             sigtext = ""
         End Try
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
         ' The total and customer number are stamped into the signature image above the strokes,
         ' and the order date below them.
         parseString(gphDraw, 0, -32, TotalEurosumme.ToString() + " eur " + TotalEurosumme.ToString() + " p " + Math.Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString())
@@ -396,8 +400,10 @@ Public Class ZENVORIOReportClass
 				uniRepDOCPage.addImage(bmp, 400, PageY - 70, 138 / 3, 300 / 3)
             End If
         End If
+        Finally
         bmp.Dispose()
         gphDraw.Dispose()
+        End Try
 
         uniRepDOCPage.drawLine(400, PageY - 60, 570, PageY - 60, predefinedColor.Black, 1)
         'Die Footer auf alle Seiten
