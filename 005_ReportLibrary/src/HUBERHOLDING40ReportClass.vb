@@ -630,7 +630,6 @@ Public Class HUBERHOLDING40ReportClass
                 Dim NewTableSum As Boolean = True
                 Dim ListNewTableSum As Boolean = False
                 Dim ListNewYSum As Boolean = True
-                Dim strUnformatedDate As String
                 Dim tableNewTbl_2 As DataTable
 
                 tableNewTbl_2 = MyDS.Tables("Auftragspositionen").Clone()
@@ -643,11 +642,8 @@ Public Class HUBERHOLDING40ReportClass
                 For r As Integer = 0 To tableNewTbl_2.Rows.Count - 1
                     strDate = CDate(tableNewTbl_2.Rows(r).Item("LfzAb"))
                     ' Delivery dates are reset to midnight so that positions on the same day fall
-                    ' into one group in the distinct list below. The string is built day first and
-                    ' parsed with the current culture, so this relies on a culture that reads day
-                    ' before month.
-                    strUnformatedDate = strDate.Day & "." & strDate.Month & "." & strDate.Year & " 00:00:00" ' d:m:y format
-                    tableNewTbl_2.Rows(r).Item("LfzAb") = Convert.ToDateTime(strUnformatedDate)
+                    ' into one group in the distinct list below.
+                    tableNewTbl_2.Rows(r).Item("LfzAb") = strDate.Date
                 Next
 
                 Dim dv_tbl_2_release As DataView = tableNewTbl_2.DefaultView
@@ -691,8 +687,8 @@ Public Class HUBERHOLDING40ReportClass
                     PosYSummary = PosYSummary - (PosPageSize + 10)
                     i1 += 1
 
-                    ' Group values are put into the filter in single quotes. A value containing an
-                    ' apostrophe makes Select throw.
+                    ' Group values are put into the filter in single quotes. An apostrophe in a
+                    ' position text is doubled so that Select reads it as part of the value.
                     Dim z_tbl_2_l1 As DataRow() = tableNewTbl_2.Select(uniqueTerm & " = '" & drTbl_2_sorted.Item(uniqueTerm) & "' ")
                     For Each row As DataRow In z_tbl_2_l1
                         tblNewTbl_2_l0.ImportRow(row)
@@ -705,7 +701,7 @@ Public Class HUBERHOLDING40ReportClass
                     For Each drTbl_2_l1_sorted As DataRow In uniqueSizes_tbl_2_l2.Rows
                         Dim tblNewTbl_2_l1 As DataTable = MyDS.Tables("Auftragspositionen").Clone()
                         'Durchlauf der Lieferadressen Nummer
-                        Dim z_tbl_2_l2 As DataRow() = tblNewTbl_2_l0.Select(uniquePosText1 & " = '" & drTbl_2_l1_sorted.Item(uniquePosText1) & "' ")
+                        Dim z_tbl_2_l2 As DataRow() = tblNewTbl_2_l0.Select(uniquePosText1 & " = '" & drTbl_2_l1_sorted.Item(uniquePosText1).ToString.Replace("'", "''") & "' ")
                         For Each row As DataRow In z_tbl_2_l2
                             tblNewTbl_2_l1.ImportRow(row)
                         Next
@@ -720,7 +716,7 @@ Public Class HUBERHOLDING40ReportClass
                             Dim mnge_tab2_l3 As Integer = 0
                             Dim prijs_tab2_l3 As Decimal = 0.0
 
-                            Dim z_tbl_2_l3 As DataRow() = tblNewTbl_2_l1.Select(uniquePosText3 & " = '" & drTbl_2_l2_sorted.Item(uniquePosText3) & "' ")
+                            Dim z_tbl_2_l3 As DataRow() = tblNewTbl_2_l1.Select(uniquePosText3 & " = '" & drTbl_2_l2_sorted.Item(uniquePosText3).ToString.Replace("'", "''") & "' ")
                             For Each row As DataRow In z_tbl_2_l3
                                 tblNewTbl_2_l2.ImportRow(row)
                             Next
@@ -744,7 +740,7 @@ Public Class HUBERHOLDING40ReportClass
                                 Dim prijs_tab2_l5 As Decimal = 0.0
 
                                 Dim arritem100 As DataRow()
-                                arritem100 = tblNewTbl_2_l2.Select(uniquePosText5 & " = '" & drTbl_2_l99_sorted.Item(uniquePosText5) & "' ")
+                                arritem100 = tblNewTbl_2_l2.Select(uniquePosText5 & " = '" & drTbl_2_l99_sorted.Item(uniquePosText5).ToString.Replace("'", "''") & "' ")
                                 For Each row9 As DataRow In arritem100
                                     tblNewTbl_2_l5.ImportRow(row9)
                                     ' Summary quantities and values come from TotalCount and
@@ -847,7 +843,6 @@ Public Class HUBERHOLDING40ReportClass
                 Dim NewTableSum As Boolean = True
                 Dim ListNewTableSum As Boolean = False
                 Dim ListNewYSum As Boolean = True
-                Dim strUnformatedDate As String
                 Dim tableNewTbl_2 As DataTable
 
                 tableNewTbl_2 = MyDS.Tables("Auftragspositionen").Clone()
@@ -859,8 +854,7 @@ Public Class HUBERHOLDING40ReportClass
                 Dim strDate As Date
                 For r As Integer = 0 To tableNewTbl_2.Rows.Count - 1
                     strDate = CDate(tableNewTbl_2.Rows(r).Item("LfzAb"))
-                    strUnformatedDate = strDate.Day & "." & strDate.Month & "." & strDate.Year & " 00:00:00" ' d:m:y format
-                    tableNewTbl_2.Rows(r).Item("LfzAb") = Convert.ToDateTime(strUnformatedDate)
+                    tableNewTbl_2.Rows(r).Item("LfzAb") = strDate.Date
                 Next
 
                 Dim dv_tbl_2_release As DataView = tableNewTbl_2.DefaultView
@@ -890,7 +884,7 @@ Public Class HUBERHOLDING40ReportClass
 
                 For Each drTbl_2_l1_sorted As DataRow In uniqueSizes_tbl_2_l2.Rows
                     Dim tblNewTbl_2_l1 As DataTable = MyDS.Tables("Auftragspositionen").Clone()
-                    Dim z_tbl_2_l2 As DataRow() = tblNewTbl_2_l0.Select(uniquePosText1 & " = '" & drTbl_2_l1_sorted.Item(uniquePosText1) & "' ")
+                    Dim z_tbl_2_l2 As DataRow() = tblNewTbl_2_l0.Select(uniquePosText1 & " = '" & drTbl_2_l1_sorted.Item(uniquePosText1).ToString.Replace("'", "''") & "' ")
                     For Each row As DataRow In z_tbl_2_l2
                         tblNewTbl_2_l1.ImportRow(row)
                     Next
@@ -905,7 +899,7 @@ Public Class HUBERHOLDING40ReportClass
                         Dim mnge_tab2_l3 As Integer = 0
                         Dim prijs_tab2_l3 As Decimal = 0.0
 
-                        Dim z_tbl_2_l3 As DataRow() = tblNewTbl_2_l1.Select(uniquePosText3 & " = '" & drTbl_2_l2_sorted.Item(uniquePosText3) & "' ")
+                        Dim z_tbl_2_l3 As DataRow() = tblNewTbl_2_l1.Select(uniquePosText3 & " = '" & drTbl_2_l2_sorted.Item(uniquePosText3).ToString.Replace("'", "''") & "' ")
                         For Each row As DataRow In z_tbl_2_l3
                             tblNewTbl_2_l2.ImportRow(row)
                         Next
@@ -928,7 +922,7 @@ Public Class HUBERHOLDING40ReportClass
                             Dim prijs_tab2_l5 As Decimal = 0.0
 
                             Dim arritem100 As DataRow()
-                            arritem100 = tblNewTbl_2_l2.Select(uniquePosText5 & " = '" & drTbl_2_l99_sorted.Item(uniquePosText5) & "' ")
+                            arritem100 = tblNewTbl_2_l2.Select(uniquePosText5 & " = '" & drTbl_2_l99_sorted.Item(uniquePosText5).ToString.Replace("'", "''") & "' ")
                             For Each row9 As DataRow In arritem100
                                 tblNewTbl_2_l5.ImportRow(row9)
                                 mnge_tab2_l5 += row9("TotalCount")
@@ -1034,7 +1028,7 @@ Public Class HUBERHOLDING40ReportClass
                 For Each drText01 As DataRow In uniqueText01.Rows
 
                     zeileSum = CStr(drText01("AuftragspositionText01"))
-                    Dim rowsText01 As DataRow() = tableNewTbl_3.Select("AuftragspositionText01 = '" & drText01("AuftragspositionText01") & "' ")
+                    Dim rowsText01 As DataRow() = tableNewTbl_3.Select("AuftragspositionText01 = '" & drText01("AuftragspositionText01").ToString.Replace("'", "''") & "' ")
                     Dim tblText01 As DataTable = MyDS.Tables("Auftragspositionen").Clone()
                     For Each row As DataRow In rowsText01
                         tblText01.ImportRow(row)
@@ -1079,9 +1073,8 @@ Public Class HUBERHOLDING40ReportClass
                                 MyPdfPage.addParagraph(zeileSum, CellXSL1, PosYSummary, FONT, 10, CellXSL3, 0, csRIGHT)
                                 ' The share is taken against the purchase total of all positions.
                                 ' Example: a group worth 250.00 out of 1,000.00 shows 25.00 %. A
-                                ' purchase total of zero makes the Decimal division throw, which
-                                ' ends the document at this point.
-                                prozentText03 = (preisText03 / summe_gesamt_line_sumx) * 100
+                                ' purchase total of zero leaves the share at 0.
+                                If summe_gesamt_line_sumx <> 0 Then prozentText03 = (preisText03 / summe_gesamt_line_sumx) * 100
                                 zeileSum = prozentText03.ToString("#,##0.00") & " %"
                                 MyPdfPage.addParagraph(zeileSum, CellXSL1, PosYSummary, FONT, 10, CellXSL4, 0, csRIGHT)
                                 anzText03 = 0
@@ -1117,7 +1110,7 @@ Public Class HUBERHOLDING40ReportClass
                     MyPdfPage.addParagraph(zeileSum, CellXSL1, PosYSummary, FONT, 10, CellXSL2, 0, csRIGHT)
                     zeileSum = preisText03.ToString("#,##0.00") & " " & Waehrung
                     MyPdfPage.addParagraph(zeileSum, CellXSL1, PosYSummary, FONT, 10, CellXSL3, 0, csRIGHT)
-                    prozentText03 = (preisText03 / summe_gesamt_line_sumx) * 100
+                    If summe_gesamt_line_sumx <> 0 Then prozentText03 = (preisText03 / summe_gesamt_line_sumx) * 100
                     zeileSum = prozentText03.ToString("#,##0.00") & " %"
                     MyPdfPage.addParagraph(zeileSum, CellXSL1, PosYSummary, FONT, 10, CellXSL4, 0, csRIGHT)
                     PosYSummary = PosYSummary - PosPageSize
@@ -1203,10 +1196,13 @@ Public Class HUBERHOLDING40ReportClass
         Else
             strFirstFilename = MyDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung3") & "_" & MyDS.Tables("Auftraege").Rows(0).Item("KundeName1").ToString
         End If
+        For Each c As Char In System.IO.Path.GetInvalidFileNameChars()
+            strFirstFilename = strFirstFilename.Replace(c, "_"c)
+        Next
 
         ' The file name is Auftrag_, then the customer, then KundeZahlungsbedingung3 and
-        ' KundeName1 joined with "_". Characters in the name that Windows forbids in paths make
-        ' createPDF fail.
+        ' KundeName1 joined with "_". Characters in the name that Windows forbids in file names
+        ' are replaced with "_".
         GeneratedPDFFile = PDFFolder & "\Auftrag_" & Customer & "_" & strFirstFilename & ".pdf"
         MyPdfDoc.createPDF(GeneratedPDFFile)
 
@@ -1622,6 +1618,7 @@ Public Class HUBERHOLDING40ReportClass
         ' The signature is drawn on an 800 × 368 white bitmap, and later placed at x 400, y 45.
         footerBitmap = New Bitmap(800, 368)
         gphDraw = Graphics.FromImage(footerBitmap)
+        Try
         Dim strSig As String
         Try
             ' A missing Signatur column or an unreadable value leaves no signature, and the footer
@@ -1632,7 +1629,7 @@ Public Class HUBERHOLDING40ReportClass
         End Try
 
 
-        gphDraw.FillRectangle(New SolidBrush(Color.White), 0, 0, 800, 368)
+        gphDraw.FillRectangle(Brushes.White, 0, 0, 800, 368)
 
         parseString(gphDraw, 0, -32, strCompany)
         parseString(gphDraw, 0, 32, strDatum)
@@ -1687,8 +1684,10 @@ Public Class HUBERHOLDING40ReportClass
             End If
         End If
 
+        Finally
         footerBitmap.Dispose()
         gphDraw.Dispose()
+        End Try
         Zeilenabstand -= 12
         ' The signature rule runs from 640 to the table's right edge, 12 points below the image
         ' position, with text 417 under it.
