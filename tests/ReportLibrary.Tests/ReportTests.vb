@@ -16,21 +16,7 @@ Public Class ReportTests
      TestCase("PELBETIX"), TestCase("QUAVIVIO"), TestCase("RENVETIA"), TestCase("SYNOZA"), TestCase("SYVANOR"),
      TestCase("SYVEZA"), TestCase("TALNODEX"), TestCase("TELVAZO"), TestCase("VALTETOR"), TestCase("ZALSAVO30"), TestCase("ZENVORIO")>
     Public Sub CreatePDFWritesTheOrder(customer As String)
-        Dim folder As String = Path.Combine(Fixture.Folder, customer)
-        Directory.CreateDirectory(folder)
-        Using bottom As New Drawing.Bitmap(40, 10) : bottom.Save(Path.Combine(folder, "BELRIDEXBOTTOM.JPG"), Drawing.Imaging.ImageFormat.Jpeg) : End Using
-        Dim report As Object = Activator.CreateInstance(GetType(ReportBaseClass).Assembly.GetType("ReportLibrary." & customer & "ReportClass"))
-        report.setLoginData("user", "password", "127.0.0.1", "1433")
-        report.LangArr = Fixture.LangArr("Deutsch")
-        report.PDFFolder = folder
-        report.ImageFolder = folder
-        report.Customer = customer
-        If TypeOf report Is ReportBaseClass Then
-            report.dtKundenTexts = Fixture.Texts()
-            report.dtKundenArtikelnummer = Fixture.Table("KundenID, Artikel, Kundenartikelnummer")
-            report.dtAuftragserweiterungen = Fixture.Table("AuftragsID, ErweiterungsName, ErweiterungsWert")
-            report.Vertreter = Fixture.Table("VertreterID, Name1, Email, Mobil, Telefax, Telefon", {"3", "Hans Vertreter", "hv@example.org", "0170", "030-2", "030-1"})
-        End If
+        Dim report As Object = NewReport(customer)
 
         Assert.IsTrue(report.CreatePDF(Fixture.Orders(), 7))
 
@@ -67,5 +53,113 @@ Public Class ReportTests
         StringAssert.Contains("Schwarz", text)
         StringAssert.Contains("Allgemeine Geschaeftsbedingungen", text)
     End Sub
+
+    ''' <summary>A quantity in the 19th size counts in the pieces and the purchase value of the totals.</summary>
+    <Test>
+    Public Sub OrderTotalsCountTheNineteenthSize()
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        ds.Auftragspositionen.Rows(0)("ME19") = 5
+        Dim pieces As Integer, value As Double
+        Utils.CalculateOrderTotals(ds, "7", "ProduktbereichText", "Artikelgruppe", "Farbe", pieces, value)
+        Assert.AreEqual(44, pieces)
+        Assert.AreEqual(1020, value)
+    End Sub
+
+    ''' <summary>A position whose price changes between sizes prints its last price group (13 at 55), also when PR19 holds that price.</summary>
+    <TestCase("BELRIDEX"), TestCase("BO"), TestCase("BRISATRA"), TestCase("JALROZO"), TestCase("OBDATIA"), TestCase("SYVEZA"),
+     TestCase("TORRIMEXMULTI"), TestCase("ZENVORIO")>
+    Public Sub TheLastPriceGroupIsPrinted(customer As String)
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        Dim position As DataRow = ds.Auftragspositionen.Rows(0)
+        position("PR01") = 50D : position("PR02") = 55D : position("PR19") = 55D
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsTrue(report.CreatePDF(ds, 7))
+        StringAssert.Contains((13 * 55D).ToString("#,##0.00"), Fixture.PdfText(report.GeneratedPDFFile))
+    End Sub
+
+    ''' <summary>A position with no pieces still leaves the confirmation whole.</summary>
+    <TestCase("BRISATRA"), TestCase("JALROZO")>
+    Public Sub APositionWithoutPiecesIsPrinted(customer As String)
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        ds.Auftragspositionen.Rows(1)("ME01") = 0
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsTrue(report.CreatePDF(ds, 7))
+        StringAssert.Contains("Sneaker Alpha", Fixture.PdfText(report.GeneratedPDFFile))
+    End Sub
+
+    ''' <summary>The subtotals and totals of a customer who pays in US dollars show no euro.</summary>
+    <TestCase("RENVETIA"), TestCase("SYNOZA"), TestCase("TALNODEX")>
+    Public Sub TotalsUseTheCustomersCurrency(customer As String)
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        For Each order As DataRow In ds.Auftraege.Rows : order("KundeWaehrung") = "USD" : Next
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsTrue(report.CreatePDF(ds, 7))
+        Assert.That(Fixture.PdfText(report.GeneratedPDFFile), Does.Not.Contain("€").And.Not.Match("\bEU\b"))
+    End Sub
+
+    ''' <summary>The representative's fax line shows the fax number (030-2), not the phone number.</summary>
+    <TestCase("CYDENIA"), TestCase("OBROZA")>
+    Public Sub TheFaxLineShowsTheFaxNumber(customer As String)
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsTrue(report.CreatePDF(Fixture.Orders(), 7))
+        StringAssert.Contains("030-2", Fixture.PdfText(report.GeneratedPDFFile))
+    End Sub
+
+    ''' <summary>Discounts lower the net total that VAT and gross are worked out from: 10 % off 920,00 is 828,00 net, 985,32 gross.</summary>
+    <Test>
+    Public Sub TheOrderDiscountLowersVATAndGross()
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        ds.Auftraege.Rows(0)("Rabatt") = 10
+        Dim report As Object = NewReport("TELVAZO")
+
+        Assert.IsTrue(report.CreatePDF(ds, 7))
+        StringAssert.Contains(985.32D.ToString("#,##0.00"), Fixture.PdfText(report.GeneratedPDFFile))
+    End Sub
+
+    ''' <summary>The extra payment-terms discount of 3 % prints as 3,00 %.</summary>
+    <TestCase("PELBETIX"), TestCase("QUAVIVIO")>
+    Public Sub ThePaymentTermsDiscountPrintsItsPercentage(customer As String)
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        ds.Auftraege.Rows(0)("KundeZahlungsbedingung2") = "3"
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsTrue(report.CreatePDF(ds, 7))
+        StringAssert.Contains("L1006 " & 3D.ToString("#,##0.00") & " %", Fixture.PdfText(report.GeneratedPDFFile))
+    End Sub
+
+    ''' <summary>A customer name with a slash is written into the file name of the PDF folder.</summary>
+    <TestCase("ALDEFEN30"), TestCase("HUBERHOLDING40Metro")>
+    Public Sub ACustomerNameWithASlashGivesAFileInThePDFFolder(customer As String)
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        ds.Auftraege.Rows(0)("KundeName1") = "Schuh / Sohn"
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsTrue(report.CreatePDF(ds, 7))
+        FileAssert.Exists(report.GeneratedPDFFile)
+    End Sub
+
+    ''' <summary>The class the program picks for the customer, set up as the program sets it up.</summary>
+    Private Function NewReport(customer As String) As Object
+        Dim folder As String = Path.Combine(Fixture.Folder, customer)
+        Directory.CreateDirectory(folder)
+        Using bottom As New Drawing.Bitmap(40, 10) : bottom.Save(Path.Combine(folder, "BELRIDEXBOTTOM.JPG"), Drawing.Imaging.ImageFormat.Jpeg) : End Using
+        Dim report As Object = Activator.CreateInstance(GetType(ReportBaseClass).Assembly.GetType("ReportLibrary." & customer & "ReportClass"))
+        report.setLoginData("user", "password", "127.0.0.1", "1433")
+        report.LangArr = Fixture.LangArr("Deutsch")
+        report.PDFFolder = folder
+        report.ImageFolder = folder
+        report.Customer = customer
+        If TypeOf report Is ReportBaseClass Then
+            report.dtKundenTexts = Fixture.Texts()
+            report.dtKundenArtikelnummer = Fixture.Table("KundenID, Artikel, Kundenartikelnummer")
+            report.dtAuftragserweiterungen = Fixture.Table("AuftragsID, ErweiterungsName, ErweiterungsWert")
+            report.Vertreter = Fixture.Table("VertreterID, Name1, Email, Mobil, Telefax, Telefon", {"3", "Hans Vertreter", "hv@example.org", "0170", "030-2", "030-1"})
+        End If
+        Return report
+    End Function
 
 End Class
