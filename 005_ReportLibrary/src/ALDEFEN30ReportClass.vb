@@ -1065,13 +1065,6 @@ Public Class ALDEFEN30ReportClass
         Return column & " = '" & value.ToString.Replace("'", "''") & "' "
     End Function
 
-    Private Function GetSafeFileNamePart(text As String) As String
-        For Each c As Char In System.IO.Path.GetInvalidFileNameChars()
-            text = text.Replace(c, "_"c)
-        Next
-        Return text
-    End Function
-
     Public TABLieferTermine As DataTable
 
     ''' <summary>

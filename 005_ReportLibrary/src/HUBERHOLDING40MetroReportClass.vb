@@ -1051,10 +1051,7 @@ Public Class HUBERHOLDING40MetroReportClass
         ' This runs after the Try and is reached only when the layout completed. The name
         ' follows the pattern Auftrag_<Customer>_<KundeZahlungsbedingung3>_<KundeName1>.pdf in
         ' PDFFolder.
-        ZahlungsbedingungDruck = CStr(myDS.Tables("Auftraege").Rows(0)("KundeZahlungsbedingung3") & "_" & myDS.Tables("Auftraege").Rows(0)("KundeName1").ToString)
-        For Each c As Char In System.IO.Path.GetInvalidFileNameChars()
-            ZahlungsbedingungDruck = ZahlungsbedingungDruck.Replace(c, "_"c)
-        Next
+        ZahlungsbedingungDruck = GetSafeFileNamePart(CStr(myDS.Tables("Auftraege").Rows(0)("KundeZahlungsbedingung3") & "_" & myDS.Tables("Auftraege").Rows(0)("KundeName1").ToString))
         GeneratedPDFFile = PDFFolder & "\Auftrag_" & Customer & "_" & ZahlungsbedingungDruck & ".pdf"
 
         'PDF erzeugen ...

@@ -1196,9 +1196,7 @@ Public Class HUBERHOLDING40ReportClass
         Else
             strFirstFilename = MyDS.Tables("Auftraege").Rows(0).Item("KundeZahlungsbedingung3") & "_" & MyDS.Tables("Auftraege").Rows(0).Item("KundeName1").ToString
         End If
-        For Each c As Char In System.IO.Path.GetInvalidFileNameChars()
-            strFirstFilename = strFirstFilename.Replace(c, "_"c)
-        Next
+        strFirstFilename = GetSafeFileNamePart(strFirstFilename)
 
         ' The file name is Auftrag_, then the customer, then KundeZahlungsbedingung3 and
         ' KundeName1 joined with "_". Characters in the name that Windows forbids in file names

@@ -117,6 +117,14 @@ Public MustInherit Class ReportBaseClass
         Return d.ToString("yyyyMMddHHmmss")
     End Function
 
+    ''' <summary>The text with each character that file names may not hold replaced by "_".</summary>
+    Protected Function GetSafeFileNamePart(ByVal text As String) As String
+        For Each c As Char In System.IO.Path.GetInvalidFileNameChars()
+            text = text.Replace(c, "_"c)
+        Next
+        Return text
+    End Function
+
     ''' <summary>The representative's row in Vertreter, or Nothing.</summary>
     Protected Function GetCurrentVertreter(ByVal id As Integer) As DataRow
         If Vertreter Is Nothing Then Return Nothing
