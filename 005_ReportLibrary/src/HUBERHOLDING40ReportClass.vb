@@ -219,7 +219,7 @@ Public Class HUBERHOLDING40ReportClass
             Dim summe_waehrung As String = ""
 
             ' p is still 0 here, so this reads the first position. An order without positions
-            ' throws at this line, and only the Catch further down runs.
+            ' throws at this line, and the Catch further down passes the error on.
             Dim MyPreis As Decimal = Convert.ToDecimal(MyDS.Tables("Auftragspositionen").Rows(p).Item("VKPreis"))
             Dim CurrKundeZahlungsbedingung As String = ""
 
@@ -1186,7 +1186,7 @@ Public Class HUBERHOLDING40ReportClass
             Next
 
         Catch ex As Exception
-
+            Throw
         End Try
 
         ' With paymentText set, a timestamp is appended, so every run writes a new file. Without
@@ -1701,7 +1701,7 @@ Public Class HUBERHOLDING40ReportClass
 
     Public Function GetKundenText01(ByVal KundenID As String) As String
         Dim KundenText As String = ""
-        Dim conn As New SqlClient.SqlConnection("data source=sqlserver.example;initial catalog=CSHUBERHOLDING30;password=<password>;persist security info=True;user id=<user>;packet size=4096")
+        Dim conn As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
         Dim cmd As New SqlClient.SqlCommand("SELECT KundenText01 FROM Kunden WHERE KundenID = @KundenID", conn)
         cmd.Parameters.AddWithValue("@KundenID", KundenID.Trim)
 
@@ -1736,7 +1736,7 @@ Public Class HUBERHOLDING40ReportClass
 
     Public Function GetAuftragsZusatzInfos(ByVal aid As String) As DataTable
         Dim dtOP_Infos As New DataTable
-        Dim conn As New SqlClient.SqlConnection("data source=sqlserver.example;initial catalog=CSHUBERHOLDING30;password=<password>;persist security info=True;user id=<user>;packet size=4096")
+        Dim conn As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
         Dim cmd As New SqlClient.SqlCommand("SELECT * " & _
             "FROM Auftraege_Zusatzinfos where AuftragsID = @AuftragsID", conn)
         cmd.Parameters.AddWithValue("@AuftragsID", If(aid, String.Empty))

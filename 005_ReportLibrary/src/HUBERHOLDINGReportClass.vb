@@ -290,8 +290,7 @@ Public Class HUBERHOLDINGReportClass
             Dim stmpReihenfolge As String = ""
             Dim stmpSorteng As String = ""
 
-            ' Reading row 0 throws when the order has no positions. The Catch then skips
-            ' everything up to the file write, so only the header page is written.
+            ' Reading row 0 throws when the order has no positions, and no file is written.
             RausVKPreis = System.Convert.ToDecimal(MyDS.Tables("Auftragspositionen").Rows(0).Item("VKPreis"))
 
             ' RausVKPreis stays 0, so endbetrag below is the net after discount.
@@ -1491,11 +1490,10 @@ Public Class HUBERHOLDINGReportClass
             Next
 
         Catch ex As Exception
-
+            Throw
         End Try
 
-        ' The file is written even when the Try ended early, so a failure gives a partial document
-        ' rather than none. The name combines Customer, AuftragsID and the value from
+        ' The name combines Customer, AuftragsID and the value from
         ' GetDateAsFilenameYYYYMMDDHHMMSS.
         GeneratedPDFFile = PDFFolder & "\Auftrag_" & Customer & "_" & AuftragsID.ToString & "_" & GetDateAsFilenameYYYYMMDDHHMMSS(Now) & ".pdf"
 
@@ -2287,7 +2285,7 @@ YP2,
 
                 ' Each point takes four hex digits: two for x and two for y. The string length
                 ' must be a multiple of four. Otherwise Substring throws on the last point, and
-                ' the Catch in MakePDF ends the report at that point.
+                ' MakePDF passes the error on, and no file is written.
                 While idx < s.Length
                     XX = SigData.Substring(idx, 2)
                     YY = SigData.Substring(idx + 2, 2)
@@ -2345,7 +2343,7 @@ YP2,
 
         Dim returnString As String = ""
 
-        Dim con As New SqlConnection("data source=reportdb.example;initial catalog=CSHUBERHOLDING30;password=<password>;persist security info=True;user id=report_user;packet size=4096")
+        Dim con As New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
 
         Dim com As New SqlCommand("SELECT KundenText01 FROM Kunden WHERE KundenID = @KundenID", con)
         com.CommandType = CommandType.Text
@@ -2381,7 +2379,7 @@ YP2,
         Dim AZD As New DataTable
         Dim constr As String
 
-        Dim con As New SqlConnection("data source=reportdb.example;initial catalog=CSHUBERHOLDING30;password=<password>;persist security info=True;user id=report_user;packet size=4096")
+        Dim con As New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
 
         Dim com As New SqlCommand("SELECT * FROM " & "Auftraege_Zusatzinfos" & " where AuftragsID = @AuftragsID", con)
         com.CommandType = CommandType.Text

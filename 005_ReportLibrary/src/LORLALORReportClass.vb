@@ -524,7 +524,7 @@ Public Class LORLALORReportClass
             MyGraphics.FillRectangle(WhiteBrush, 0, 0, 800, 368)
         End Using
 
-        parseString(MyGraphics, 0, -32, TotalEKWert.ToString & " eur " & TotalEKWert.ToString & " p " & Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
+        parseString(MyGraphics, 0, -32, TotalEKWert.ToString & " eur " & TotalCount.ToString & " p " & Abs(MyDS.Tables("Auftraege").Rows(0).Item("KundenID")).ToString)
         parseString(MyGraphics, 0, 32, MyDS.Tables("Auftraege").Rows(0).Item("AuftragsDatum").ToString)
 
         If signArr <> "" Then
@@ -563,6 +563,7 @@ Public Class LORLALORReportClass
                     xWeg += 4
                 End While
                 If MyBitmap.HorizontalResolution > 0 Then MyBitmap.SetResolution(MyBitmap.HorizontalResolution / 4, MyBitmap.VerticalResolution / 4)
+                pdfPg.addImage(MyBitmap, 620, VerticalPosition - 70, 46, 100)
             End If
         End If
         Finally

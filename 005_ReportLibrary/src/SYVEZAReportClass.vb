@@ -511,8 +511,8 @@ Public Class SYVEZAReportClass
         uniRepDOCPage.addText(MyDS.Tables("Auftraege").Rows(0)("KundeZahlungsbedingung2").ToString(), 130, 132, predefinedFont.Courier, 6)
         uniRepDOCPage.addText(GetCurrentText(6), 70, 120, predefinedFont.Courier, 6)
 
-        uniRepDOCPage.addText(GetCurrentText(1), 70, 120, predefinedFont.Courier, 6)
-        uniRepDOCPage.addText(GetCurrentText(2), 70, 108, predefinedFont.Courier, 6)
-        uniRepDOCPage.addText(GetCurrentText(3), 70, 96, predefinedFont.Courier, 6)
+        uniRepDOCPage.addText(GetCurrentText(1), 70, 108, predefinedFont.Courier, 6)
+        uniRepDOCPage.addText(GetCurrentText(2), 70, 96, predefinedFont.Courier, 6)
+        uniRepDOCPage.addText(GetCurrentText(3), 70, 84, predefinedFont.Courier, 6)
     End Sub
 End Class

@@ -533,6 +533,7 @@ Public Class ZALSAVO30ReportClass
                     i = i + 4
                 End While
                 If imgSignature.HorizontalResolution > 0 Then imgSignature.SetResolution(imgSignature.HorizontalResolution / 4, imgSignature.VerticalResolution / 4)
+                uniRepDOCPage.addImage(imgSignature, 620, intRowPosition - 70, 46, 100)
 
             End If
         End If

@@ -71,6 +71,10 @@ Module Fixture
             Sqlite(Path.Combine(local, customer & ".mdb"), "Kunden", "KundenID int, Name1", {1234, "Muster Schuh GmbH"})
         Next
         Sqlite(Path.Combine(Folder, "server", "CSKIEFER30.sqlite"), "Artikel_0", "ProduktbereichID int, ProduktbereichText, Artikelgruppe", {2, "Schuhe", "Schuhe>Sneaker"})
+        For Each customer As String In {"BELRIDEX", "SOLROLIO"}
+            Sqlite(Path.Combine(Folder, "server", "CS" & customer & ".sqlite"), "LagerPreislisten", "Preisliste, VKPreis", {"A103", 12.5})
+            Sqlite(Path.Combine(Folder, "server", "CS" & customer & ".sqlite"), "Laender", "LandCode, LandText", {"49", "Deutschland"})
+        Next
     End Sub
 
     Private Sub Sqlite(file As String, name As String, columns As String, ParamArray rows()() As Object)
@@ -87,7 +91,13 @@ Module Fixture
     End Sub
 
     Public Function PdfText(file As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & file.Replace("\", "/") & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return Poppler("pdftotext {0} -", file)
+    End Function
+
+    ''' <summary>What a poppler command writes; {0} stands for the file.</summary>
+    Public Function Poppler(command As String, file As String) As String
+        Dim parts() As String = String.Format(command, """" & file.Replace("\", "/") & """").Split({" "c}, 2)
+        Dim p As Process = Process.Start(New ProcessStartInfo(parts(0), parts(1)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim text As String = p.StandardOutput.ReadToEnd()
         p.WaitForExit()
         Return text

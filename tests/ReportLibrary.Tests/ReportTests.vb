@@ -142,6 +142,44 @@ Public Class ReportTests
         FileAssert.Exists(report.GeneratedPDFFile)
     End Sub
 
+    ''' <summary>The price and country lookups read the customer's server database.</summary>
+    <TestCase("BELRIDEX"), TestCase("SOLROLIO")>
+    Public Sub TheLookupsReadTheServerDatabase(customer As String)
+        Dim report As Object = NewReport(customer)
+
+        Assert.AreEqual(12.5, report.GetRefillmentAmount("A1", "03", 1))
+        Assert.AreEqual("Deutschland", report.GetLieferLand(49))
+    End Sub
+
+    ''' <summary>The signature is on the confirmation, as the 800 x 368 picture it is drawn into.</summary>
+    <TestCase("LORLALOR"), TestCase("ZALSAVO30")>
+    Public Sub TheSignatureIsOnThePage(customer As String)
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsTrue(report.CreatePDF(Fixture.Orders(), 7))
+        StringAssert.IsMatch("\s800\s+368\s", Fixture.Poppler("pdfimages -list {0}", report.GeneratedPDFFile))
+    End Sub
+
+    ''' <summary>The footer texts 6, 1, 2 and 3 stand on lines of their own.</summary>
+    <Test>
+    Public Sub TheFooterTextsDoNotOverprint()
+        Dim report As Object = NewReport("SYVEZA")
+
+        Assert.IsTrue(report.CreatePDF(Fixture.Orders(), 7))
+        StringAssert.IsMatch("Text 6\s*\n\s*Text 1\s*\n\s*Text 2\s*\n\s*Text 3", Fixture.PdfText(report.GeneratedPDFFile))
+    End Sub
+
+    ''' <summary>An order the layout can't read to the end (a signature cut short) fails, and no part of it is written as the confirmation.</summary>
+    <TestCase("HUBERHOLDING"), TestCase("HUBERHOLDING40")>
+    Public Sub AnOrderThatCannotBeReadFails(customer As String)
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        ds.Auftraege.Rows(0)("Signatur") = "0A0A14"
+        Dim report As Object = NewReport(customer)
+
+        Assert.IsFalse(report.CreatePDF(ds, 7))
+        Assert.IsEmpty(report.GeneratedPDFFile)
+    End Sub
+
     ''' <summary>The class the program picks for the customer, set up as the program sets it up.</summary>
     Private Function NewReport(customer As String) As Object
         Dim folder As String = Path.Combine(Fixture.Folder, customer)

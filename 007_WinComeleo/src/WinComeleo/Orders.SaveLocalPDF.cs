@@ -202,6 +202,7 @@ namespace WinComeleo
                 return true;
             }
 
+            report.setLoginData(strDBUsername, strDBPassword, ServerAddress, ServerPort);
             report.PDFFolder = strPDFFolder;
             report.ImageFolder = strImageFolder;
             report.Customer = m_Kunde;
