@@ -137,6 +137,17 @@ namespace WinComeleo.Tests
         }
 
         [Test]
+        public void DownloadStart_WithNoRepresentativeTicked_DoesNothing()
+        {
+            using (DownloadForm form = new DownloadForm())
+            {
+                ((System.Windows.Forms.ListView)typeof(DownloadForm).GetField("ListViewVertreter", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form))
+                    .Items.Add(new System.Windows.Forms.ListViewItem(new[] { "Hans Vertreter", "3", "hv@example.org" }));
+                typeof(DownloadForm).GetMethod("button2_Click", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(form, new object[] { null, EventArgs.Empty });
+            }
+        }
+
+        [Test]
         public void SettingString_ConvertsToTheDefaultsType_ElseGivesTheDefault()
         {
             DataTable settings = Database.DataSource.Settings;

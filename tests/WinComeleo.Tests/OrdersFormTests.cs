@@ -235,5 +235,43 @@ namespace WinComeleo.Tests
             form.txtSearch.Text = "4000000000024";
             CollectionAssert.AreEqual(new[] { "A100/20" }, shown().Distinct());
         }
+
+        [Test]
+        public void DeliveryWeeks_OnlyOfTheOrderType_WhereTheSettingAsks()
+        {
+            using (JetConnection connection = new JetConnection("Data Source=" + mdb))
+            {
+                connection.Open();
+                new StandInCommand<StandInReader>("ALTER TABLE LieferKW ADD COLUMN AuftragsartID int", connection).ExecuteNonQuery();
+                new StandInCommand<StandInReader>("UPDATE LieferKW SET AuftragsartID = 2 WHERE LieferKW <> '203014'", connection).ExecuteNonQuery();
+            }
+            Database.DataSource.Settings.Rows.Add("EnableLieferKWUsing", "1");
+            Database.DataSource.Settings.Rows.Add("UseAuftragsartIDinLieferKW", "1");
+            form.AuftragsArt.UseLfzKW = 2;
+            int weeks = 0;
+            dialogs.Then<PositionForm>(f => { weeks = Field<ComboBox>(f, "cbLfzKW").Items.Count; Field<Button>(f, "button2").PerformClick(); });
+            Run(() => form.AddArticle(Article("Shirt", 10)));
+
+            Assert.AreEqual(2, weeks);
+        }
+
+        [Test]
+        public void ValidationTextBox_FoldsCaseOnlyWhereCaseIsIgnored_AndTakesOtherKeysAsTyped()
+        {
+            Assert.AreEqual("A,1", Typed(false, "AB,1", "a,1"));
+            Assert.AreEqual("B", Typed(true, "AB,", "aB"));
+            Assert.AreEqual("", Typed(false, null, "x"), "no allowed set");
+        }
+
+        private string Typed(bool caseSensitive, string allowed, string keys)
+        {
+            ValidationTextBox box = new ValidationTextBox { CaseSensitiveValidation = caseSensitive };
+            if (allowed != null) box.ValidationString = allowed;
+            form.Controls.Add(box);
+            foreach (char key in keys)
+                typeof(ValidationTextBox).GetMethod("WndProc", BindingFlags.Instance | BindingFlags.NonPublic)
+                    .Invoke(box, new object[] { Message.Create(box.Handle, 0x0102, (IntPtr)key, IntPtr.Zero) });
+            return box.Text;
+        }
     }
 }

@@ -289,7 +289,8 @@ namespace WinComeleo
 
         private void button2_Click(object sender, EventArgs e)
         {
-            UpdateSelectedVertreter();
+            if (!UpdateSelectedVertreter())
+                return;
             MakeDownload();
             Microsoft.Win32.RegistryKey rk =
                 Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Orders.ProgramVersionString, true);
@@ -334,6 +335,8 @@ namespace WinComeleo
                 }
             }
 
+            if (VertreterMainID.Length < 1)
+                return false;
             Microsoft.Win32.RegistryKey rk =
                 Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Orders.ProgramVersionString, true);
             if (rk == null)
@@ -1549,6 +1552,10 @@ namespace WinComeleo
                 //Version gibt es nicht
                 return false;
             }
+            finally
+            {
+                connection.Close();
+            }
             return true;
         }
 
@@ -1619,6 +1626,7 @@ namespace WinComeleo
             {
                 if (!Orders.CheckOptionalTable(pDestinationTable))
                 {
+                    connection.Close();
                     MessageBox.Show(ex.Message, pDestinationTable);
                     hasErrors = true;
                     return false;
@@ -1775,6 +1783,7 @@ namespace WinComeleo
                         Application.DoEvents();
                     }
                 }
+                rs2.Close();
             }
             catch (Exception ex)
             {
@@ -1784,6 +1793,10 @@ namespace WinComeleo
                     hasErrors = true;
                     return false;
                 }
+            }
+            finally
+            {
+                connection.Close();
             }
 
 

@@ -308,10 +308,7 @@ namespace WinComeleo
 						lieferKWTableAdapter = Database.LieferKWTA;
 						if ((bool)Orders.GetSettingString("UseAuftragsartIDinLieferKW", Properties.Settings.Default.UseAuftragsartIDinLieferKW) && lieferKWTableAdapter != null)
 						{
-							// This command object is created and then discarded. It does not
-							// change the adapter's SelectCommand, so Fill below uses the adapter's
-							// own query.
-							lieferKWTableAdapter.Connection.CreateCommand().CommandText = "SELECT * FROM LieferKW WHERE AuftragsartID =" + mAuftragsartID;
+							lieferKWTableAdapter.SelectCommandText = "SELECT * FROM LieferKW WHERE AuftragsartID =" + mAuftragsartID;
 						}
 
 						//fill data first, avoid errors

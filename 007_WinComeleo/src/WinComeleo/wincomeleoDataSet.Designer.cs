@@ -66,7 +66,7 @@ namespace WinComeleo.wincomeleoDataSetTableAdapters {
         private global::System.Data.OleDb.OleDbDataAdapter _adapter;
         private global::System.Data.OleDb.OleDbConnection _connection;
         private bool _clearBeforeFill = true;
-        private readonly string _selectCommandText;
+        private string _selectCommandText;
 
         protected TableAdapterBase(string selectCommandText) {
             this._selectCommandText = selectCommandText;
@@ -82,6 +82,11 @@ namespace WinComeleo.wincomeleoDataSetTableAdapters {
             set {
                 this._connection = value;
             }
+        }
+
+        // The query Fill runs.
+        internal string SelectCommandText {
+            set { this._selectCommandText = value; }
         }
 
         public bool ClearBeforeFill {
@@ -100,6 +105,7 @@ namespace WinComeleo.wincomeleoDataSetTableAdapters {
             if ((this._adapter == null)) {
                 this._adapter = new global::System.Data.OleDb.OleDbDataAdapter(new global::System.Data.OleDb.OleDbCommand(this._selectCommandText));
             }
+            this._adapter.SelectCommand.CommandText = this._selectCommandText;
             this._adapter.SelectCommand.Connection = this.Connection;
             if ((this.ClearBeforeFill == true)) {
                 dataTable.Clear();

@@ -11,7 +11,7 @@ namespace WinComeleo
         /// <summary>
         /// ValidationString Private Variable
         /// </summary>
-        private String _validationstring;
+        private String _validationstring = String.Empty;
 
         /// <summary>
         /// CaseSensitiveValidation Private Variable
@@ -30,7 +30,7 @@ namespace WinComeleo
             }
             set
             {
-                // Null is rejected here, though the field itself starts out null.
+                // Null is rejected here; the field starts out empty.
                 if (value == null)
                     throw new ArgumentNullException("ValidationString", "A property nem lehet NULL!");
 
@@ -114,8 +114,6 @@ namespace WinComeleo
                         else
                             _charstring = (_char.ToString()).ToUpper();
 
-                        // IndexOf throws if ValidationString was never set, because the field
-                        // stays null until assigned.
                         if (_tempValidationString.IndexOf(_charstring) >= 0)
                         {
                             _removedstring += _char;
@@ -158,10 +156,9 @@ namespace WinComeleo
 
                 String _validnumberstring = "0123456789";
 
-                // The flag reads inverted here compared with RemoveInvalidChars: when validation
-                // is case-sensitive both the key and the allowed set are upper-cased before the
-                // lookup.
-                if (_casesensitivevalidation == false)
+                // Unless validation is case-sensitive, both the key and the allowed set are
+                // upper-cased before the lookup, as in RemoveInvalidChars.
+                if (_casesensitivevalidation)
                 {
                     _charstring = _pressedkey.ToString();
                     _tempValidationString = _validationstring;
@@ -188,7 +185,7 @@ namespace WinComeleo
                         if (_tempValidationString.IndexOf(_charstring) >= 0)
                         {
 
-                            if (_casesensitivevalidation)
+                            if (!_casesensitivevalidation)
                             {
                                 // Ha '-'-ot enged, vagy 'bármit' és számot, akkor ENTER
                                 if (_tempValidationString.IndexOf("-") != -1 || (_tempValidationString.IndexOf(_validnumberstring) != -1 && _validnumberstring.IndexOf(_pressedkey) != -1))
@@ -197,16 +194,14 @@ namespace WinComeleo
                                 }
                                 else
                                 {
-                                    // 65 to 90 are 'A' to 'Z'; any other accepted key has 32
-                                    // subtracted, turning 'a' (97) into 'A' (65).
-                                    if ((_keycode >= 65) && (_keycode <= 90))
+                                    // 97 to 122 are 'a' to 'z': these have 32 subtracted, turning
+                                    // 'a' (97) into 'A' (65); any other accepted key passes as it is.
+                                    if ((_keycode < 97) || (_keycode > 122))
                                     {
                                         base.WndProc(ref message);
                                     }
                                     else
                                     {
-                                        // This also shifts non-letters, for example '.' (46)
-                                        // becomes 14.
                                         message.WParam = (IntPtr)((Convert.ToInt32((Char)(int)(IntPtr)message.WParam)) - 32);
                                         base.WndProc(ref message);
                                     }
