@@ -949,7 +949,7 @@ Public Class ALDEFEN30ReportClass
         Dim myReader As SqlClient.SqlDataReader
         Dim KundenText As String = ""
 
-        mySqlConnection = New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        mySqlConnection = New SqlClient.SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
 
         myCommand = New SqlClient.SqlCommand("SELECT KundenText01 FROM Kunden WHERE KundenID = @KundenID", mySqlConnection)
         myCommand.Parameters.AddWithValue("@KundenID", KundenID.Trim)
@@ -990,7 +990,7 @@ Public Class ALDEFEN30ReportClass
         Dim mySqlConnection As SqlClient.SqlConnection
         Dim myAdapter As SqlClient.SqlDataAdapter
 
-        mySqlConnection = New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        mySqlConnection = New SqlClient.SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
 
         myCommand = New SqlClient.SqlCommand("SELECT * FROM Auftraege_Zusatzinfos where AuftragsID = @AuftragsID", mySqlConnection)
         myCommand.Parameters.AddWithValue("@AuftragsID", If(aid, String.Empty))

@@ -571,7 +571,7 @@ Public Class BELRIDEXReportClass
     ''' "03" give "A1203".
     ''' </summary>
     Public Function GetRefillmentAmount(ByVal ArtikelGruppe As String, ByVal KundePreisliste As String, ByVal AuftragsartID As Integer) As Double
-        Dim con As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CS" & Customer & ";password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim con As New SqlClient.SqlConnection(ServerConnectionString("CS" & Customer))
         Dim cmd As SqlClient.SqlCommand
         Dim dtr As SqlClient.SqlDataReader
         Dim dAmount As Double
@@ -612,7 +612,7 @@ Public Class BELRIDEXReportClass
     ''' No match, or any error, returns "".
     ''' </summary>
     Public Function GetLieferLand(ByVal LandCode As Integer) As String
-        Dim con As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CS" & Customer & ";password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim con As New SqlClient.SqlConnection(ServerConnectionString("CS" & Customer))
         Dim cmd As SqlClient.SqlCommand
         Dim dtr As SqlClient.SqlDataReader
         Dim strReturn As String

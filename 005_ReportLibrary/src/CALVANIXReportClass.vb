@@ -598,7 +598,7 @@ Public Class CALVANIXReportClass
         Dim MyConnection As SqlConnection
         Dim MyCommand As SqlCommand
 
-        MyConnection = New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSKIEFER30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        MyConnection = New SqlConnection(ServerConnectionString("CSKIEFER30"))
         MyCommand = New SqlCommand("SELECT ProduktbereichID, ProduktbereichText FROM Artikel_0 WHERE (Artikelgruppe like @Artikelgruppe)", MyConnection)
         MyCommand.CommandType = CommandType.Text
         MyCommand.Parameters.AddWithValue("@Artikelgruppe", "%" & Artikelgroep & "%")

@@ -1037,7 +1037,7 @@ Public Class CYDENIAReportClass
 
 
         cmd = New SqlClient.SqlCommand
-        sqlConn = New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSCYDENIA30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        sqlConn = New SqlClient.SqlConnection(ServerConnectionString("CSCYDENIA30"))
 
         cmd.Connection = sqlConn
         cmd.CommandType = Data.CommandType.Text

@@ -1536,7 +1536,7 @@ Public Class HUBERHOLDING40MetroReportClass
         Dim dr As SqlClient.SqlDataReader
 
 
-        cn = New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        cn = New SqlClient.SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
         cmd = New SqlClient.SqlCommand("SELECT KundenText01 FROM Kunden WHERE KundenID = @KundenID", cn)
         cmd.CommandType = CommandType.Text
         cmd.Parameters.AddWithValue("@KundenID", KundenID.Trim)
@@ -1564,7 +1564,7 @@ Public Class HUBERHOLDING40MetroReportClass
         GetAuftragsZusatzInfos = New DataTable
         Dim cn As SqlClient.SqlConnection
         Dim cmd As SqlClient.SqlCommand
-        cn = New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        cn = New SqlClient.SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
         cmd = New SqlClient.SqlCommand("SELECT * FROM Auftraege_Zusatzinfos where AuftragsID = @AuftragsID", cn)
         cmd.CommandType = CommandType.Text
         cmd.Parameters.AddWithValue("@AuftragsID", If(aid, ""))

@@ -1701,7 +1701,7 @@ Public Class HUBERHOLDING40ReportClass
 
     Public Function GetKundenText01(ByVal KundenID As String) As String
         Dim KundenText As String = ""
-        Dim conn As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim conn As New SqlClient.SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
         Dim cmd As New SqlClient.SqlCommand("SELECT KundenText01 FROM Kunden WHERE KundenID = @KundenID", conn)
         cmd.Parameters.AddWithValue("@KundenID", KundenID.Trim)
 
@@ -1736,7 +1736,7 @@ Public Class HUBERHOLDING40ReportClass
 
     Public Function GetAuftragsZusatzInfos(ByVal aid As String) As DataTable
         Dim dtOP_Infos As New DataTable
-        Dim conn As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim conn As New SqlClient.SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
         Dim cmd As New SqlClient.SqlCommand("SELECT * " & _
             "FROM Auftraege_Zusatzinfos where AuftragsID = @AuftragsID", conn)
         cmd.Parameters.AddWithValue("@AuftragsID", If(aid, String.Empty))

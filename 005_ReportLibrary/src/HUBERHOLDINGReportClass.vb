@@ -2343,7 +2343,7 @@ YP2,
 
         Dim returnString As String = ""
 
-        Dim con As New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim con As New SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
 
         Dim com As New SqlCommand("SELECT KundenText01 FROM Kunden WHERE KundenID = @KundenID", con)
         com.CommandType = CommandType.Text
@@ -2379,7 +2379,7 @@ YP2,
         Dim AZD As New DataTable
         Dim constr As String
 
-        Dim con As New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHUBERHOLDING30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim con As New SqlConnection(ServerConnectionString("CSHUBERHOLDING30"))
 
         Dim com As New SqlCommand("SELECT * FROM " & "Auftraege_Zusatzinfos" & " where AuftragsID = @AuftragsID", con)
         com.CommandType = CommandType.Text

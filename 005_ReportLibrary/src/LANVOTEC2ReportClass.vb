@@ -989,7 +989,7 @@ Public Class LANVOTEC2ReportClass
     ''' leaving the caller's values as they were.
     ''' </summary>
     Public Sub GetTabLiefertermine(ByVal lieferkw As String, ByRef lfzab As Date, ByRef lfzbis As Date)
-        Dim myConnectionString As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSHAJO;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim myConnectionString As New SqlClient.SqlConnection(ServerConnectionString("CSHAJO"))
         Dim cmdSelect As New SqlClient.SqlCommand("SELECT LfzAb, LfzBis FROM TAB_Liefertermine WHERE LieferKW = @LieferKW", myConnectionString)
         cmdSelect.CommandType = CommandType.Text
         cmdSelect.Parameters.AddWithValue("@LieferKW", lieferkw.Trim())

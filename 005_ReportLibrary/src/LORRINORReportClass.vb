@@ -1225,7 +1225,7 @@ Public Class LORRINORReportClass
 
         Dim cmd As SqlCommand
         cmd = New SqlCommand
-        Dim conn As New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSMAERZ30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim conn As New SqlConnection(ServerConnectionString("CSMAERZ30"))
 
         ' Configure the SqlCommand.
 
@@ -1331,7 +1331,7 @@ Public Class LORRINORReportClass
 
         Dim myReader As SqlClient.SqlDataReader
         Dim RetStr As String = ""
-        Dim conn As New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSMAERZ30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim conn As New SqlConnection(ServerConnectionString("CSMAERZ30"))
         Dim cmd As SqlCommand
         Dim sSQL As String
         sSQL = "SELECT KundenText01 FROM Kunden WHERE KundenID = @KundenID"
@@ -1365,7 +1365,7 @@ Public Class LORRINORReportClass
 
         Dim cmd As SqlCommand
         Dim myReader As SqlClient.SqlDataReader
-        Dim conn As New SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSMAERZ30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim conn As New SqlConnection(ServerConnectionString("CSMAERZ30"))
 
         cmd = New SqlCommand("SELECT LfzAb, LfzBis FROM TAB_Liefertermine WHERE LieferKW = @LieferKW", conn)
         cmd.Parameters.AddWithValue("@LieferKW", lieferkw.Trim)

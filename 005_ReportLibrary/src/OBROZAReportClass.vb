@@ -1009,7 +1009,7 @@ Public Class OBROZAReportClass
         Dim i As Integer
         Dim dblVK_Liste(0 To 19) As Double
         Dim myCMD As New SqlClient.SqlCommand
-        Dim myConn As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSOBROZA30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim myConn As New SqlClient.SqlConnection(ServerConnectionString("CSOBROZA30"))
         myCMD.Connection = myConn
         myCMD.CommandType = CommandType.Text
         ' A Nothing price list is sent as an empty string, so the parameter always carries a

@@ -967,7 +967,7 @@ Public Class RENVETIAReportClass
                          , ByRef ME09 As Integer, ByRef ME10 As Integer, ByRef ME11 As Integer, ByRef ME12 As Integer, ByRef ME13 As Integer, ByRef ME14 As Integer, ByRef ME15 As Integer, ByRef ME16 As Integer _
                          , ByRef ME17 As Integer, ByRef ME18 As Integer)
 
-        Dim testConnection As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSAMBEE;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim testConnection As New SqlClient.SqlConnection(ServerConnectionString("CSAMBEE"))
         Dim testCommand As New SqlClient.SqlCommand("SELECT * " & _
                                    "FROM TAB_Sortimente " & _
                             "WHERE Lot = @Lot", _
@@ -1045,7 +1045,7 @@ Public Class RENVETIAReportClass
     Public Function GetKundenText01(ByVal KundenID As String) As String
 
         GetKundenText01 = ""
-        Dim testConnection As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CSAMBEE30;password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim testConnection As New SqlClient.SqlConnection(ServerConnectionString("CSAMBEE30"))
         Dim testCommand As New SqlClient.SqlCommand("SELECT KundenText01 " & _
                                    "FROM Kunden " & _
                                     "WHERE KundenID = @KundenID", _

@@ -43,6 +43,11 @@ Public MustInherit Class ReportBaseClass
         strDBServerPort = port
     End Sub
 
+    ''' <summary>The connection string to a catalog on the program's server, with the login setLoginData gave.</summary>
+    Protected Function ServerConnectionString(ByVal catalog As String) As String
+        Return "data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=" & catalog & ";password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096"
+    End Function
+
     ''' <summary>
     ''' Copies the order and its positions (in the order of the views' sort) out of OrderDS and
     ''' renders them. The RowFilters stay set on OrderDS's DefaultViews. False on any failure.

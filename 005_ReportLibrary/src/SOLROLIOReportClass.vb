@@ -459,7 +459,7 @@ Public Class SOLROLIOReportClass
     ''' other type.
     ''' </summary>
     Function GetRefillmentAmount(ByVal ArtikelGruppe As String, ByVal KundePreisliste As String, ByVal AuftragsartID As Integer) As Double
-        Dim dbConn As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CS" & Customer & ";password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim dbConn As New SqlClient.SqlConnection(ServerConnectionString("CS" & Customer))
         Dim SelectQuery As System.Data.SqlClient.SqlCommand
         Dim rs As SqlClient.SqlDataReader
         Dim VKPreis As Double = 0.0
@@ -496,7 +496,7 @@ Public Class SOLROLIOReportClass
     End Function
 
     Public Function GetLieferLand(ByVal LandCode As Integer) As String
-        Dim dbConn As New SqlClient.SqlConnection("data source=" & strDBServerAddress & "," & strDBServerPort & ";initial catalog=CS" & Customer & ";password=" & strDBPassword & ";persist security info=True;user id=" & strDBUsername & ";packet size=4096")
+        Dim dbConn As New SqlClient.SqlConnection(ServerConnectionString("CS" & Customer))
         Dim SelectQuery As System.Data.SqlClient.SqlCommand
 
         Dim rs As SqlClient.SqlDataReader
