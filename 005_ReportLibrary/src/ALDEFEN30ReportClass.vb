@@ -79,10 +79,8 @@ Public Class ALDEFEN30ReportClass
             ' its current value: 19 on a fresh instance, otherwise the rate from the previous
             ' call.
             While dr.Read
-                ' CInt rounds to the nearest whole number, with halves going to the even
-                ' number. A stored 7.7 becomes 8 and 2.5 becomes 2, so only whole percentages
-                ' reach the totals.
-                mwst = CInt(dr(0).ToString)
+                ' A fractional rate such as 7.7 reaches the totals as it is stored.
+                mwst = CDec(dr(0).ToString)
             End While
 
         Catch ex As Exception
@@ -1155,7 +1153,7 @@ Public Class ALDEFEN30ReportClass
     ''' <summary>
     ''' Default VAT rate, used until the country lookup finds a rate.
     ''' </summary>
-    Private mwst As Integer = 19
+    Private mwst As Decimal = 19
     Private PDF_Text_Links_Text As Integer = 25
     Private PDF_Text_Rechts As Integer = 817
 

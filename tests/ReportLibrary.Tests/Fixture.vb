@@ -66,7 +66,7 @@ Module Fixture
                {"FilterColumn1Name", "ProduktbereichText", ""}, {"FilterColumn2Name", "Artikelgruppe", ""}, {"FilterColumn3Name", "Farbe", ""})
         Sqlite(Path.Combine(local, "LORRINOR.mdb"), "Vertreter", "VertreterID int, Name1, Strasse, PLZ, Ort, Telefon, Telefax, Email",
                {3, "Hans Vertreter", "Weg 2", "10117", "Berlin", "030-1", "030-2", "hv@example.org"})
-        Sqlite(Path.Combine(local, "ALDEFEN30.mdb"), "LaenderMWST", "LandCode, MWST int", {"DE", 19})
+        Sqlite(Path.Combine(local, "ALDEFEN30.mdb"), "LaenderMWST", "LandCode, MWST double", {"DE", 19}, {"CH", 7.7})
         For Each customer As String In {"ALDEFEN30", "HUBERHOLDING", "HUBERHOLDING40", "HUBERHOLDING40Metro"}
             Sqlite(Path.Combine(local, customer & ".mdb"), "Kunden", "KundenID int, Name1", {1234, "Muster Schuh GmbH"})
         Next

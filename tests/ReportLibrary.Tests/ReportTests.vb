@@ -120,6 +120,17 @@ Public Class ReportTests
         StringAssert.Contains(985.32D.ToString("#,##0.00"), Fixture.PdfText(report.GeneratedPDFFile))
     End Sub
 
+    ''' <summary>A fractional VAT rate counts as stored: 7,7 % on 920,00 is 70,84 VAT, 990,84 gross.</summary>
+    <Test>
+    Public Sub AFractionalVATRateIsNotRounded()
+        Dim ds As DataSetConfirmAuftraege = Fixture.Orders()
+        ds.Auftraege.Rows(0)("KundeLaendercode") = "CH"
+        Dim report As Object = NewReport("ALDEFEN30")
+
+        Assert.IsTrue(report.CreatePDF(ds, 7))
+        StringAssert.Contains(990.84D.ToString("#,##0.00"), Fixture.PdfText(report.GeneratedPDFFile))
+    End Sub
+
     ''' <summary>The extra payment-terms discount of 3 % prints as 3,00 %.</summary>
     <TestCase("PELBETIX"), TestCase("QUAVIVIO")>
     Public Sub ThePaymentTermsDiscountPrintsItsPercentage(customer As String)

@@ -131,6 +131,33 @@ namespace Services.Tests
             Login("anna", "anna-pw");
             // The customer's first download: it has no settings of its own yet.
             Registry.CurrentUser.DeleteSubKeyTree(Orders.ProgramVersionString + @"\COMELEO");
+            Assert.AreEqual(0, ZippedDownloadOfRepresentative2());
+            Assert.AreEqual("2:3", Sql(Path.Combine(Orders.Location, "__COMELEO.mdb"), "SELECT group_concat(DISTINCT VertreterID) || ':' || COUNT(*) FROM Win_Artikel"));
+            Assert.AreEqual(Address, Registry.CurrentUser.OpenSubKey(Orders.ProgramVersionString + @"\COMELEO").GetValue("ServerAddress"), "the customer keeps the server it was downloaded from");
+        }
+
+        [Test]
+        public void ZippedDownloadWhoseZipCannotBeFetched_FailsWithAMessage()
+        {
+            Login("anna", "anna-pw");
+            // The zip can't be stored where it is fetched to (nor is one left from an earlier download).
+            string zip = Path.Combine(Orders.Location, "mdb.zip");
+            File.Delete(zip);
+            Directory.CreateDirectory(zip);
+            try
+            {
+                Assert.AreEqual(1, ZippedDownloadOfRepresentative2());
+                Assert.IsFalse(File.Exists(Path.Combine(Orders.Location, "__COMELEO.mdb")));
+            }
+            finally
+            {
+                Directory.Delete(zip);
+            }
+        }
+
+        /// <summary>Start in the download window with representative 2 ticked and the zipped download on; gives the number of message boxes.</summary>
+        int ZippedDownloadOfRepresentative2()
+        {
             Sql(serverDb, "UPDATE Settings SET SettingValue = '1' WHERE SettingName = 'ZippedDownload'");
             using (DownloadForm form = new DownloadForm())
             {
@@ -139,10 +166,10 @@ namespace Services.Tests
                 foreach (ListViewItem item in reps.Items)
                     item.Checked = item.SubItems[1].Text == "2";
                 Call(form, "UpdateSelectedVertreter");
-                Assert.AreEqual(0, MessageBoxesWhile(() => Call(form, "MakeDownload")));
+                // The program restarts after each download, so each starts with the database state of a fresh start.
+                typeof(Database).TypeInitializer.Invoke(null, null);
+                return MessageBoxesWhile(() => Call(form, "MakeDownload"));
             }
-            Assert.AreEqual("2:3", Sql(Path.Combine(Orders.Location, "__COMELEO.mdb"), "SELECT group_concat(DISTINCT VertreterID) || ':' || COUNT(*) FROM Win_Artikel"));
-            Assert.AreEqual(Address, Registry.CurrentUser.OpenSubKey(Orders.ProgramVersionString + @"\COMELEO").GetValue("ServerAddress"), "the customer keeps the server it was downloaded from");
         }
 
         // First: once Mono's SOAP client (System.Web) has run, a test domain no longer finds the WCF endpoint in its config.

@@ -383,6 +383,12 @@ namespace WinComeleo
             progress1++;
             groupBoxText = "Getting Zipped-File";
             string mBuf = GetZipFile(Result, Path.Combine(Orders.Location, "mdb.zip"));
+            if (mBuf != "done")
+            {
+                Log.Error("Fehler beim Laden der gezippten Datenbank: " + mBuf);
+                hasErrors = true;
+                return;
+            }
 
             progress1++;
             groupBoxText = "Unzipping downloaded Zip";
@@ -607,7 +613,15 @@ namespace WinComeleo
                     progressBar2.Visible = true;
                     ThreadStart job = new ThreadStart(delegate
                     {
-                        zipzipDownload(nKunde, mPasswort, mdbFile);
+                        try
+                        {
+                            zipzipDownload(nKunde, mPasswort, mdbFile);
+                        }
+                        catch (Exception ex)
+                        {
+                            Log.Error("Fehler beim gezippten Download: " + ex.Message, ex);
+                            hasErrors = true;
+                        }
                     });
                     Thread thread = new Thread(job);
                     thread.Start();  // Start the thread
