@@ -72,6 +72,9 @@ namespace WinComeleo.Tests
             Timer timer = new Timer { Interval = 100 };
             timer.Tick += (s, e) =>
             {
+                // Between one dialog closing and the next opening no form may be open.
+                if (Application.OpenForms.Count == 0)
+                    return;
                 Form top = Application.OpenForms[Application.OpenForms.Count - 1];
                 if (++ticks > 200)
                 {
